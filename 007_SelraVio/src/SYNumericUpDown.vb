@@ -1,0 +1,22 @@
+Public Class SYNumericUpDown
+    Inherits NumericUpDown
+
+    Public Sub New()
+        MyBase.New()
+
+    End Sub
+
+    Private Sub STNumericUpDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
+        ' Outside touchscreen mode a click behaves like a normal NumericUpDown click.
+        If Common.TouchScreenMode Then
+            Dim fnumber As New FormSelectNumber
+            fnumber.Value = Me.Value
+            If fnumber.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' This runs only on OK. A result outside Minimum..Maximum makes the Value setter
+                ' throw.
+                Me.Value = fnumber.Value
+            End If
+        End If
+
+    End Sub
+End Class

@@ -1,0 +1,4 @@
+Partial Class UcTastiera
+    Inherits System.Windows.Forms.UserControl
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class FormEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As SVGEditor.MenuStripOptimized
+    Friend WithEvents FileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NewToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OpenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents imgPreview As PictureBox
+    Friend WithEvents pnlElements As SVGEditor.FlowLayoutPanelOptimized
+    Friend WithEvents btnCursor As Button
+    Friend WithEvents btnLine As Button
+    Friend WithEvents btnText As Button
+    Friend WithEvents btnEllipse As Button
+    Friend WithEvents btnRectangle As Button
+    Friend WithEvents ImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ResizeToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ColorsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RGBColorsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GrayscaleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btnImage As Button
+    Friend WithEvents lblMouse As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents EditToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RemoveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BlackWhiteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PanelOptimized2 As SVGEditor.PanelOptimized
+    Friend WithEvents lblSize As Label
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents btnBarcode128 As Button
+    Friend WithEvents pnlPreview As SVGEditor.PanelOptimized
+    Friend WithEvents imgRulesHorizontal As PictureBox
+    Friend WithEvents imgRulesVertical As PictureBox
+    Friend WithEvents pnlTop As SVGEditor.PanelOptimized
+    Friend WithEvents imgShowGrid As PictureBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabMacros As TabPage
+    Friend WithEvents TabAttributes As TabPage
+    Friend WithEvents Label5 As Label
+    Friend WithEvents pgAttributes As SVGEditor.FilteredPropertyGrid
+    Friend WithEvents TabElements As TabPage
+    Friend WithEvents UcElements1 As SVGEditor.UcElements
+    Friend WithEvents PanelOptimized1 As SVGEditor.PanelOptimized
+    Friend WithEvents UcMacros1 As SVGEditor.UcMacros
+    Friend WithEvents pnlTitle As SVGEditor.PanelOptimized
+End Class
