@@ -6,7 +6,11 @@ Public Class FormSelectNumber
 
         ' ShowCursor decrements a display counter; while a debugger is attached the pointer stays
         ' visible.
-        If Not Debugger.IsAttached Then User32.ShowCursor(0)
+        Try
+            If Not Debugger.IsAttached Then User32.ShowCursor(0)
+        Catch ex As Exception
+            ' user32 is not there off Windows: the pointer stays shown.
+        End Try
 
         Dim sc As New ScreenCapture
 
