@@ -18,3 +18,35 @@ Public Module Dialogs
     End Function
 
 End Module
+
+''' <summary> What a user's mouse or keyboard makes a control of the program raise. </summary>
+Public Module Simulate
+
+    Public Sub Raise(control As Control, method As String, e As EventArgs)
+        Dim m As Reflection.MethodInfo = control.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {e.GetType()}, Nothing)
+        m.Invoke(control, {e})
+    End Sub
+
+    Public Sub MouseUp(control As Control, x As Integer, y As Integer)
+        Raise(control, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+    End Sub
+
+    ''' <summary> Types the text into the box as keystrokes that its KeyPress rules may refuse. </summary>
+    Public Sub Type(box As TextBoxBase, text As String)
+        For Each c As Char In text
+            Dim e As New KeyPressEventArgs(c)
+            Raise(box, "OnKeyPress", e)
+            If Not e.Handled Then box.SelectedText = e.KeyChar
+        Next
+    End Sub
+
+    ''' <summary> What the control paints on a bitmap of its size. </summary>
+    Public Function Paint(control As Control) As Bitmap
+        Dim bmp As New Bitmap(control.Width, control.Height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            Raise(control, "OnPaint", New PaintEventArgs(g, New Rectangle(0, 0, bmp.Width, bmp.Height)))
+        End Using
+        Return bmp
+    End Function
+
+End Module

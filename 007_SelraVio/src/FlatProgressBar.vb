@@ -488,7 +488,9 @@ Public Class FlatProgressBar
         e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
         e.Graphics.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighQuality
         'controlla se il valore è compreso nel limite di valore
-        If _Value >= 0 And _Value <= _MaximumValue Then
+        If _IndeterminateState Then
+            DrawIndeterminate(e.Graphics)
+        ElseIf _Value >= 0 And _Value <= _MaximumValue Then
             'controlla come allineare la barra
             Select Case _StyleAlign
                 ' The bar is drawn only while Value is between zero and MaximumValue; a Value

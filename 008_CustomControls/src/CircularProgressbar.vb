@@ -462,6 +462,7 @@ Public Class CircularProgressbar
     Dim _indeterminateSize As Integer = 1
     Dim _indeterminateAngle As Integer = 90
     Private Sub StartIndeterminate()
+        If thInderminate IsNot Nothing AndAlso thInderminate.IsAlive Then Exit Sub
         thInderminate = New Threading.Thread(New Threading.ThreadStart(AddressOf IndeterminateProcedure))
         thInderminate.IsBackground = True
         thInderminate.Priority = Threading.ThreadPriority.Lowest

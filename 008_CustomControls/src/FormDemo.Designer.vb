@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FormDemo
-    Inherits CustomControls.FormBase
+    Inherits SelraVio.FormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -48,7 +48,7 @@ Partial Class FormDemo
         Me.CircularProgressbar15 = New CustomControls.CircularProgressbar(Me.components)
         Me.CircularProgressbar16 = New CustomControls.CircularProgressbar(Me.components)
         Me.CircularProgressbar17 = New CustomControls.CircularProgressbar(Me.components)
-        Me.FlatProgressBar1 = New CustomControls.FlatProgressBar
+        Me.FlatProgressBar1 = New SelraVio.FlatProgressBar
         CType(Me.TrackBar1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -543,11 +543,11 @@ Partial Class FormDemo
         Me.FlatProgressBar1.Name = "FlatProgressBar1"
         Me.FlatProgressBar1.ShowValue = False
         Me.FlatProgressBar1.Size = New System.Drawing.Size(267, 23)
-        Me.FlatProgressBar1.Style = CustomControls.FlatProgressBar.eStyle.Xbox
-        Me.FlatProgressBar1.StyleAlign = CustomControls.FlatProgressBar.eStyleAlign.Horizontal
+        Me.FlatProgressBar1.Style = SelraVio.FlatProgressBar.eStyle.Xbox
+        Me.FlatProgressBar1.StyleAlign = SelraVio.FlatProgressBar.eStyleAlign.Horizontal
         Me.FlatProgressBar1.TabIndex = 32
         Me.FlatProgressBar1.Text = "FlatProgressBar1"
-        Me.FlatProgressBar1.TextAlign = CustomControls.FlatProgressBar.eTextAlign.Center
+        Me.FlatProgressBar1.TextAlign = SelraVio.FlatProgressBar.eTextAlign.Center
         Me.FlatProgressBar1.Value = New Decimal(New Integer() {50, 0, 0, 0})
         '
         'FormDemo
@@ -616,5 +616,5 @@ Partial Class FormDemo
     Friend WithEvents CircularProgressbar15 As CustomControls.CircularProgressbar
     Friend WithEvents CircularProgressbar16 As CustomControls.CircularProgressbar
     Friend WithEvents CircularProgressbar17 As CustomControls.CircularProgressbar
-    Friend WithEvents FlatProgressBar1 As CustomControls.FlatProgressBar
+    Friend WithEvents FlatProgressBar1 As SelraVio.FlatProgressBar
 End Class

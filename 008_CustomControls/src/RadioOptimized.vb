@@ -115,11 +115,10 @@ Public Class RadioOptimized
             If TypeOf (c) Is RadioOptimized Then
                 With CType(c, RadioOptimized)
                     If .RadioGroup = RadioGroup Then
-                        ' Only the control whose Name equals this one's is checked, and every
-                        ' other member of the group is cleared. This does not recurse without end:
-                        ' clearing a sibling never calls setSelected, and setting this control to
-                        ' True again is not a change.
-                        .Checked = (.Name = Name)
+                        ' Only this control is checked, and every other member of the group is
+                        ' cleared. This does not recurse without end: clearing a sibling never
+                        ' calls setSelected, and setting this control to True again is not a change.
+                        .Checked = (c Is Me)
                     End If
                 End With
             End If

@@ -277,6 +277,7 @@ Partial Class UcCalculator
         Me.btnDivision.ImageLayout = System.Windows.Forms.ImageLayout.None
         Me.btnDivision.Location = New System.Drawing.Point(297, 293)
         Me.btnDivision.Name = "btnDivision"
+        Me.btnDivision.Text = "/"
         Me.btnDivision.Padding = New System.Windows.Forms.Padding(8)
         Me.btnDivision.Size = New System.Drawing.Size(49, 56)
         Me.btnDivision.TabIndex = 15
@@ -298,6 +299,7 @@ Partial Class UcCalculator
         Me.btnMoltiplicator.ImageLayout = System.Windows.Forms.ImageLayout.None
         Me.btnMoltiplicator.Location = New System.Drawing.Point(297, 231)
         Me.btnMoltiplicator.Name = "btnMoltiplicator"
+        Me.btnMoltiplicator.Text = "x"
         Me.btnMoltiplicator.Padding = New System.Windows.Forms.Padding(8)
         Me.btnMoltiplicator.Size = New System.Drawing.Size(49, 56)
         Me.btnMoltiplicator.TabIndex = 11
@@ -319,6 +321,7 @@ Partial Class UcCalculator
         Me.btnMinus.ImageLayout = System.Windows.Forms.ImageLayout.None
         Me.btnMinus.Location = New System.Drawing.Point(297, 169)
         Me.btnMinus.Name = "btnMinus"
+        Me.btnMinus.Text = "-"
         Me.btnMinus.Padding = New System.Windows.Forms.Padding(8)
         Me.btnMinus.Size = New System.Drawing.Size(49, 56)
         Me.btnMinus.TabIndex = 7
@@ -340,6 +343,7 @@ Partial Class UcCalculator
         Me.btnPlus.ImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnPlus.Location = New System.Drawing.Point(297, 107)
         Me.btnPlus.Name = "btnPlus"
+        Me.btnPlus.Text = "+"
         Me.btnPlus.Padding = New System.Windows.Forms.Padding(8)
         Me.btnPlus.Size = New System.Drawing.Size(49, 56)
         Me.btnPlus.TabIndex = 3

@@ -46,7 +46,7 @@ Public Class UcCalculator
         End Get
     End Property
 
-    <ComponentModel.Browsable(True)>
+    <System.ComponentModel.Browsable(True)>
     Public Property ShowHistory As Boolean
         Get
             Return _showHistory
@@ -271,6 +271,7 @@ Public Class UcCalculator
     End Sub
 
     Private Sub btnPlus_Click(sender As Object, e As EventArgs) Handles btnPlus.Click
+        ContinueFromResult()
         ' A second operator pressed in a row pushes nothing new. It only changes which light is
         ' on.
         If _lockedOperation = False Then
@@ -287,6 +288,7 @@ Public Class UcCalculator
     End Sub
 
     Private Sub btnMinus_Click(sender As Object, e As EventArgs) Handles btnMinus.Click
+        ContinueFromResult()
         If _lockedOperation = False Then
             _history.Add(_tempNumber)
             _history.Add(eOperationType.Difference)
@@ -301,6 +303,7 @@ Public Class UcCalculator
     End Sub
 
     Private Sub btnMoltiplicator_Click(sender As Object, e As EventArgs) Handles btnMoltiplicator.Click
+        ContinueFromResult()
         If _lockedOperation = False Then
             _history.Add(_tempNumber)
             _history.Add(eOperationType.Moltiplicator)
@@ -315,6 +318,7 @@ Public Class UcCalculator
     End Sub
 
     Private Sub btnDivision_Click(sender As Object, e As EventArgs) Handles btnDivision.Click
+        ContinueFromResult()
         If _lockedOperation = False Then
             _history.Add(_tempNumber)
             _history.Add(eOperationType.Division)
@@ -326,6 +330,18 @@ Public Class UcCalculator
             _operation = eOperationType.Division
         End If
         RefreshDisplay()
+    End Sub
+
+    ''' <summary>
+    ''' An operator right after "=" goes on from the result instead of losing it at the next digit.
+    ''' </summary>
+    Private Sub ContinueFromResult()
+        If _mustRestart AndAlso _operation <> eOperationType.Operation_Error Then
+            _tempNumber = Calculate()
+            _history = New List(Of Object)
+            _lockedOperation = False
+            _mustRestart = False
+        End If
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click

@@ -4,18 +4,6 @@ Imports Xunit
 
 Public Class SelraVioTests
 
-    Private Class TypingBox
-        Inherits SYTextBox
-        ''' <summary> A key typed on the box: its KeyPress rules decide whether the character goes in. </summary>
-        Public Sub Type(text As String)
-            For Each c As Char In text
-                Dim e As New KeyPressEventArgs(c)
-                OnKeyPress(e)
-                If Not e.Handled Then Me.SelectedText = e.KeyChar
-            Next
-        End Sub
-    End Class
-
     Private Class TouchedNumeric
         Inherits SYNumericUpDown
         Public Sub Touch()
@@ -62,14 +50,14 @@ Public Class SelraVioTests
 
     <Fact>
     Public Sub TextBox_ContentTypesFilterTheKeys()
-        Using whole As New TypingBox With {.ContentType = SYTextBox.enContentType.IntegerNumbers},
-              dec As New TypingBox With {.ContentType = SYTextBox.enContentType.DecimalNumbers},
-              text As New TypingBox With {.ContentType = SYTextBox.enContentType.Text}
-            whole.Type("-12.,a-3")
+        Using whole As New SYTextBox With {.ContentType = SYTextBox.enContentType.IntegerNumbers},
+              dec As New SYTextBox With {.ContentType = SYTextBox.enContentType.DecimalNumbers},
+              text As New SYTextBox With {.ContentType = SYTextBox.enContentType.Text}
+            Type(whole, "-12.,a-3")
             Assert.Equal("-123", whole.Text)
-            dec.Type("4,5.6x")
+            Type(dec, "4,5.6x")
             Assert.Equal("4" & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & "56", dec.Text)
-            text.Type("a-1.b")
+            Type(text, "a-1.b")
             Assert.Equal("a-1.b", text.Text)
             Assert.Equal("'it''s'", New SYTextBox With {.Text = "it's"}.QueryValue)
         End Using
