@@ -21,7 +21,7 @@ Public Class CByteEnqueueableCommand
     ''' True if you need to wait an answer from the scale.
     ''' </summary>
     Private _WaitAnswer As Boolean = False
-    Public Property WaitAnswer() As Boolean
+    Public Property WaitAnswer() As Boolean Implements IEnqueueableCommand.WaitAnswer
         Get
             Return _WaitAnswer
         End Get
@@ -35,7 +35,7 @@ Public Class CByteEnqueueableCommand
     ''' TO USE ONLY IF WAITANSWER IS SET TO TRUE
     ''' </summary>
     Private _TimeOutTime As Integer = 500
-    Public Property TimeOutTime() As Integer
+    Public Property TimeOutTime() As Integer Implements IEnqueueableCommand.TimeOutTime
         Get
             Return _TimeOutTime
         End Get
@@ -48,7 +48,7 @@ Public Class CByteEnqueueableCommand
     ''' Time to wait AFTER dequeuing the command.
     ''' </summary>
     Private _WaitAfterCommand As Integer = 0
-    Public Property WaitAfterCommand() As Integer
+    Public Property WaitAfterCommand() As Integer Implements IEnqueueableCommand.WaitAfterCommand
         Get
             Return _WaitAfterCommand
         End Get

@@ -42,7 +42,7 @@ Public Class Class485Communication
     ' parametro temporaneo per ottenere la codepage desiderata
     Private m_CodePage As Integer = -1
 
-    Public ReadOnly Property CommunicationStatus As ClassScale.CommunicationStatus
+    Public ReadOnly Property CommunicationStatus As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _State
         End Get
@@ -68,9 +68,9 @@ Public Class Class485Communication
     End Property
 
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements InterfacePort.GotAnswer
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
     Public Event GotNoAnswer As InterfacePort.GotNoAnswerEventHandler Implements InterfacePort.GotNoAnswer
     Public Event GotTimeout As InterfacePort.GotTimeoutEventHandler Implements InterfacePort.GotTimeout

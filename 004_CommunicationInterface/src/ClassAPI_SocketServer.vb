@@ -133,9 +133,9 @@ Public Class ClassAPISerialPort
     Private Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
 
 
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements InterfacePort.GotAnswer
     Public Event GotTimeout As InterfacePort.GotTimeoutEventHandler Implements InterfacePort.GotTimeout
@@ -210,7 +210,7 @@ Public Class ClassAPISerialPort
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public ReadOnly Property CommunicationStatus() As ClassScale.CommunicationStatus
+    Public ReadOnly Property CommunicationStatus() As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _ConnectionState
         End Get

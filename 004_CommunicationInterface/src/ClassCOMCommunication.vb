@@ -2,8 +2,7 @@ Option Explicit On
 Option Strict Off
 Imports System.Text
 Imports System.IO.Ports
-Imports bltrmControls.ClassScale
-Imports lngintrfc.clsTranslation
+Imports CommunicationInterface.ClassScale
 
 ''' <summary>
 ''' Serves both InterfacePort and InterfaceReader over one SerialPort. Connect, Disconnect and Read
@@ -15,13 +14,13 @@ Public Class ClassCOMCommunication
     '   events
     '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
     'Handler für bestätigte Verbindung
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
 
     'Handler für bestätigte Trennung
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
 
     '   Verbindungsfehler (Verbindung fehlgeschlagen!)
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
 
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
 
@@ -197,7 +196,7 @@ Public Class ClassCOMCommunication
 
     End Function
 
-    Public ReadOnly Property COM_State() As CommunicationStatus
+    Public ReadOnly Property COM_State() As CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _ConnectionState
         End Get

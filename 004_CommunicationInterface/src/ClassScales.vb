@@ -1,5 +1,4 @@
 Imports System.IO
-Imports lngintrfc
 
 ''' <summary>
 ''' Holds the scales of this workstation. It pushes localized texts into each scale and re-raises
@@ -133,6 +132,7 @@ Public Class ClassScales
     End Sub
     Public Sub Add(ByVal Value As ClassScale)
         Try
+            Value.Scales = Me
             MyBase.InnerList.Add(Value)
         Catch ex As Exception
             LOG_FILE.FileLog(ex)

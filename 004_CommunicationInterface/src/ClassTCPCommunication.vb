@@ -11,9 +11,9 @@ Public Class ClassTCPCommunication
     Implements InterfacePort
     Implements InterfaceReader
 
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements InterfacePort.GotAnswer
     Public Event GotTimeout As InterfacePort.GotTimeoutEventHandler Implements InterfacePort.GotTimeout
@@ -92,7 +92,7 @@ Public Class ClassTCPCommunication
         End Set
     End Property
 
-    ReadOnly Property ConnectionState() As ClassScale.CommunicationStatus
+    ReadOnly Property ConnectionState() As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _ConnectionState
         End Get

@@ -27,6 +27,7 @@ Public Interface InterfacePort
     Property WriteTimeOut() As Integer
     Property ConnectionTimeOut() As Integer
     Property CodePage() As Integer
+    ReadOnly Property CommunicationStatus() As ClassScale.CommunicationStatus
     Sub TryReconnect()
 End Interface
 

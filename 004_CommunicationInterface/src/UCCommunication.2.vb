@@ -72,7 +72,7 @@ Partial Public Class UCCommunication
     Private _UseKeepAliveCommand As Boolean = False
     Private _EnableLog As Boolean = False
     Private _IsTouchScreen As Boolean = False
-    Private Sub RadioButtonCOM_Click(sender As Object, e As EventArgs)
+    Private Sub RadioButtonCOM_Click(sender As Object, e As EventArgs) Handles RadioButtonCOM.Click
         ' All three mode handlers share this body. The result depends on which radio button is
         ' checked, not on which one raised the event, and Select Case True takes the first checked
         ' button in COM, TCP, UDP order.
@@ -142,7 +142,7 @@ Partial Public Class UCCommunication
         TextBoxProxyAddress.Enabled = False
         TextBoxProxyPort.Enabled = False
     End Sub
-    Private Sub RadioButtonUDP_Click(sender As Object, e As EventArgs)
+    Private Sub RadioButtonUDP_Click(sender As Object, e As EventArgs) Handles RadioButtonUDP.Click
         Select Case True
             Case RadioButtonCOM.Checked
                 _Mode = ClassScale.ComunicationMode.UseCOM
@@ -212,7 +212,7 @@ Partial Public Class UCCommunication
         NumericUpDownConnections.Visible = CheckBoxEnableSocketServer.Checked
     End Sub
 
-    Private Sub ButtonAutoDetect_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonAutoDetect_Click(sender As Object, e As EventArgs) Handles ButtonAutoDetect.Click
         ' The hosting window is hidden while the search dialog is open. The outer Try swallows any
         ' error so that it is always shown again below.
         Me.TopLevelControl.Visible = False

@@ -232,7 +232,7 @@ Partial Public Class UCCommunication
     Private Sub NumericUpDownTimer_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles NumericUpDownTimer.MouseClick
         If _ShowKeyboardOnScreen Then RaiseEvent TextBox_Selected(sender, e, TXT_TIMER_KEYBOARD_LOCATION, TXT_TIMER_KEYBOARD_SIZE)
     End Sub
-    Private Sub NumericUpDownConnectionTimeout_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub NumericUpDownConnectionTimeout_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles NumericUpDownConnectionTimeout.MouseClick
         If _ShowKeyboardOnScreen Then RaiseEvent TextBox_Selected(sender, e, TXT_TIMER_KEYBOARD_LOCATION, TXT_TIMER_KEYBOARD_SIZE)
     End Sub
     Private Sub TextBoxParserFile_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles TextBoxParserFile.MouseClick

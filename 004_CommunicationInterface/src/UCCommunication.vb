@@ -3,7 +3,6 @@ Imports System.Net.Sockets
 Imports System.Net
 Imports System.Xml.Serialization
 Imports System.Net.NetworkInformation
-Imports oblelixControls
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class UCCommunication

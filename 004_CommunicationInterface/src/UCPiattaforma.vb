@@ -22,9 +22,10 @@ Public Class UCPiattaforma
             ris.Enabled = chkEnable.Checked
             ris.Number = m_number
             ' A failed parse leaves 0 in the field, so empty or non-numeric text reads as zero.
-            ' The dot is turned into a comma before parsing with the current culture.
-            Decimal.TryParse(txtMax.Text.Replace(".", ","), ris.Capacity)
-            Decimal.TryParse(txtE.Text.Replace(".", ","), ris.Division)
+            ' A dot or a comma is taken as the current culture's decimal separator.
+            Dim separator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+            Decimal.TryParse(txtMax.Text.Replace(".", ",").Replace(",", separator), ris.Capacity)
+            Decimal.TryParse(txtE.Text.Replace(".", ",").Replace(",", separator), ris.Division)
             ' Empty or non-integer text gives 0 decimals.
             Integer.TryParse(txtDec.Text, ris.Decimals)
             If cbUdmMax.SelectedItem IsNot Nothing Then

@@ -133,7 +133,7 @@ Try
 				ComboBoxRPrefix.Text = ""
 		End Select
 
-		NumericUpDownCommunicationCommandTimeout.Value = _Scale.CommunicationCommandTimeout
+		NumericUpDownCommunicationCommandTimeout.Value = CDec(Val(_Scale.CommunicationCommandTimeout))
 		NumericUpDownConnectionTimeout.Value = _Scale.ConnectionTimeout
 
 		ComboBoxAddressList.Text = _Scale.ListenerIPAddress
@@ -488,6 +488,16 @@ Private Sub UpdateValues()
 
 	_MyScale.EnableLog = EnableLog
 	_MyScale.CodePage = CodePage
+	_MyScale.CommandPrefix = SendingPrefix
+	_MyScale.ReceivingPrefix = ReceivingPrefix
+	_MyScale.ListenerIPAddress = ListenerLocalIPAddress
+	_MyScale.ListenerTCPPort = ListenerLocalTCPPort
+	_MyScale.ListenerPendingConnectionQueueLenght = ListenerMaxPendingConnectionQueue
+	_MyScale.ListenerUseListener = ListenerUseListener
+	_MyScale.OnlyListen = OnlyListen
+	_MyScale.UseKeepAliveCommand = UseKeepAliveCommand
+	_MyScale.Checksum = Checksum
+	_MyScale.UseKernelAPI = UseKernelAPI
 End Sub
 
 ''' <summary>

@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports lngIntrfc
 Partial Public Class UcTastiera
     Inherits System.Windows.Forms.UserControl
 

@@ -26,7 +26,12 @@ Public Module ModuleLanguage
                 End If
             Next
         End If
-        If selected >= 1 AndAlso selected <= result.List.Count Then result.SelectedLanguage = result.List(selected - 1)
+        ' A missing file or number keeps the code's own texts (an empty language).
+        If selected >= 1 AndAlso selected <= result.List.Count Then
+            result.SelectedLanguage = result.List(selected - 1)
+        Else
+            result.SelectedLanguage = New CLanguage(String.Empty)
+        End If
         Languages = result
     End Sub
 
