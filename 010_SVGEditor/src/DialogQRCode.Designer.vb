@@ -24,7 +24,7 @@ Partial Class DialogQRcode
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(DialogQRcode))
-        Me.PanelOptimized1 = New PanelOptimized(Me.components)
+        Me.PanelOptimized1 = New SelraVio.PanelOptimized(Me.components)
         Me.nudMaxLen = New System.Windows.Forms.NumericUpDown()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -33,14 +33,14 @@ Partial Class DialogQRcode
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.txtPreview = New System.Windows.Forms.TextBox()
         Me.imgPreview = New System.Windows.Forms.PictureBox()
-        Me.PanelOptimized2 = New PanelOptimized(Me.components)
+        Me.PanelOptimized2 = New SelraVio.PanelOptimized(Me.components)
         Me.btnOK = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
-        Me.pnlStaticText = New PanelOptimized(Me.components)
+        Me.pnlStaticText = New SelraVio.PanelOptimized(Me.components)
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txtValue = New System.Windows.Forms.TextBox()
         Me.imgAddText = New System.Windows.Forms.PictureBox()
-        Me.pnlMacro = New PanelOptimized(Me.components)
+        Me.pnlMacro = New SelraVio.PanelOptimized(Me.components)
         Me.Label2 = New System.Windows.Forms.Label()
         Me.ddlMacro = New System.Windows.Forms.ComboBox()
         Me.imgAddMacro = New System.Windows.Forms.PictureBox()
@@ -378,10 +378,10 @@ Partial Class DialogQRcode
     Friend WithEvents imgAddText As System.Windows.Forms.PictureBox
     Friend WithEvents txtPreview As System.Windows.Forms.TextBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents pnlMacro As PanelOptimized
-    Friend WithEvents pnlStaticText As PanelOptimized
-    Friend WithEvents PanelOptimized1 As PanelOptimized
-    Friend WithEvents PanelOptimized2 As PanelOptimized
+    Friend WithEvents pnlMacro As SelraVio.PanelOptimized
+    Friend WithEvents pnlStaticText As SelraVio.PanelOptimized
+    Friend WithEvents PanelOptimized1 As SelraVio.PanelOptimized
+    Friend WithEvents PanelOptimized2 As SelraVio.PanelOptimized
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents nudMaxLen As System.Windows.Forms.NumericUpDown
     Friend WithEvents btnRemove As System.Windows.Forms.Button

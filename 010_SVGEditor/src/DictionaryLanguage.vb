@@ -19,16 +19,16 @@ Public Module DictionaryLanguage
     End Sub
 
     ''' <summary>
-    ''' Falls back to defaultValue when tag is Nothing or not found, so defaultValue must not be
-    ''' Nothing in that case. The literal sequences \r, \n and \t become real control
-    ''' characters, so "A\nB" yields two lines.
+    ''' Falls back to defaultValue when tag is Nothing or not found (an empty text when that is
+    ''' Nothing too, as a separator's text is under Mono). The literal sequences \r, \n and \t
+    ''' become real control characters, so "A\nB" yields two lines.
     ''' </summary>
     Public Function MultiLanguage(tag As String, defaultValue As String) As Object
         Dim itm As String = String.Empty
 
         If tag IsNot Nothing AndAlso _dictionary.TryGetValue(tag, itm) Then
         Else
-            itm = defaultValue
+            itm = If(defaultValue, String.Empty)
         End If
 
         Return itm.Replace("\r", vbCr).Replace("\n", vbLf).Replace("\t", vbTab)

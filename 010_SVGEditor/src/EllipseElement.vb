@@ -121,7 +121,7 @@ Public Class EllipseElement
         ' GDI+ draws a zero-width pen as a one-pixel line, so the outline is drawn only for a
         ' positive width.
         If Me.StrokeWidth > 0 Then
-            Using pen As New Pen(New SolidBrush(Drawing.Color.FromArgb(transparency, Me.Stroke)), CSng(Me.StrokeWidth))
+            Using pen As New Pen(New SolidBrush(Color.FromArgb(transparency, Me.Stroke)), CSng(Me.StrokeWidth))
                 g.DrawEllipse(pen, zoneGraph)
             End Using
         End If

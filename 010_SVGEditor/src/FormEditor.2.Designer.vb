@@ -27,14 +27,14 @@ Partial Class FormEditor
     Friend WithEvents PasteToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents RemoveToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents BlackWhiteToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents PanelOptimized2 As SVGEditor.PanelOptimized
+    Friend WithEvents PanelOptimized2 As SelraVio.PanelOptimized
     Friend WithEvents lblSize As Label
     Friend WithEvents PictureBox1 As PictureBox
     Friend WithEvents btnBarcode128 As Button
-    Friend WithEvents pnlPreview As SVGEditor.PanelOptimized
+    Friend WithEvents pnlPreview As SelraVio.PanelOptimized
     Friend WithEvents imgRulesHorizontal As PictureBox
     Friend WithEvents imgRulesVertical As PictureBox
-    Friend WithEvents pnlTop As SVGEditor.PanelOptimized
+    Friend WithEvents pnlTop As SelraVio.PanelOptimized
     Friend WithEvents imgShowGrid As PictureBox
     Friend WithEvents Label4 As Label
     Friend WithEvents TabControl1 As TabControl
@@ -44,7 +44,7 @@ Partial Class FormEditor
     Friend WithEvents pgAttributes As SVGEditor.FilteredPropertyGrid
     Friend WithEvents TabElements As TabPage
     Friend WithEvents UcElements1 As SVGEditor.UcElements
-    Friend WithEvents PanelOptimized1 As SVGEditor.PanelOptimized
+    Friend WithEvents PanelOptimized1 As SelraVio.PanelOptimized
     Friend WithEvents UcMacros1 As SVGEditor.UcMacros
-    Friend WithEvents pnlTitle As SVGEditor.PanelOptimized
+    Friend WithEvents pnlTitle As SelraVio.PanelOptimized
 End Class

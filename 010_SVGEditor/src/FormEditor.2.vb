@@ -26,7 +26,7 @@ Partial Public Class FormEditor
     Dim FONT_TAB_SELECTION As Font = New Font("Arial", 9.85)
     Dim FONT_BARCODE_ENCODE As Font = New Font("Arial", 10.25, FontStyle.Bold)
     Dim FONT_MACRO_COUNTER As Font = New Font("Arial", 8.25)
-    Dim COLOR_SELECTION As Brush = New SolidBrush(Personalization.EditorSelectionColor)
+    Dim COLOR_SELECTION As SolidBrush = New SolidBrush(Personalization.EditorSelectionColor)
 
     Dim _lastChecksum As String = String.Empty
     Dim _selectedElements As New List(Of SvgElement)
@@ -45,7 +45,6 @@ Partial Public Class FormEditor
     Dim _showGrid As Boolean = False
     Dim _mouseDownTitleBar As Boolean = False
     Dim _mouseTitleBarOffset As Point = New Point()
-    Dim history As UndoRedoClass(Of String) = New UndoRedoClass(Of String)
     Dim _loading As Boolean = False
     Dim _suspendLayout As Boolean = False
 

@@ -461,9 +461,10 @@ Partial Public Class FormEditor
 
                 If departure <> 0 Then
 
-                    e.RadiusX = e.CenterX - mouse.X
-
-                    e.CenterX += departure
+                    ' The opposite edge stays; the moved edge follows the mouse.
+                    Dim opposite As Integer = e.CenterX + e.RadiusX
+                    e.RadiusX = (opposite - mouse.X) \ 2
+                    e.CenterX = opposite - e.RadiusX
 
                 End If
 
@@ -631,9 +632,10 @@ Partial Public Class FormEditor
 
                 If departure <> 0 Then
 
-                    e.RadiusY = e.CenterY - mouse.Y
-
-                    e.CenterY += departure
+                    ' The opposite edge stays; the moved edge follows the mouse.
+                    Dim opposite As Integer = e.CenterY + e.RadiusY
+                    e.RadiusY = (opposite - mouse.Y) \ 2
+                    e.CenterY = opposite - e.RadiusY
 
                 End If
 

@@ -591,13 +591,13 @@ Partial Public Class FormEditor
 
         Do While y < imgRulesVertical.Height
             If o Then
-                g.DrawLine(PEN_RIGHELLO, imgRulesVertical.Width / 2, y, imgRulesVertical.Width, y)
+                g.DrawLine(PEN_RIGHELLO, CSng(imgRulesVertical.Width / 2), y, imgRulesVertical.Width, y)
 
                 If u > 0 Then
                     g.DrawString(u, FONT_RIGHELLO, PEN_RIGHELLO.Brush, 1, y - CInt(FONT_RIGHELLO.Height / 2))
                 End If
             Else
-                g.DrawLine(PEN_RIGHELLO, imgRulesVertical.Width * 0.75, y, imgRulesVertical.Width, y)
+                g.DrawLine(PEN_RIGHELLO, CSng(imgRulesVertical.Width * 0.75), y, imgRulesVertical.Width, y)
             End If
 
             u += 5
@@ -633,13 +633,13 @@ Partial Public Class FormEditor
 
         Do While x < imgRulesHorizontal.Width
             If o Then
-                g.DrawLine(PEN_RIGHELLO, x, imgRulesVertical.Width / 2, x, imgRulesVertical.Height)
+                g.DrawLine(PEN_RIGHELLO, x, CSng(imgRulesVertical.Width / 2), x, imgRulesVertical.Height)
 
                 If u > 0 Then
                     g.DrawString(u, FONT_RIGHELLO, PEN_RIGHELLO.Brush, x - CInt(g.MeasureString(u, FONT_RIGHELLO).Width / 2), 1)
                 End If
             Else
-                g.DrawLine(PEN_RIGHELLO, x, imgRulesVertical.Width * 0.75, x, imgRulesVertical.Height)
+                g.DrawLine(PEN_RIGHELLO, x, CSng(imgRulesVertical.Width * 0.75), x, imgRulesVertical.Height)
             End If
 
             u += 5

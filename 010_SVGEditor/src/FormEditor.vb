@@ -105,13 +105,13 @@ Partial Public Class FormEditor
   Friend WithEvents imgIcon As System.Windows.Forms.PictureBox
   Friend WithEvents imgAdvancedButton As System.Windows.Forms.PictureBox
   Friend WithEvents SaveAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents pnlZoom As SVGEditor.PanelOptimized
+  Friend WithEvents pnlZoom As SelraVio.PanelOptimized
   Friend WithEvents lblFilename As System.Windows.Forms.Label
   Friend WithEvents btnBarcode As System.Windows.Forms.Button
   Friend WithEvents TMouse As System.Windows.Forms.Timer
   Friend WithEvents UndoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ddlZoom As System.Windows.Forms.ComboBox
-  Friend WithEvents pnlTextAlign As SVGEditor.PanelOptimized
+  Friend WithEvents pnlTextAlign As SelraVio.PanelOptimized
   Friend WithEvents imgTextAlignLeft As System.Windows.Forms.PictureBox
   Friend WithEvents imgTextAlignCenter As System.Windows.Forms.PictureBox
   Friend WithEvents imgTextAlignRight As System.Windows.Forms.PictureBox

@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Text
-Imports BWBitmap
 ''' <summary>
 ''' An image placed from URL. Draw keeps a cached preview bitmap that is already converted to the
 ''' colour mode and rotated. The URL, Preprint and Rotation setters drop it, so the next Draw

@@ -79,11 +79,11 @@ Public Class RectangleElement
                 Me.Stroke = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
         End Select
         Using path As Drawing2D.GraphicsPath = getRoundRectangle(zoneGraph, Me._cornerRadius)
-            g.FillPath(New SolidBrush(Drawing.Color.FromArgb(transparency, Me.Fill)), path)
+            g.FillPath(New SolidBrush(Color.FromArgb(transparency, Me.Fill)), path)
 
             ' A zero width skips the outline, because GDI+ would still draw a one-pixel line.
             If Me.StrokeWidth > 0 Then
-                Using pen As New Pen(New SolidBrush(Drawing.Color.FromArgb(transparency, Me.Stroke)), CSng(Me.StrokeWidth))
+                Using pen As New Pen(New SolidBrush(Color.FromArgb(transparency, Me.Stroke)), CSng(Me.StrokeWidth))
                     g.DrawPath(pen, path)
                 End Using
             End If

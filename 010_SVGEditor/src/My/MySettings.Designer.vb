@@ -41,3 +41,19 @@ Partial Friend NotInheritable Class MySettings
 	End Property
 End Class
 End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.SVGEditor.My.MySettings
+            Get
+                Return Global.SVGEditor.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
