@@ -1,10 +1,10 @@
 ''' <summary> Answers a modal dialog of the program the way a user would, once it is open. </summary>
 Public Module Dialogs
 
-    Public Sub WhenOpen(Of T As Form)(answer As Action(Of T))
+    Public Sub WhenOpen(Of T As Form)(answer As Action(Of T), Optional which As Func(Of T, Boolean) = Nothing)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   Dim open As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   Dim open As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) which Is Nothing OrElse which(f))
                                    If open Is Nothing OrElse Not open.Visible Then Return
                                    timer.Stop()
                                    timer.Dispose()
@@ -25,6 +25,11 @@ Public Module Simulate
     Public Sub Raise(control As Control, method As String, e As EventArgs)
         Dim m As Reflection.MethodInfo = control.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {e.GetType()}, Nothing)
         m.Invoke(control, {e})
+    End Sub
+
+    <Runtime.CompilerServices.Extension()>
+    Public Sub Raise(control As Control, method As String)
+        Raise(control, method, EventArgs.Empty)
     End Sub
 
     Public Sub MouseUp(control As Control, x As Integer, y As Integer)
