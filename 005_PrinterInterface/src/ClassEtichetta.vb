@@ -349,6 +349,11 @@ Public Class ClassEtichetta
             ' interface returns Nothing.
             If _Interface Is Nothing Then Return Nothing
 
+            ' The macros go into the serial elements for this print only: their templates stay.
+            Dim texts As String() = LabelTextList.Select(Function(t) t.Content).ToArray()
+            Dim bars As String() = LabelBarcodeList.Select(Function(b) b.Content).ToArray()
+            Dim images As String() = LabelImageList.Select(Function(i) i.FileName).ToArray()
+            Dim qrs As String() = LabelQrList.Select(Function(q) q.Testo).ToArray()
             Me.ReplaceMacros(MacrosVal)
 
             _Interface.LabelWidth = Me.Width
@@ -428,6 +433,10 @@ Public Class ClassEtichetta
                 ' carries no copy count.
                 _Interface.SendFooter(Copies)
             End If
+            For i As Integer = 0 To texts.Length - 1 : LabelTextList(i).Content = texts(i) : Next
+            For i As Integer = 0 To bars.Length - 1 : LabelBarcodeList(i).Content = bars(i) : Next
+            For i As Integer = 0 To images.Length - 1 : LabelImageList(i).FileName = images(i) : Next
+            For i As Integer = 0 To qrs.Length - 1 : LabelQrList(i).Testo = qrs(i) : Next
             Return _Interface.Output
         End If
     End Function

@@ -741,9 +741,7 @@ Public Class ClassPrinterInterface
         Dim Prevbytes() As Byte = ConvertToByte(PreStreamString)
         Dim Postbytes() As Byte = ConvertToByte(PostStreamString)
 
-        ' Declaring with an upper bound gives one byte more than the three parts together; that
-        ' last byte is never written and stays zero in the output.
-        Dim Output(Prevbytes.Length + a.Length + Postbytes.Length) As Byte
+        Dim Output(Prevbytes.Length + a.Length + Postbytes.Length - 1) As Byte
         Dim cnt As Long = 0
         For Each _byte As Byte In Prevbytes
             Output(cnt) = _byte

@@ -20,7 +20,7 @@ Public Class Document
     Private _width As Integer = 500
     Private _height As Integer = 400
 
-    Property Elements() As Elements
+    Property Elements() As Elements Implements IDocument.Elements
         Get
             Return Me._elements
         End Get
@@ -29,7 +29,7 @@ Public Class Document
         End Set
     End Property
 
-    Property Width() As Integer
+    Property Width() As Integer Implements IDocument.Width
         Get
             Return _width
         End Get
@@ -38,7 +38,7 @@ Public Class Document
         End Set
     End Property
 
-    Property Height() As Integer
+    Property Height() As Integer Implements IDocument.Height
         Get
             Return _height
         End Get

@@ -32,7 +32,7 @@ Partial Class UQrCode
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.QrCodeControl1 = New PrinterInterface.QrCodeControl()
+        Me.QrCodeControl1 = New Gma.QrCodeNet.Encoding.Windows.Render.QrCodeControl()
         CType(Me.NumUpDownX, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NumUpDownY, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NumUpDownSize, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -182,7 +182,7 @@ Partial Class UQrCode
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents QrCodeControl1 As PrinterInterface.QrCodeControl
+    Friend WithEvents QrCodeControl1 As Gma.QrCodeNet.Encoding.Windows.Render.QrCodeControl
     Friend WithEvents txtQrCode As SelraVio.SYTextBox
     Friend WithEvents NumUpDownX As SelraVio.SYNumericUpDown
     Friend WithEvents NumUpDownY As SelraVio.SYNumericUpDown

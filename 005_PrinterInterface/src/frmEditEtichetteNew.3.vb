@@ -181,14 +181,14 @@ Partial Public Class frmEditEtichetteNew
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         ' A successful save is remembered, so FormClosing does not ask again. DialogResult OK then
         ' closes the modal dialog.
-        _OnSaving = SaveLabel()
-        If _OnSaving Then Me.DialogResult = Windows.Forms.DialogResult.OK
+        _OnSaving = SaveLabel(False)
+        If _OnSaving Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub btnUndo_Click(sender As Object, e As EventArgs) Handles btnUndo.Click
         ' Setting DialogResult closes the modal dialog without saving. FormClosing may still
         ' prompt for a new label.
-        DialogResult = Windows.Forms.DialogResult.Abort
+        DialogResult = System.Windows.Forms.DialogResult.Abort
     End Sub
 
     Private Sub nudWidth_ValueChanged(sender As Object, e As EventArgs) Handles nudWidth.ValueChanged
@@ -439,6 +439,11 @@ Partial Public Class frmEditEtichetteNew
     End Sub
 
     Public Sub New(Focus As Boolean, label As ClassEtichetta)
+        ' The designer's handlers read the label and the screen resolution (the rulers).
+        _Label = label
+        Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+            ScreenDPI = CDec(g.DpiX)
+        End Using
         InitializeComponent()
         Setup()
         ' Code pages are loaded before LoadFields, which matches the label's CodePage against the

@@ -57,14 +57,14 @@ Partial Public Class frmEditEtichetteNew
                 ' The content is written under the old name and then moved to the new one, so a
                 ' save and a rename happen together. File.Move throws when a different file
                 ' already exists under the new name.
-                System.IO.File.WriteAllBytes(Common.SourceDir & "\" & oldlabelName & ".xml", GetLabel)
-                System.IO.File.Move(Common.SourceDir & "\" & oldlabelName & ".xml", Common.SourceDir & "\" & _Label.Name & ".xml")
+                System.IO.File.WriteAllBytes(Common.SourceDir & "\" & oldlabelName & ".XML", GetLabel)
+                System.IO.File.Move(Common.SourceDir & "\" & oldlabelName & ".XML", Common.SourceDir & "\" & _Label.Name & ".XML")
 
                 ' Skipped when the names differ only in case, because on a case-insensitive file
                 ' system the old path then names the file just moved, and deleting it would remove
                 ' the saved label.
                 If oldlabelName.ToUpper <> _Label.Name.ToUpper Then
-                    System.IO.File.Delete(Common.SourceDir & "\" & oldlabelName & ".xml")
+                    System.IO.File.Delete(Common.SourceDir & "\" & oldlabelName & ".XML")
                 End If
 
             Case Common.enSource.DB

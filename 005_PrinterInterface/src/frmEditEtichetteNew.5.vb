@@ -384,7 +384,7 @@ Partial Public Class frmEditEtichetteNew
         Dim myPrinter As IPrinter
         Try
             ' An empty name with True selects the system default printer.
-            myPrinter = New Modular.Print.printing.Printer("", True)
+            myPrinter = New PrinterInterface.Printer("", True)
             myPrinter.Print(Me.LabelDocument.Elements, _exception)
             If Not _exception Is Nothing Then Throw _exception
         Catch ex As Exception

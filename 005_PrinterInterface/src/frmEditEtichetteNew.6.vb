@@ -2,8 +2,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class frmEditEtichetteNew
     Inherits System.Windows.Forms.Form
 
-    Public Property LabelDocument As Document
-    Public Property DocElements As Elements
 
 #Region " Multiply Material "
 
@@ -225,11 +223,6 @@ Partial Public Class frmEditEtichetteNew
     End Sub
 
 
-    Private ReadOnly Property MuliplyingContent As Boolean
-        Get
-            Return pnlMultiplyContent.Visible
-        End Get
-    End Property
 
     ''' <summary>
     ''' Mostra il form per la generazione di etichette multiple all'interno di un unico modulo.
@@ -300,11 +293,6 @@ Partial Public Class frmEditEtichetteNew
     End Sub
 
 #End Region
-    Private ReadOnly Property Zoom As Decimal
-        Get
-            Return 1
-        End Get
-    End Property
 
     Private Sub TreeViewElements_AfterSelect(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewElements.AfterSelect
         Dim ItemText As TextElement = Nothing

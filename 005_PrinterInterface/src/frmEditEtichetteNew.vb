@@ -62,7 +62,7 @@ Partial Public Class frmEditEtichetteNew
     ''' <summary>
     ''' Stays Nothing until assigned. Code reading it must run after it has been filled.
     ''' </summary>
-    Private _OriginalMultiplierElements As List(Of Object)
+    Private _OriginalMultiplierElements As New List(Of Object)
     Private ScreenDPI As Decimal
     Private _OnSaving As Boolean
     Private _MyPrinterInterface As ClassPrinterInterface
@@ -115,7 +115,7 @@ Partial Public Class frmEditEtichetteNew
 
 
 #Region "Editor Value"
-    Dim UsedFont As Font
+    Dim UsedFont As Font = SystemFonts.DefaultFont
     ''' <summary>
     ''' _Size is Single to match the em-size parameter of the System.Drawing.Font constructors.
     ''' </summary>

@@ -107,7 +107,7 @@ Public Class SYButton
 
                 Select Case _imagePosition
 
-                    Case eImagePosition.BeforeText
+                    Case eImagePosition.BeforeText, eImagePosition.Left, eImagePosition.Left_Of_Text
 
                         Select Case _textAlign
 
@@ -323,6 +323,9 @@ Public Class SYButton
     Public Enum eImagePosition
         BeforeText
         AfterText
+        ''' <summary> The image at the left of the text (as BeforeText). </summary>
+        Left
+        Left_Of_Text
     End Enum
 
     Private _textAlign As eTextAlign = eTextAlign.Left

@@ -15,6 +15,19 @@ Public Class SYTextBox
         Text = 1
         IntegerNumbers = 2
         DecimalNumbers = 3
+        ''' <summary> Any text (as Text). </summary>
+        Testo = 4
+        ''' <summary> Any character. </summary>
+        All = 5
+        ''' <summary> Digits only. </summary>
+        Numeric = 6
+        ''' <summary> Letters and digits. </summary>
+        Alfanumeric = 7
+        AlphaNumeric = 8
+        ''' <summary> Letters, digits and spaces. </summary>
+        TextAndNumber = 9
+        ''' <summary> A name: letters, digits and underscores. </summary>
+        ElementName = 10
     End Enum
     Public Property FocusBackColor() As Color
         Get
@@ -80,10 +93,10 @@ Public Class SYTextBox
                 oRetVal = "NULL"
             Else
                 Select Case Me.ContentType
-                    Case enContentType.Text
-                        oRetVal = "'" & Me.Text.Replace("'", "''") & "'"
-                    Case enContentType.IntegerNumbers, enContentType.DecimalNumbers
+                    Case enContentType.IntegerNumbers, enContentType.DecimalNumbers, enContentType.Numeric
                         oRetVal = Me.DecimalValue.ToString.Replace(",", ".")
+                    Case Else
+                        oRetVal = "'" & Me.Text.Replace("'", "''") & "'"
                 End Select
             End If
             Return oRetVal
@@ -173,6 +186,14 @@ Public Class SYTextBox
                             oCanType = False
                         End If
                     End If
+                Case enContentType.Numeric
+                    oCanType = Char.IsDigit(e.KeyChar)
+                Case enContentType.Alfanumeric, enContentType.AlphaNumeric
+                    oCanType = Char.IsLetterOrDigit(e.KeyChar)
+                Case enContentType.TextAndNumber
+                    oCanType = Char.IsLetterOrDigit(e.KeyChar) OrElse e.KeyChar = " "c
+                Case enContentType.ElementName
+                    oCanType = Char.IsLetterOrDigit(e.KeyChar) OrElse e.KeyChar = "_"c
             End Select
             If Not oCanType Then e.Handled = True
         End If

@@ -1,0 +1,67 @@
+Imports System.IO
+Imports PrinterInterface
+Imports Xunit
+
+Public Class LabelTests
+
+    Private Shared Function SerialLabel(model As ClassPrinterInterface.ePrinterModel) As ClassEtichetta
+        Dim label As New ClassEtichetta With {.Name = "Bench", .Model = model, .Width = 50, .Height = 30}
+        label.LabelTextList.Add(New LabelText(model) With {.X = 10, .Y = 20, .Font = 1, .Content = "W [@[DATA01]]"})
+        label.LabelLineList.Add(New LabelLine With {.X = 5, .Y = 60, .Width = 200, .Tickness = 2})
+        label.LabelBarcodeList.Add(New LabelBarcode With {.X = 10, .Y = 80, .Height = 50, .Content = "590123412345", .BarcodeType = ClassPrinterInterface.eBarcodeTypes.EAN13})
+        label.LabelQrList.Add(New LabelQrcode With {.X = 200, .Y = 80, .CellSize = 4, .Testo = "QR @[DATA01]"})
+        Return label
+    End Function
+
+    <Fact>
+    Public Sub SerialLabels_PrintInEachPrintersLanguage()
+        Dim weight As New List(Of Common.stMacro) From {New Common.stMacro("@[DATA01]", "12.5", "Weight")}
+        Dim tsc As String = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus).PrintToString(New ClassPrinterInterface(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus), weight, 2, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains(",""W [12.5]""" & vbCrLf, tsc)
+        Assert.Contains("BAR 5,60,200,2" & vbCrLf, tsc)
+        Assert.Contains("BARCODE 10,80,""EAN13"",50,", tsc)
+        Assert.Contains("QRCODE 200,80,H,4,A,0,M2,S7,""QR 12.5""", tsc)
+        Assert.Contains("PRINT 2,1", tsc)
+        Dim datamax As String = SerialLabel(ClassPrinterInterface.ePrinterModel.DATAMAX_I_Class).PrintToString(New ClassPrinterInterface(ClassPrinterInterface.ePrinterModel.DATAMAX_I_Class), weight, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains("W [12.5]", datamax)
+        Assert.Contains("590123412345", datamax)
+        Dim italora As String = SerialLabel(ClassPrinterInterface.ePrinterModel.ITALORA_witty280).PrintToString(New ClassPrinterInterface(ClassPrinterInterface.ePrinterModel.ITALORA_witty280), weight, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains(";W [12.5]", italora)
+        Assert.Contains("?15&5,60,200,2,2", italora)
+    End Sub
+
+    <Fact>
+    Public Sub Macros_AreReplacedOnEachPrintFromTheTemplate()
+        Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
+        Dim printer As New ClassPrinterInterface(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
+        Dim first As String = label.PrintToString(printer, New List(Of Common.stMacro) From {New Common.stMacro("@[DATA01]", "12.5", "")}, 1, ClassEtichetta.enPrintMode.Full)
+        Dim second As String = label.PrintToString(printer, New List(Of Common.stMacro) From {New Common.stMacro("@[DATA01]", "7.25", "")}, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains("12.5", first)
+        Assert.Contains("7.25", second)
+        Assert.DoesNotContain("12.5", second)
+        Assert.Equal("W [@[DATA01]]", label.LabelTextList(0).Content)
+    End Sub
+
+    <Fact>
+    Public Sub Labels_AreKeptAsFilesListedReloadedAndDeleted()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Common.Source = Common.enSource.File
+        Common.SourceDir = folder
+        Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
+        File.WriteAllBytes(Path.Combine(folder, "Bench.XML"), label.Serialize())
+        File.WriteAllBytes(Path.Combine(folder, "Bench_CLONE.XML"), label.Serialize())
+        Dim names As List(Of String) = Common.GetLabelNames()
+        Assert.Equal({"Bench", "Bench_CLONE"}, names.OrderBy(Function(n) n).ToArray())
+        Dim reloaded As ClassEtichetta = Common.GetLabelFromName("Bench_CLONE")
+        Assert.Equal(label.Name, reloaded.Name)
+        Assert.Equal(label.LabelTextList(0).Content, reloaded.LabelTextList(0).Content)
+        Assert.Equal(label.LabelBarcodeList(0).Content, reloaded.LabelBarcodeList(0).Content)
+        Assert.Equal(label.LabelQrList(0).Testo, reloaded.LabelQrList(0).Testo)
+        Assert.Equal(label.LabelLineList(0).Width, reloaded.LabelLineList(0).Width)
+        File.Delete(Path.Combine(folder, "Bench_CLONE.XML"))
+        Assert.Equal({"Bench"}, Common.GetLabelNames().ToArray())
+        Assert.Null(Common.GetLabelFromName("Bench_CLONE"))
+    End Sub
+
+End Class
