@@ -190,14 +190,22 @@ Public Module ModuleCheck
         AddHandler System.Windows.Forms.Application.ApplicationExit, AddressOf CloseOperations
     End Sub
 
+    ' The usage log is telemetry only: where the machine checks it needs fail (no VMCheck.dll, no
+    ' system folder), the program still ends cleanly.
     Private Sub CloseOperations(ByVal sender As Object, ByVal e As System.EventArgs)
         If (m_chkPipe IsNot Nothing) Then m_chkPipe.StopServer()
-        CloseLog()
+        Try
+            CloseLog()
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub ErrorOperations(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
         If (m_chkPipe IsNot Nothing) Then m_chkPipe.StopServer()
-        ErrorLog(e)
+        Try
+            ErrorLog(e)
+        Catch ex As Exception
+        End Try
         Exit Sub
     End Sub
     Public Function CheckLicenseString(ByVal licenseString As String, ByVal _prdCode As UInt16) As Boolean
