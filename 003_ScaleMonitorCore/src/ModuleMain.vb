@@ -119,7 +119,7 @@ Public Module ModuleMain
 
 		''''''''' Version verification is invoked only on
 		''''''''' startup (and if it is not in service mode)
-		If (Not Common.SERVICE_MODE AndAlso Common.Settings.TipoAggiornamento <> TipoAggiornamentoEnum.Disabilitato) Then
+		If (Not Common.SERVICE_MODE AndAlso Common.Settings.TipoAggiornamento <> Common.eUpdateType.NeverUpdate) Then
 
 			''''''''' check the updates
 			Common.CheckUpdates()
@@ -195,14 +195,20 @@ Public Module ModuleMain
 	Public Sub Application_ThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
 
 		'''''''' Scrive nel file log, l'eccezzione ricevuta. 
-		CommunicationInterface.LOG_FILE.FileLog(e)
+		CommunicationInterface.LOG_FILE.FileLog(e.Exception)
 
 	End Sub
 
 	Private Function FindService(ByVal ServiceName As String, Optional ByVal CheckActive As Boolean = True) As Boolean
 		Dim FLAG_Service As Boolean = False
 		Dim s As ServiceController
-		For Each s In ServiceController.GetServices
+		Dim services As ServiceController() = {}
+		Try
+			services = ServiceController.GetServices
+		Catch ex As NotImplementedException
+			' No Windows services where the runtime has none (Mono): none is running.
+		End Try
+		For Each s In services
 			If s.ServiceName = ServiceName Then
 				If CheckActive Then
 					' With CheckActive, a service that is stopped or only pending counts as not

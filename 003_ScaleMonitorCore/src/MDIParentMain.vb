@@ -1,0 +1,83 @@
+''' <summary>
+''' The main window: an MDI container titled with the program's name, asking the password when the
+''' settings protect the program, with the program's screens in its menu.
+''' </summary>
+Public Class MDIParentMain
+    Inherits Form
+
+    ''' <summary> True: the Windows service is to be started again when the window closes. </summary>
+    Public FLAG_StartService As Boolean = False
+
+    Friend ReadOnly MenuMain As New MenuStrip With {.Name = "MenuMain"}
+    Friend ReadOnly mnuLabelNew As New ToolStripMenuItem(MultiLanguage("0553", "Nuova etichetta")) With {.Name = "mnuLabelNew"}
+    Friend ReadOnly mnuLabelOpen As New ToolStripMenuItem(MultiLanguage("0554", "Apri etichetta")) With {.Name = "mnuLabelOpen"}
+    Friend ReadOnly mnuPreferences As New ToolStripMenuItem(MultiLanguage("0555", "Preferenze")) With {.Name = "mnuPreferences"}
+    Friend ReadOnly mnuAbout As New ToolStripMenuItem("Info") With {.Name = "mnuAbout"}
+    Friend ReadOnly mnuExit As New ToolStripMenuItem(MultiLanguage("0556", "Esci")) With {.Name = "mnuExit"}
+
+    Public Sub New()
+        Me.IsMdiContainer = True
+        Me.Text = ModuleCustomization.NomeProgramma
+        If ModuleCustomization.Icon IsNot Nothing Then Me.Icon = ModuleCustomization.Icon
+        Me.Size = New Size(1024, 700)
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Dim mnuFile As New ToolStripMenuItem(MultiLanguage("0557", "File"))
+        mnuFile.DropDownItems.AddRange({mnuPreferences, New ToolStripSeparator(), mnuExit})
+        Dim mnuLabels As New ToolStripMenuItem(MultiLanguage("0558", "Etichette"))
+        mnuLabels.DropDownItems.AddRange({mnuLabelNew, mnuLabelOpen})
+        Dim mnuHelp As New ToolStripMenuItem("?")
+        mnuHelp.DropDownItems.Add(mnuAbout)
+        MenuMain.Items.AddRange({mnuFile, mnuLabels, mnuHelp})
+        Me.MainMenuStrip = MenuMain
+        Me.Controls.Add(MenuMain)
+        AddHandler mnuLabelNew.Click, Sub() OpenLabelEditor(New SVGEditor.FormEditor())
+        AddHandler mnuLabelOpen.Click, AddressOf mnuLabelOpen_Click
+        AddHandler mnuPreferences.Click, AddressOf mnuPreferences_Click
+        AddHandler mnuAbout.Click, AddressOf mnuAbout_Click
+        AddHandler mnuExit.Click, Sub() Me.Close()
+    End Sub
+
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        MyBase.OnLoad(e)
+        If Not Common.askPassword() Then Me.Close()
+    End Sub
+
+    Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
+        If Common.Settings.PasswordChiusura AndAlso e.CloseReason = CloseReason.UserClosing AndAlso Not Common.askPassword() Then e.Cancel = True
+        MyBase.OnFormClosing(e)
+    End Sub
+
+    ''' <summary> The SVG label editor, on a label of Settings.LabelFolder. </summary>
+    Friend Sub OpenLabelEditor(editor As SVGEditor.FormEditor)
+        editor.WindowState = FormWindowState.Normal
+        editor.Show(Me)
+    End Sub
+
+    ''' <summary> Chooses one of the labels (Common.getLabels) and opens it in the editor. </summary>
+    Private Sub mnuLabelOpen_Click(sender As Object, e As EventArgs)
+        Dim labels As String() = Common.getLabels()
+        Using chooser As New Form With {.Text = mnuLabelOpen.Text, .ClientSize = New Size(360, 300), .StartPosition = FormStartPosition.CenterParent}
+            Dim list As New ListBox With {.Name = "lstLabels", .Dock = DockStyle.Fill}
+            list.Items.AddRange(labels.Select(Function(l) IO.Path.GetFileName(l)).ToArray())
+            Dim btnOK As New Button With {.Name = "btnOK", .Text = "OK", .Dock = DockStyle.Bottom, .DialogResult = DialogResult.OK}
+            chooser.Controls.AddRange({list, btnOK})
+            chooser.AcceptButton = btnOK
+            If chooser.ShowDialog(Me) = DialogResult.OK AndAlso list.SelectedIndex >= 0 Then
+                OpenLabelEditor(New SVGEditor.FormEditor(labels(list.SelectedIndex)))
+            End If
+        End Using
+    End Sub
+
+    Private Sub mnuPreferences_Click(sender As Object, e As EventArgs)
+        Using f As New FormPreferenze(FormPreferenze.ePreferenceSettings.General)
+            f.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub mnuAbout_Click(sender As Object, e As EventArgs)
+        Using f As New ClassLicense.FormAboutBox()
+            f.ShowDialog(Me)
+        End Using
+    End Sub
+
+End Class
