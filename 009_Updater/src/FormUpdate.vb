@@ -49,6 +49,13 @@ Public Class FormUpdate
 
     ''' <summary> The package of the version on the update server. </summary>
     Public Shared Function PackageUrl(version As Version) As String
+        Dim listing As String
+        Using client As New WebClient With {.Proxy = UpdateManager.getProxy()}
+            listing = client.DownloadString(UpdateManager.ApplicationFolder_Cloud)
+        End Using
+        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(listing, "Update_(\d+(\.\d+)*)\." & UpdateManager.UpdateExtension, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            If New Version(m.Groups(1).Value).Equals(version) Then Return UpdateManager.ApplicationFolder_Cloud & m.Value
+        Next
         Return String.Format("{0}Update_{1}.{2}", UpdateManager.ApplicationFolder_Cloud, version, UpdateManager.UpdateExtension)
     End Function
 
@@ -76,8 +83,9 @@ Public Class FormUpdate
         Try
             File.WriteAllText(UpdateManager.FILE_UPDATING, version.ToString())
             status(Language_Downloading)
+            Dim url As String = PackageUrl(version)
             Using client As New WebClient With {.Proxy = UpdateManager.getProxy()}
-                client.DownloadFile(PackageUrl(version), package)
+                client.DownloadFile(url, package)
             End Using
             status(Language_Backup)
             Dim folder As String = UpdateManager.ApplicationFolder_PC

@@ -1,0 +1,97 @@
+Imports System.IO
+Imports ScaleMonitorCore
+Imports Xunit
+
+Public Class StartTests
+
+    Private Shared Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "smc_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    <Fact>
+    Public Sub Settings_SaveAndLoadBack()
+        Dim file As String = NewFolder() & "\SMConfig\Settings.xml"
+        Dim settings As New ClassSettings With {.Prodotto = "Bench", .CSVseparator = ";", .ProtezionePassword = True, .pswd = Common.EncodePassword("s3cret"), .LabelFolder = "/tmp/labels", .AutostartScaleConnection = True}
+        settings.Save(file)
+        Dim loaded As ClassSettings = ClassSettings.LoadFromFile(file)
+        Assert.Equal("Bench", loaded.Prodotto)
+        Assert.Equal(";", loaded.CSVseparator)
+        Assert.True(loaded.ProtezionePassword)
+        Assert.True(loaded.AutostartScaleConnection)
+        Assert.Equal("/tmp/labels", loaded.LabelFolder)
+        Assert.Equal("s3cret", Common.DecodePassword(loaded.pswd))
+        Assert.NotEqual("s3cret", loaded.pswd)
+        Assert.Equal(New ClassSettings().Prodotto, ClassSettings.LoadFromFile(Path.Combine(NewFolder(), "none.xml")).Prodotto)
+    End Sub
+
+    <Fact>
+    Public Sub Values_AreFormattedForTheDataFiles()
+        Assert.Equal("20261215", Common.FormatDate(New Date(2026, 12, 15).ToString()))
+        Assert.Equal("070509", Common.FormatTime(New Date(2026, 1, 1, 7, 5, 9).ToString()))
+        Assert.Equal("not a date", Common.FormatDate("not a date"))
+        Dim separator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Assert.Equal("12" & separator & "5", Common.DecimalString("[12.5]"))
+    End Sub
+
+    <Fact>
+    Public Sub Macros_OfTheLabelsAreTheReadingsColumns()
+        LanguageInterface.ModuleLanguage.InitializeLanguages(String.Empty, 1)
+        Common.LoadMacros_SVG()
+        Dim names As List(Of String) = Macros.MacroManager.Macros.Select(Function(m) m.Name).ToList()
+        Assert.Equal({"@[SCALE]", "@[DATE]", "@[TIME]", "@[DATA01]"}, names.Take(4).ToArray())
+        Assert.Contains("@[DATA50]", names)
+        Assert.Contains("@[BARCODE_DATA01]", names)
+        Assert.Equal((3 + Common.MAXIMUM_COLUMNS) * 2, names.Count)
+        Assert.Equal("Dato 1", Macros.MacroManager.SearchMacro("@[DATA01]").Description)
+        Assert.Equal("123456789123", Macros.MacroManager.SearchMacro("@[BARCODE_DATA01]").DefaultValue)
+        Assert.Equal(names.Count, names.Distinct().Count())
+    End Sub
+
+    <Fact>
+    Public Sub Labels_ListsOnlyValidSvgFiles()
+        Dim folder As String = NewFolder()
+        File.WriteAllText(Path.Combine(folder, "good.svg"), New SVGEditor.SVGDocument("good", 100, 50).getCodeSVG())
+        File.WriteAllText(Path.Combine(folder, "bad.svg"), "not svg")
+        File.WriteAllText(Path.Combine(folder, "other.txt"), New SVGEditor.SVGDocument("x", 1, 1).getCodeSVG())
+        Common.Settings.LabelFolder = folder
+        Assert.Equal({Path.Combine(folder, "good.svg")}, Common.getLabels())
+    End Sub
+
+    <Fact>
+    Public Sub Updates_AreFoundInstalledAndParsersFetchedFromTheServer()
+        Dim server As String = NewFolder()
+        Dim package As String = Path.Combine(server, "Updater", "Bench")
+        Directory.CreateDirectory(package)
+        Using zip As New Ionic.Zip.ZipFile()
+            zip.AddEntry("new.txt", "version 9.1")
+            zip.Save(Path.Combine(package, "Update_9.1.0.zip"))
+        End Using
+        Directory.CreateDirectory(Path.Combine(server, "Parser"))
+        File.Copy(Path.Combine(StandIn.Folder("ScaleStandIn"), "DEMO.xml"), Path.Combine(server, "Parser", "DEMO.xml"))
+        Dim program As String = NewFolder()
+        File.WriteAllText(Path.Combine(program, "old.txt"), "version 1.0")
+        Using updates As New StandIn("UpdateServer", """" & server & """ --port " & StandIn.FreePort())
+            Updater.UpdateManager.ApplicationName = "Bench"
+            Updater.UpdateManager.ApplicationVersion = "1.0.0"
+            Updater.UpdateManager.ApplicationFolder_PC = program
+            Updater.UpdateManager.BackupsFolder = Path.Combine(program, "Backups")
+            Updater.UpdateManager.FileUpdateExtension = Updater.UpdateManager.eFileExtension.ZIP
+            Assert.True(Updater.UpdateManager.CheckNewVersion())
+            Assert.Equal("9.1", Updater.UpdateManager.getLastPublishVersion().ToString())
+            Using form As New Updater.FormUpdate()
+                Assert.True(form.Install(Updater.UpdateManager.getLastPublishVersion(), Sub(s) Return))
+            End Using
+            Assert.Equal("version 9.1", File.ReadAllText(Path.Combine(program, "new.txt")))
+            Dim backup As String = Directory.GetFiles(Path.Combine(program, "Backups")).Single()
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(backup)
+                Assert.Contains("old.txt", zip.EntryFileNames.Select(Function(n) n.TrimStart("/"c)))
+            End Using
+            Assert.Equal({"DEMO.xml"}, FormParserDownloader.GetAvailableParsers().ToArray())
+            FormParserDownloader.DownloadParser("DEMO.xml")
+            Assert.True(File.Exists(Path.Combine(Common.FOLDER_PARSERs, "DEMO.xml")))
+        End Using
+    End Sub
+
+End Class
