@@ -1,6 +1,21 @@
 Partial Class FormWizard
     Inherits System.Windows.Forms.Form
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -11,7 +26,7 @@ Partial Class FormWizard
         Me.btnNext = New System.Windows.Forms.Button()
         Me.btnBack = New System.Windows.Forms.Button()
         Me.btnAdvance = New System.Windows.Forms.Button()
-        Me.pnlSalvataggio = New ScaleMonitorCore.PanelOptimized(Me.components)
+        Me.pnlSalvataggio = New SelraVio.PanelOptimized(Me.components)
         Me.chkSalvataggioFile = New System.Windows.Forms.CheckBox()
         Me.chkStampaFile = New System.Windows.Forms.CheckBox()
         Me.gbStampaFile = New System.Windows.Forms.GroupBox()
@@ -40,10 +55,10 @@ Partial Class FormWizard
         Me.btnSelezionaPathSalvataggio = New System.Windows.Forms.Button()
         Me.rdbSalvataggioFileAutomatico = New System.Windows.Forms.RadioButton()
         Me.rdbSalvataggioFileSelezionato = New System.Windows.Forms.RadioButton()
-        Me.pnlFunzionamento = New ScaleMonitorCore.PanelOptimized(Me.components)
+        Me.pnlFunzionamento = New SelraVio.PanelOptimized(Me.components)
         Me.txtMultilineTerminator = New System.Windows.Forms.TextBox()
         Me.chkMultilineTerminator = New System.Windows.Forms.CheckBox()
-        Me.pnlFunzionamentoDaPc = New ScaleMonitorCore.PanelOptimized(Me.components)
+        Me.pnlFunzionamentoDaPc = New SelraVio.PanelOptimized(Me.components)
         Me.groupTimer = New System.Windows.Forms.GroupBox()
         Me.dtpFineGiorno = New System.Windows.Forms.DateTimePicker()
         Me.rdbMinutiTempo = New System.Windows.Forms.RadioButton()
@@ -68,7 +83,7 @@ Partial Class FormWizard
         Me.lblDaBilancia = New System.Windows.Forms.Label()
         Me.rdbFunzionamentoBilancia = New System.Windows.Forms.RadioButton()
         Me.rdbFunzionamentoPC = New System.Windows.Forms.RadioButton()
-        Me.pnlBilancia = New ScaleMonitorCore.PanelOptimized(Me.components)
+        Me.pnlBilancia = New SelraVio.PanelOptimized(Me.components)
         Me.Label14 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.btnOffline = New System.Windows.Forms.Button()
@@ -93,10 +108,10 @@ Partial Class FormWizard
         Me.rdbCOM = New System.Windows.Forms.RadioButton()
         Me.btnRicercaManuale = New System.Windows.Forms.Button()
         Me.btnRicercaAutomatica = New System.Windows.Forms.Button()
-        Me.pnlTop = New ScaleMonitorCore.PanelOptimized(Me.components)
+        Me.pnlTop = New SelraVio.PanelOptimized(Me.components)
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.lblStep = New System.Windows.Forms.Label()
-        Me.pnlLingua = New ScaleMonitorCore.PanelOptimized(Me.components)
+        Me.pnlLingua = New SelraVio.PanelOptimized(Me.components)
         Me.ddlLingua = New System.Windows.Forms.ComboBox()
         Me.lblLingua = New System.Windows.Forms.Label()
         Me.pnlSalvataggio.SuspendLayout()
@@ -1298,4 +1313,47 @@ Partial Class FormWizard
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents btnBack As System.Windows.Forms.Button
+    Friend WithEvents btnAdvance As System.Windows.Forms.Button
+    Friend WithEvents pnlSalvataggio As SelraVio.PanelOptimized
+    Friend WithEvents cmbCampi As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbStampantiFile As System.Windows.Forms.ComboBox
+    Friend WithEvents lblStampantiFile As System.Windows.Forms.Label
+    Friend WithEvents lblCampo As System.Windows.Forms.Label
+    Friend WithEvents ddlEtichette As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlStampanti As System.Windows.Forms.ComboBox
+    Friend WithEvents lblStampante As System.Windows.Forms.Label
+    Friend WithEvents lblEtichetta As System.Windows.Forms.Label
+    Friend WithEvents chkDbSave As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDeletePrinter As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSalvataggioFileAutomatico_Orario As System.Windows.Forms.CheckBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btnSelezionaPathSalvataggio As System.Windows.Forms.Button
+    Friend WithEvents pnlFunzionamento As SelraVio.PanelOptimized
+    Friend WithEvents rdbMinutiTempo As System.Windows.Forms.RadioButton
+    Friend WithEvents nboxMinuti As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nboxMillisecondi As System.Windows.Forms.NumericUpDown
+    Friend WithEvents rdbSecondiTempo As System.Windows.Forms.RadioButton
+    Friend WithEvents nboxSecondi As System.Windows.Forms.NumericUpDown
+    Friend WithEvents rdbMillisecondiTempo As System.Windows.Forms.RadioButton
+    Friend WithEvents chkPID As System.Windows.Forms.CheckBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents pnlBilancia As SelraVio.PanelOptimized
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnOffline As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblPorta As System.Windows.Forms.Label
+    Friend WithEvents lblIP As System.Windows.Forms.Label
+    Friend WithEvents btnTestConnessione As System.Windows.Forms.Button
+    Friend WithEvents btnRicercaManuale As System.Windows.Forms.Button
+    Friend WithEvents btnRicercaAutomatica As System.Windows.Forms.Button
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents lblStep As System.Windows.Forms.Label
+    Friend WithEvents pnlLingua As SelraVio.PanelOptimized
+    Friend WithEvents ddlLingua As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLingua As System.Windows.Forms.Label
 End Class

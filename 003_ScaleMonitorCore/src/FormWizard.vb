@@ -1,5 +1,7 @@
 Imports System.IO.Ports
 Imports CommunicationInterface
+Imports SelraVio
+Imports LanguageInterface.ModuleLanguage
 
 Partial Public Class FormWizard
     Inherits System.Windows.Forms.Form
@@ -103,7 +105,7 @@ Partial Public Class FormWizard
 #End Region
 
 #Region "Button dei Form"
-    Private Sub btnTestConnessione_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnTestConnessione_Click(sender As System.Object, e As System.EventArgs) Handles btnTestConnessione.Click
 
         Dim p As InterfacePort = Nothing
         If rdbCOM.Checked Then
@@ -248,7 +250,7 @@ ___FINE:
         p.Disconnect("")
     End Sub
 
-    Private Sub btnAdvance_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAdvance_Click(sender As System.Object, e As System.EventArgs) Handles btnAdvance.Click
 
         Using f As New FormConfiguration
             AddHandler f.ConfigurationComplited, AddressOf ConfigurationComplited
@@ -274,7 +276,7 @@ ___FINE:
 #End Region
 
 #Region "Checked"
-    Private Sub rdbFunzionamentoPC_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rdbFunzionamentoPC_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rdbFunzionamentoPC.CheckedChanged
         If rdbFunzionamentoPC.Checked Then
             pnlFunzionamentoDaPc.Enabled = True
             ' Enabling PC mode always selects key requests, so some request mode is set.
@@ -284,7 +286,7 @@ ___FINE:
         End If
     End Sub
 
-    Private Sub rdbFunzionamentoBilancia_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rdbFunzionamentoBilancia_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rdbFunzionamentoBilancia.CheckedChanged
         lblDaBilancia.Enabled = rdbFunzionamentoBilancia.Checked
         lblSeparatore.Enabled = rdbFunzionamentoBilancia.Checked
         ddlSeparatore.Enabled = rdbFunzionamentoBilancia.Checked
@@ -301,18 +303,18 @@ ___FINE:
         End If
     End Sub
 
-    Private Sub rdbTempoPC_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rdbTempoPC_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rdbTempoPC.CheckedChanged
         groupTimer.Enabled = rdbTempoPC.Checked
     End Sub
 
-    Private Sub chkUseMultilineTerminator_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkUseMultilineTerminator_CheckedChanged(sender As Object, e As EventArgs) Handles chkMultilineTerminator.CheckedChanged
         txtMultilineTerminator.Enabled = chkMultilineTerminator.Checked
     End Sub
 
 #End Region
 
 #Region "Ddl"
-    Private Sub ddlSeparatore_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub ddlSeparatore_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles ddlSeparatore.DrawItem
 
         Dim c = ddlSeparatore.SelectedIndex = e.Index
 
@@ -348,7 +350,7 @@ ___FINE:
 #End Region
 
 #Region "Timer & Group box del timer"
-    Private Sub rdbTastiPC_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rdbTastiPC_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rdbTastiPC.CheckedChanged
         groupTastiPC.Enabled = rdbTastiPC.Checked
         ' Both key dropdowns always end up with a selection. This runs on both check and uncheck.
         If ddlTastiRichiesta.SelectedIndex < 0 Then ddlTastiRichiesta.SelectedIndex = 0
@@ -378,7 +380,7 @@ ___FINE:
         End If
     End Function
 
-    Private Sub chkGiornalieroTempo_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkGiornalieroTempo_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkGiornalieroTempo.CheckedChanged
         Label11.Enabled = chkGiornalieroTempo.Checked
         Label12.Enabled = chkGiornalieroTempo.Checked
         dtpInizioGiorno.Enabled = chkGiornalieroTempo.Checked
@@ -388,7 +390,7 @@ ___FINE:
 #End Region
 
 #Region "File di salvataggio"
-    Private Sub chkSalvataggioFile_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkSalvataggioFile_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkSalvataggioFile.CheckedChanged
         If chkSalvataggioFile.Checked Then
             GroupBox3.Enabled = True
 
@@ -403,7 +405,7 @@ ___FINE:
         End If
     End Sub
 
-    Private Sub rdbSalvataggioFileAutomatico_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rdbSalvataggioFileAutomatico_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rdbSalvataggioFileAutomatico.CheckedChanged
         If rdbSalvataggioFileAutomatico.Checked Then
             Label9.Enabled = True
             chkSalvataggioFileSeparati.Enabled = True
@@ -419,7 +421,7 @@ ___FINE:
         End If
     End Sub
 
-    Private Sub ddlTipoFileSalvataggio_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub ddlTipoFileSalvataggio_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ddlTipoFileSalvataggio.SelectedIndexChanged
         If _pathSalvataggioFile <> "" Then
             ' This replaces the last three characters with the first three of the type text,
             ' lowercased. For example, "C:\x\data.txt" with type "CSV..." gives "C:\x\data.csv".
@@ -431,7 +433,7 @@ ___FINE:
         End If
     End Sub
 
-    Private Sub btnSelezionaPathSalvataggio_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSelezionaPathSalvataggio_Click(sender As System.Object, e As System.EventArgs) Handles btnSelezionaPathSalvataggio.Click
         If rdbSalvataggioFileSelezionato.Checked Then
             Dim dlg As New SaveFileDialog
             Dim str As String = ""
@@ -457,7 +459,7 @@ ___FINE:
 
     End Sub
 
-    Private Sub chkSalvataggioFileSeparati_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkSalvataggioFileSeparati_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkSalvataggioFileSeparati.CheckedChanged
         If Not IO.Directory.Exists(APP_PATH & "\Data") Then
             IO.Directory.CreateDirectory(APP_PATH & "\Data")
         End If
@@ -465,15 +467,15 @@ ___FINE:
         SetFileSalvataggio(APP_PATH & "\Data")
     End Sub
 
-    Private Sub chkStampa_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkStampa_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkStampa.CheckedChanged
         gbStampa.Enabled = chkStampa.Checked
     End Sub
 
-    Private Sub chkStampaFile_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkStampaFile_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkStampaFile.CheckedChanged
         gbStampaFile.Enabled = chkStampaFile.Checked
     End Sub
 
-    Private Sub btnFile_USB_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnFile_USB_Click(sender As System.Object, e As System.EventArgs) Handles btnFile_USB.Click
         Using dlg As New SaveFileDialog
             dlg.Filter = "USB File|*.txt|USB File|*.csv"
             ' The current label path supplies the dialog's starting folder and file name, so the
@@ -486,21 +488,21 @@ ___FINE:
         End Using
     End Sub
 
-    Private Sub chkFile_USB_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkFile_USB_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkFile_USB.CheckedChanged
         btnFile_USB.Enabled = chkFile_USB.Checked
         lblFile_USB.Enabled = chkFile_USB.Checked
     End Sub
 
 #End Region
 
-    Private Sub pnlTop_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub pnlTop_Paint(sender As Object, e As PaintEventArgs) Handles pnlTop.Paint
         ' The vertical gradient runs from RGB(0,110,165) at the top to DodgerBlue at the bottom.
         Using br As New Drawing2D.LinearGradientBrush(pnlTop.ClientRectangle, Color.FromArgb(0, 110, 165), Color.DodgerBlue, Drawing2D.LinearGradientMode.Vertical)
             e.Graphics.FillRectangle(br, pnlTop.ClientRectangle)
         End Using
     End Sub
 
-    Private Sub btnOffline_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnOffline_Click(sender As System.Object, e As System.EventArgs) Handles btnOffline.Click
         ' Offline mode skips the test. It sets a fixed name, stores the settings of whichever
         ' transport is selected, and forces scale-only mode.
         _nomeBilancia = "New Scale"
@@ -524,5 +526,243 @@ ___FINE:
         btnNext_Click(sender, Nothing)
 
     End Sub
+
+#Region "Costruttore e passi"
+    ''' <summary>
+    ''' The wizard fills Activity and its scale; ports of ComScalesConnectedList are taken by other scales.
+    ''' </summary>
+    Public Sub New(ByVal Activity As ClassActivity, ByVal Scale As ClassScale, ByVal ComScalesConnectedList As List(Of String))
+        InitializeComponent()
+        Me.Activity = Activity
+        _scale = Scale
+        _ComScalesConnectedList = ComScalesConnectedList
+    End Sub
+
+    Private Sub FormWizard_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If Languages IsNot Nothing Then
+            For Each l As LanguageInterface.CLanguage In Languages.List
+                ddlLingua.Items.Add(l.Name)
+            Next
+            ddlLingua.SelectedIndex = Math.Min(CInt(Val(Settings.SelectedLanguage)), ddlLingua.Items.Count) - 1
+            Languages.SelectedLanguage.CercaControlli(Me)
+        End If
+        ddlCOM.Items.AddRange(SerialPort.GetPortNames())
+        ddlCOMBaudrade.Items.AddRange(New Object() {1200, 2400, 4800, 9600, 19200, 38400, 57600, 115200})
+        ddlCOMParita.Items.AddRange(New Object() {Parity.None, Parity.Odd, Parity.Even, Parity.Mark, Parity.Space})
+        ddlCOMBitDato.Items.AddRange(New Object() {7, 8})
+        ddlCOMBitStop.Items.AddRange(New Object() {1, 2})
+        If ddlCOM.Items.Count > 0 Then ddlCOM.SelectedIndex = 0
+        ddlCOMBaudrade.SelectedItem = 9600
+        ddlCOMParita.SelectedIndex = 0
+        ddlCOMBitDato.SelectedItem = 8
+        ddlCOMBitStop.SelectedIndex = 0
+        For Each printer As String In Drawing.Printing.PrinterSettings.InstalledPrinters
+            ddlStampanti.Items.Add(printer)
+            cmbStampantiFile.Items.Add(printer)
+        Next
+        For Each label As String In Common.getLabels()
+            ddlEtichette.Items.Add(IO.Path.GetFileName(label))
+        Next
+        For ii = 1 To MAXIMUM_COLUMNS
+            cmbCampi.Items.Add("DATA" & ii.ToString("00"))
+        Next
+        ddlTipoFileSalvataggio.SelectedIndex = 0
+        ddlSeparatore.SelectedIndex = 0
+        rdbTastiPC.Checked = True
+        _wizardStep = eWizard.Lingua
+        CaricaPannello()
+    End Sub
+
+    ''' <summary> Shows the panel of the current step. </summary>
+    Private Sub CaricaPannello()
+        pnlLingua.Visible = _wizardStep = eWizard.Lingua
+        pnlBilancia.Visible = _wizardStep = eWizard.Bilancia
+        pnlFunzionamento.Visible = _wizardStep = eWizard.Funzionamento
+        pnlSalvataggio.Visible = _wizardStep = eWizard.Salvataggio
+        lblTitle.Text = _wizardStep.ToString()
+        lblStep.Text = String.Format("Step {0}/{1}", CInt(_wizardStep) + 1, [Enum].GetValues(GetType(eWizard)).Length)
+        btnBack.Enabled = _wizardStep > eWizard.Lingua
+        btnNext.Enabled = _wizardStep <> eWizard.Bilancia OrElse Not String.IsNullOrEmpty(_nomeBilancia)
+        If _wizardStep = eWizard.Funzionamento Then
+            ' Without a driver the program can only listen to what the scale sends.
+            rdbFunzionamentoPC.Enabled = Not _SoloLavoroBilancia
+            If _SoloLavoroBilancia Then rdbFunzionamentoBilancia.Checked = True
+        End If
+    End Sub
+
+    Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
+        If _wizardStep > eWizard.Lingua Then _wizardStep -= 1
+        CaricaPannello()
+    End Sub
+
+    Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+        Select Case _wizardStep
+            Case eWizard.Lingua
+                If ddlLingua.SelectedIndex >= 0 AndAlso CStr(ddlLingua.SelectedIndex + 1) <> Settings.SelectedLanguage Then
+                    Settings.SelectedLanguage = CStr(ddlLingua.SelectedIndex + 1)
+                    SaveSettings()
+                    InitializeLanguages(FILE_LANGUAGE, ddlLingua.SelectedIndex + 1)
+                    Languages.SelectedLanguage.CercaControlli(Me)
+                End If
+            Case eWizard.Bilancia
+                AssegnaBilancia()
+            Case eWizard.Salvataggio
+                SalvaAttivita()
+                Me.DialogResult = DialogResult.OK
+                Me.Close()
+                Exit Sub
+        End Select
+        _wizardStep += 1
+        CaricaPannello()
+    End Sub
+
+    ''' <summary> The scale chosen on the Bilancia step, into _scale. </summary>
+    Private Sub AssegnaBilancia()
+        _scale.Description = _nomeBilancia
+        _scale.Address485 = If(chk485.Checked, txt485.Text, String.Empty)
+        If UsaTCP Then
+            _scale.CommunicationMode = ClassScale.ComunicationMode.UseTCP
+            _scale.Socket_IPAddress = INDIRIZZOIP
+            _scale.Socket_TCPPort = CStr(PORTAIP)
+        Else
+            _scale.CommunicationMode = ClassScale.ComunicationMode.UseCOM
+            _scale.COM_Port = COM
+            _scale.COM_Baudrate = BAUDRATE
+            _scale.COM_Parity = PARITA
+            _scale.COM_Databits = DATABIT
+            _scale.COM_StopBits = STOPBIT
+        End If
+        _scale.ExpertMode = Not _SoloLavoroBilancia
+        _scale.ParserXMLFile = If(_SoloLavoroBilancia, String.Empty, _tipoBilancia & ".xml")
+        Activity.ActivityScale = _scale
+    End Sub
+
+    ''' <summary> The choices of the last two steps, into Activity. </summary>
+    Private Sub SalvaAttivita()
+        With Activity
+            .Name = _nomeBilancia
+            .Funzionamento = If(rdbFunzionamentoBilancia.Checked, eFunzionamento.Ascolto, eFunzionamento.Richiesta)
+            .RequestByKeys = rdbTastiPC.Checked
+            .KeyModifier = ddlTastiRichiesta.Text
+            .Key = ddlTastiRichiesta2.Text
+            .PID = chkPID.Checked
+            If rdbMillisecondiTempo.Checked Then
+                .TimerInterval = CInt(nboxMillisecondi.Value)
+            ElseIf rdbMinutiTempo.Checked Then
+                .TimerInterval = CInt(nboxMinuti.Value) * 60000
+            Else
+                .TimerInterval = CInt(nboxSecondi.Value) * 1000
+            End If
+            .DailyWindow = chkGiornalieroTempo.Checked
+            .DayStart = dtpInizioGiorno.Value.ToString("HH:mm:ss")
+            .DayEnd = dtpFineGiorno.Value.ToString("HH:mm:ss")
+            Select Case ddlSeparatore.SelectedIndex
+                Case 0 : .Separator = String.Empty
+                Case 1 : .Separator = vbTab
+                Case 2 : .Separator = " "
+                Case Else : .Separator = ddlSeparatore.Text
+            End Select
+            .MultilineTerminator = If(chkMultilineTerminator.Checked, txtMultilineTerminator.Text, String.Empty)
+            .SaveToFile = chkSalvataggioFile.Checked
+            .FileType = ddlTipoFileSalvataggio.Text.Substring(0, 3)
+            .AutomaticFileName = rdbSalvataggioFileAutomatico.Checked
+            .SaveFilePath = _pathSalvataggioFile
+            .SeparateFiles = chkSalvataggioFileSeparati.Checked
+            .TimeInFileName = chkSalvataggioFileAutomatico_Orario.Checked
+            .UsbFile = If(chkFile_USB.Checked, lblFile_USB.Text, String.Empty)
+            .DeletePrinterFile = chkDeletePrinter.Checked
+            .SaveToDatabase = chkDbSave.Checked
+            .Print = chkStampa.Checked
+            .Label = ddlEtichette.Text
+            .Printer = ddlStampanti.Text
+            .PrintFromScale = chkStampaFile.Checked
+            .FilePrinter = cmbStampantiFile.Text
+            .PrintField = cmbCampi.Text
+            .ActivityScale = _scale
+            _scale.OnlyListen = .Funzionamento = eFunzionamento.Ascolto
+        End With
+    End Sub
+
+    ''' <summary> Sends the identify command (VER, after the RS-485 address) and returns the "…VER,firmware,type" reply. </summary>
+    Private Function TestaPorta(ByVal p As InterfacePort, ByVal addr485 As String) As String
+        Dim ret As String = String.Empty
+        If p.CommunicationStatus <> ClassScale.CommunicationStatus.Connected Then Return ret
+        p.Write(addr485 & "VER" & vbCrLf)
+        For k = 1 To 4
+            System.Threading.Thread.Sleep(100)
+            ret &= p.Read()
+            If ret.EndsWith(vbCrLf) Then Exit For
+        Next
+        Return ret.TrimEnd(vbCr(0), vbLf(0))
+    End Function
+
+    ''' <summary> True when the driver of _tipoBilancia is in the parser folder, downloading it when missing. </summary>
+    Private Function ControllaParser() As Boolean
+        Dim name As String = _tipoBilancia & ".xml"
+        If IO.File.Exists(FOLDER_PARSERs & "\" & name) Then Return True
+        Try
+            Dim found As String = FormParserDownloader.GetAvailableParsers().Find(Function(x) x.ToUpper = name.ToUpper)
+            If found Is Nothing Then Return False
+            FormParserDownloader.DownloadParser(found)
+            Return True
+        Catch ex As Exception
+            CommunicationInterface.LOG_FILE.FileLog(ex)
+            Return False
+        End Try
+    End Function
+
+    Private Sub AssegnaNomeBilancia(ByVal f As FormConfiguration)
+        _nomeBilancia = f.ScaleName
+    End Sub
+
+    ''' <summary> The file the readings go to; for a folder, its daily AAAA-MM-GG file. </summary>
+    Private Sub SetFileSalvataggio(ByVal path As String)
+        If IO.Directory.Exists(path) Then
+            path = path.TrimEnd("\"c, "/"c) & "\" & Now.ToString("yyyy-MM-dd") & "." & ddlTipoFileSalvataggio.Text.Substring(0, 3).ToLower
+        End If
+        _pathSalvataggioFile = path
+        lblPathFile.Text = path
+    End Sub
+
+    Private Sub btnRicercaManuale_Click(sender As Object, e As EventArgs) Handles btnRicercaManuale.Click
+        GroupBox1.Enabled = True
+        If Not rdbCOM.Checked AndAlso Not rdbTCPIP.Checked Then rdbCOM.Checked = True
+    End Sub
+
+    Private Sub btnRicercaAutomatica_Click(sender As Object, e As EventArgs) Handles btnRicercaAutomatica.Click
+        Using f As New FormAutomaticSearch(_scale)
+            f.ShowDialog(Me)
+            Dim d As UCDeviceItem.sInfo = f.GetSelectedDevice
+            If d Is Nothing Then Exit Sub
+            GroupBox1.Enabled = True
+            If d.Type = UCDeviceItem.eDeviceType.COM Then
+                rdbCOM.Checked = True
+                ddlCOM.Text = d.COM
+                ddlCOMBaudrade.SelectedItem = d.Baudrate
+                ddlCOMParita.SelectedItem = CType(d.Parita, Parity)
+                ddlCOMBitDato.SelectedItem = d.DataBit
+                ddlCOMBitStop.SelectedItem = d.StopBit
+            Else
+                rdbTCPIP.Checked = True
+                txtIP.Text = d.IP
+                txtPorta.Text = d.TCPPort
+            End If
+        End Using
+        btnTestConnessione_Click(sender, e)
+    End Sub
+
+    Private Sub rdbCOM_CheckedChanged(sender As Object, e As EventArgs) Handles rdbCOM.CheckedChanged, rdbTCPIP.CheckedChanged
+        For Each c As Control In New Control() {ddlCOM, ddlCOMBaudrade, ddlCOMParita, ddlCOMBitDato, ddlCOMBitStop, Label1, Label2, Label3, Label4, Label5}
+            c.Enabled = rdbCOM.Checked
+        Next
+        For Each c As Control In New Control() {txtIP, txtPorta, lblIP, lblPorta}
+            c.Enabled = rdbTCPIP.Checked
+        Next
+    End Sub
+
+    Private Sub chk485_CheckedChanged(sender As Object, e As EventArgs) Handles chk485.CheckedChanged
+        txt485.Enabled = chk485.Checked
+    End Sub
+#End Region
 
 End Class

@@ -14,6 +14,11 @@ Public Class MDIParentMain
     Friend ReadOnly mnuPreferences As New ToolStripMenuItem(MultiLanguage("0555", "Preferenze")) With {.Name = "mnuPreferences"}
     Friend ReadOnly mnuAbout As New ToolStripMenuItem("Info") With {.Name = "mnuAbout"}
     Friend ReadOnly mnuExit As New ToolStripMenuItem(MultiLanguage("0556", "Esci")) With {.Name = "mnuExit"}
+    Friend ReadOnly mnuWizard As New ToolStripMenuItem("Wizard") With {.Name = "mnuWizard"}
+    ''' <summary> The running activities, one row each with its last reading. </summary>
+    Friend ReadOnly lvActivities As New ListView With {.Name = "lvActivities", .Dock = DockStyle.Bottom, .Height = 160, .View = View.Details, .FullRowSelect = True}
+    Public ReadOnly Activities As New List(Of ClassActivity)
+    Private ReadOnly Scales As New CommunicationInterface.ClassScales
 
     Public Sub New()
         Me.IsMdiContainer = True
@@ -22,7 +27,7 @@ Public Class MDIParentMain
         Me.Size = New Size(1024, 700)
         Me.StartPosition = FormStartPosition.CenterScreen
         Dim mnuFile As New ToolStripMenuItem(MultiLanguage("0557", "File"))
-        mnuFile.DropDownItems.AddRange({mnuPreferences, New ToolStripSeparator(), mnuExit})
+        mnuFile.DropDownItems.AddRange({mnuWizard, mnuPreferences, New ToolStripSeparator(), mnuExit})
         Dim mnuLabels As New ToolStripMenuItem(MultiLanguage("0558", "Etichette"))
         mnuLabels.DropDownItems.AddRange({mnuLabelNew, mnuLabelOpen})
         Dim mnuHelp As New ToolStripMenuItem("?")
@@ -30,6 +35,10 @@ Public Class MDIParentMain
         MenuMain.Items.AddRange({mnuFile, mnuLabels, mnuHelp})
         Me.MainMenuStrip = MenuMain
         Me.Controls.Add(MenuMain)
+        lvActivities.Columns.Add("Scale", 200)
+        lvActivities.Columns.Add("Reading", 600)
+        Me.Controls.Add(lvActivities)
+        AddHandler mnuWizard.Click, AddressOf mnuWizard_Click
         AddHandler mnuLabelNew.Click, Sub() OpenLabelEditor(New SVGEditor.FormEditor())
         AddHandler mnuLabelOpen.Click, AddressOf mnuLabelOpen_Click
         AddHandler mnuPreferences.Click, AddressOf mnuPreferences_Click
@@ -39,8 +48,55 @@ Public Class MDIParentMain
 
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
-        If Not Common.askPassword() Then Me.Close()
+        If Not Common.askPassword() Then
+            Me.Close()
+        ElseIf Settings.AutostartScaleConnection Then
+            For Each a As ClassActivity In ClassActivity.LoadAll()
+                StartActivity(a)
+            Next
+        End If
     End Sub
+
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        For Each a As ClassActivity In Activities
+            a.StopActivity()
+        Next
+        MyBase.OnFormClosed(e)
+    End Sub
+
+    ''' <summary> Runs the activity, unless the licence's scales (Common.MaxScales) are all in use. </summary>
+    Public Function StartActivity(ByVal a As ClassActivity) As Boolean
+        If Activities.Count >= Common.MaxScales Then
+            MsgBox(String.Format("{0}: {1}", a.Name, MultiLanguage("0559", "numero massimo di bilance raggiunto")), MsgBoxStyle.Exclamation, ModuleCustomization.NomeProgramma)
+            Return False
+        End If
+        Scales.Add(a.ActivityScale)
+        Dim item As ListViewItem = lvActivities.Items.Add(a.Name)
+        item.SubItems.Add(String.Empty)
+        AddHandler a.GotReading, Sub(sender As ClassActivity, row As String()) Me.BeginInvoke(Sub() item.SubItems(1).Text = String.Join(" ", row))
+        Activities.Add(a)
+        If Not a.Start() Then item.SubItems(1).Text = "Not connected"
+        Return True
+    End Function
+
+    ''' <summary> The set-up wizard: a new activity for a new scale, saved and started on OK. </summary>
+    Private Sub mnuWizard_Click(sender As Object, e As EventArgs)
+        Dim a As New ClassActivity
+        Dim usedPorts As List(Of String) = Activities.Where(Function(x) x.ActivityScale.CommunicationMode = CommunicationInterface.ClassScale.ComunicationMode.UseCOM).Select(Function(x) x.ActivityScale.COM_Port).ToList()
+        Using f As New FormWizard(a, New CommunicationInterface.ClassScale, usedPorts)
+            If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        End Using
+        a.Save()
+        StartActivity(a)
+    End Sub
+
+    ''' <summary> The request keys of the activities that read from the PC by keys. </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        For Each a As ClassActivity In Activities
+            If a.KeyPressed(keyData) Then Return True
+        Next
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         If Common.Settings.PasswordChiusura AndAlso e.CloseReason = CloseReason.UserClosing AndAlso Not Common.askPassword() Then e.Cancel = True
