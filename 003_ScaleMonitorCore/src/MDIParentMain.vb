@@ -22,6 +22,7 @@ Public Class MDIParentMain
 
     Public Sub New()
         Me.IsMdiContainer = True
+        Me.KeyPreview = True
         Me.Text = ModuleCustomization.NomeProgramma
         If ModuleCustomization.Icon IsNot Nothing Then Me.Icon = ModuleCustomization.Icon
         Me.Size = New Size(1024, 700)
@@ -91,12 +92,12 @@ Public Class MDIParentMain
     End Sub
 
     ''' <summary> The request keys of the activities that read from the PC by keys. </summary>
-    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+    Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
         For Each a As ClassActivity In Activities
-            If a.KeyPressed(keyData) Then Return True
+            If a.KeyPressed(e.KeyData) Then e.Handled = True
         Next
-        Return MyBase.ProcessCmdKey(msg, keyData)
-    End Function
+        MyBase.OnKeyDown(e)
+    End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         If Common.Settings.PasswordChiusura AndAlso e.CloseReason = CloseReason.UserClosing AndAlso Not Common.askPassword() Then e.Cancel = True
