@@ -64,4 +64,37 @@ Public Class LabelTests
         Assert.Null(Common.GetLabelFromName("Bench_CLONE"))
     End Sub
 
+    <Fact>
+    Public Sub NetworkPrinter_ReceivesTheLabelsCommands()
+        Dim received As String = Path.GetTempFileName()
+        Dim port As Integer = StandIn.FreePort()
+        Dim tsc As String = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus).PrintToString(New ClassPrinterInterface(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus), New List(Of Common.stMacro), 1, ClassEtichetta.enPrintMode.Full)
+        Using device As New StandIn("NetworkPrinter", String.Format("--port {0} --file ""{1}""", port, received))
+            Dim err As Exception = Nothing
+            Using p As IPrinter = New Printer("127.0.0.1", port)
+                p.Print(New Elements From {tsc}, err)
+            End Using
+            Assert.Null(err)
+            device.Process.StandardOutput.ReadLine()
+        End Using
+        Assert.Equal(tsc, File.ReadAllText(received))
+    End Sub
+
+    <Fact>
+    Public Sub WindowsLabel_PrintsThroughTheSpoolerToThePdfQueue()
+        Dim queue As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim before As Integer = If(Directory.Exists(queue), Directory.GetFiles(queue).Length, 0)
+        Dim label As New ClassEtichetta With {.Name = "Bench"}
+        Dim text As New TextElement("W [@[DATA01]]", New Drawing.Font("DejaVu Sans", 12), Drawing.Brushes.Black, 10, 10) With {.OriginalText = "W [@[DATA01]]"}
+        label.WindowsLabel.Elements = New Elements From {text}
+        label.PrintWindows("PDF", New List(Of Common.stMacro) From {New Common.stMacro("@[DATA01]", "12.5", "")}, 1)
+        Dim until As Date = Now.AddSeconds(30)
+        While Now < until AndAlso (Not Directory.Exists(queue) OrElse Directory.GetFiles(queue).Length = before)
+            Threading.Thread.Sleep(200)
+        End While
+        Assert.True(Directory.GetFiles(queue).Length > before)
+        Assert.Equal("W [12.5]", text.Text)
+    End Sub
+
+
 End Class
