@@ -43,25 +43,53 @@ Public Class LabelTests
     End Sub
 
     <Fact>
-    Public Sub Labels_AreKeptAsFilesListedReloadedAndDeleted()
+    Public Sub Labels_AreClonedListedReloadedAndDeletedInTheManager()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Common.Source = Common.enSource.File
         Common.SourceDir = folder
         Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
         File.WriteAllBytes(Path.Combine(folder, "Bench.XML"), label.Serialize())
-        File.WriteAllBytes(Path.Combine(folder, "Bench_CLONE.XML"), label.Serialize())
+        Using manager As New frmEditEtichette()
+            manager.Show()
+            Application.DoEvents()
+            WhenOpen(Of frmAskCloneName)(Sub(d) Find(Of Button)(d, "btnOK").PerformClick())
+            Find(Of Button)(manager, "cmdClone").PerformClick()
+        End Using
         Dim names As List(Of String) = Common.GetLabelNames()
         Assert.Equal({"Bench", "Bench_CLONE"}, names.OrderBy(Function(n) n).ToArray())
         Dim reloaded As ClassEtichetta = Common.GetLabelFromName("Bench_CLONE")
-        Assert.Equal(label.Name, reloaded.Name)
+        Assert.Equal("Bench_CLONE", reloaded.Name)
         Assert.Equal(label.LabelTextList(0).Content, reloaded.LabelTextList(0).Content)
         Assert.Equal(label.LabelBarcodeList(0).Content, reloaded.LabelBarcodeList(0).Content)
         Assert.Equal(label.LabelQrList(0).Testo, reloaded.LabelQrList(0).Testo)
         Assert.Equal(label.LabelLineList(0).Width, reloaded.LabelLineList(0).Width)
-        File.Delete(Path.Combine(folder, "Bench_CLONE.XML"))
+        Using manager As New frmEditEtichette()
+            manager.Show()
+            Dim grid As DataGridView = Find(Of DataGridView)(manager, "dgLista")
+            grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) "Bench_CLONE".Equals(c.Value))).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+            Application.DoEvents()
+            WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
+            Find(Of Button)(manager, "cmdDelete").PerformClick()
+        End Using
         Assert.Equal({"Bench"}, Common.GetLabelNames().ToArray())
         Assert.Null(Common.GetLabelFromName("Bench_CLONE"))
+    End Sub
+
+    <Fact>
+    Public Sub BarcodeStructure_BuildsTheGs1ContentFromItsElements()
+        Common.Macros = New List(Of Common.stMacro) From {New Common.stMacro("@[WEIGHT]", "", "Weight")}
+        Dim weight As Integer = Common.AIs.FindIndex(Function(a) a.Name = "310y")
+        Common.AIs(weight) = New Common.AI("310y", Common.AIs(weight).Description, 6, False, "@[WEIGHT]")
+        Dim text As Common.AI = Common.AIs(0)
+        Using form As New FormBarcodeStructureNew(Common.Macros)
+            form.ContentStructure = New List(Of Common.stStructureElement) From {
+                New Common.stStructureElement With {.Ai = text, .Parametro = "LOT7"},
+                New Common.stStructureElement With {.Ai = Common.AIs(weight), .Parametro = "3"}}
+            WhenOpen(Of FormBarcodeStructureNew)(Sub(f) Find(Of Button)(f, "cmdSalva").PerformClick())
+            Assert.Equal(DialogResult.OK, form.ShowDialog())
+            Assert.Equal("LOT7@[WEIGHT;6;sx; ;3;;True;6]", form.Content)
+        End Using
     End Sub
 
     <Fact>
