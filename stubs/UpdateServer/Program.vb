@@ -53,6 +53,8 @@ Module Program
             body = Encoding.UTF8.GetBytes("not found")
         End If
         Console.WriteLine("{0} {1}", context.Response.StatusCode, context.Request.Url)
+        ' One request a connection: a client that kept it would wait on a connection this loop no longer reads.
+        context.Response.KeepAlive = False
         context.Response.ContentLength64 = body.Length
         context.Response.OutputStream.Write(body, 0, body.Length)
         context.Response.Close()

@@ -72,21 +72,19 @@ Public Class StartTests
         File.Copy(Path.Combine(StandIn.Folder("ScaleStandIn"), "DEMO.xml"), Path.Combine(server, "Parser", "DEMO.xml"))
         Dim program As String = NewFolder()
         File.WriteAllText(Path.Combine(program, "old.txt"), "version 1.0")
-        ' A form made earlier on this thread leaves its synchronization context here; Mono's web requests
-        ' would wait on it for a message loop that a blocked test thread doesn't run.
+        ' A form made on this thread leaves its synchronization context here (again below); Mono's web
+        ' requests would wait on it for a message loop that a blocked test thread doesn't run.
         Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        ' Threads that earlier tests leave waiting (pipe servers, scale links) must not hold up the
-        ' request's callbacks past the updater's 2 s timeout.
-        Threading.ThreadPool.SetMinThreads(32, 32)
         Using updates As New StandIn("UpdateServer", """" & server & """ --port " & StandIn.FreePort())
             Updater.UpdateManager.ApplicationName = "Bench"
             Updater.UpdateManager.ApplicationVersion = "1.0.0"
             Updater.UpdateManager.ApplicationFolder_PC = program
             Updater.UpdateManager.BackupsFolder = Path.Combine(program, "Backups")
             Updater.UpdateManager.FileUpdateExtension = Updater.UpdateManager.eFileExtension.ZIP
-            Assert.True(Updater.UpdateManager.CheckNewVersion())
+            Assert.True(Updater.UpdateManager.CheckNewVersion(), "proxy " & Updater.UpdateManager.getProxy().Address?.ToString() & " port " & updates.Process.StartInfo.Arguments)
             Assert.Equal("9.1", Updater.UpdateManager.getLastPublishVersion().ToString())
             Using form As New Updater.FormUpdate()
+                Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
                 Dim said As New List(Of String)
                 Assert.True(form.Install(Updater.UpdateManager.getLastPublishVersion(), AddressOf said.Add), String.Join(" / ", said))
             End Using
