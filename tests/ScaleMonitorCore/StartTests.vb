@@ -75,13 +75,19 @@ Public Class StartTests
         ' A form made on this thread leaves its synchronization context here (again below); Mono's web
         ' requests would wait on it for a message loop that a blocked test thread doesn't run.
         Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        Using updates As New StandIn("UpdateServer", """" & server & """ --port " & StandIn.FreePort())
+        Dim port As Integer = StandIn.FreePort()
+        Using updates As New StandIn("UpdateServer", """" & server & """ --port " & port)
+            ' A first request readies the server and this process's web stack, which on a busy machine
+            ' can outlast the updater's 2 s timeout on their first use.
+            Using warm As New Net.WebClient()
+                warm.DownloadString("http://127.0.0.1:" & port & "/")
+            End Using
             Updater.UpdateManager.ApplicationName = "Bench"
             Updater.UpdateManager.ApplicationVersion = "1.0.0"
             Updater.UpdateManager.ApplicationFolder_PC = program
             Updater.UpdateManager.BackupsFolder = Path.Combine(program, "Backups")
             Updater.UpdateManager.FileUpdateExtension = Updater.UpdateManager.eFileExtension.ZIP
-            Assert.True(Updater.UpdateManager.CheckNewVersion(), "proxy " & Updater.UpdateManager.getProxy().Address?.ToString() & " port " & updates.Process.StartInfo.Arguments)
+            Assert.True(Updater.UpdateManager.CheckNewVersion())
             Assert.Equal("9.1", Updater.UpdateManager.getLastPublishVersion().ToString())
             Using form As New Updater.FormUpdate()
                 Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
