@@ -140,9 +140,10 @@ Public Class ClassActivity
             If Colonne.Count <= ii OrElse Colonne(ii).Abilitato Then columns.Add(values(ii).Trim())
         Next
         If Settings.ControllaValoriSalvataggio AndAlso columns.All(Function(v) v = String.Empty) Then Return Nothing
-        Dim time As String = FormatTime(Now.ToString())
-        If Settings.UseMilliseconds Then time &= Now.Millisecond.ToString("000")
-        Dim row As New List(Of String) From {FormatDate(Now.ToString()), time}
+        Dim stamp As Date = Now
+        Dim time As String = FormatTime(stamp.ToString())
+        If Settings.UseMilliseconds Then time &= stamp.Millisecond.ToString("000")
+        Dim row As New List(Of String) From {FormatDate(stamp.ToString()), time}
         row.AddRange(columns)
         _LastRow = row.ToArray()
         If Settings.SoundWeight Then Beep()
@@ -161,7 +162,7 @@ Public Class ClassActivity
     Public Function DataFile() As String
         If Not AutomaticFileName Then Return SaveFilePath
         Dim folder As String = FOLDER_SAVE_DATA
-        If SaveFilePath <> String.Empty Then folder = SaveFilePath.Substring(0, SaveFilePath.LastIndexOfAny({"\"c, "/"c}))
+        If SaveFilePath <> String.Empty Then folder = FolderOf(SaveFilePath)
         Dim name As String = Now.ToString("yyyy-MM-dd")
         If TimeInFileName Then name &= "-" & _Started.ToString("HHmmss")
         Dim ext As String = "." & FileType.ToLower
@@ -175,11 +176,16 @@ Public Class ClassActivity
         Return folder & "\" & name & ext
     End Function
 
+    ''' <summary> The folder of a path written with either separator, as the program's paths are. </summary>
+    Private Shared Function FolderOf(ByVal path As String) As String
+        Return path.Substring(0, path.LastIndexOfAny({"\"c, "/"c}))
+    End Function
+
     Private Sub WriteRow(ByVal row As String())
         Dim sep As String = If(FileType.ToUpper = "CSV", Settings.CSVseparator, Settings.TXTseparator)
         If sep = "Tab" Then sep = vbTab
         Dim path As String = DataFile()
-        IO.Directory.CreateDirectory(path.Substring(0, path.LastIndexOfAny({"\"c, "/"c})))
+        IO.Directory.CreateDirectory(FolderOf(path))
         IO.File.AppendAllText(path, String.Join(sep, row) & vbCrLf)
         If UsbFile <> String.Empty Then IO.File.Copy(path, UsbFile, True)
     End Sub

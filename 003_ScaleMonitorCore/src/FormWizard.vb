@@ -634,7 +634,6 @@ ___FINE:
         End If
         _scale.ExpertMode = Not _SoloLavoroBilancia
         _scale.ParserXMLFile = If(_SoloLavoroBilancia, String.Empty, _tipoBilancia & ".xml")
-        Activity.ActivityScale = _scale
     End Sub
 
     ''' <summary> The choices of the last two steps, into Activity. </summary>
