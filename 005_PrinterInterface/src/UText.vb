@@ -55,6 +55,7 @@ Public Class UText
         End Get
         Set(value As TextElement)
             _text = value
+            If _text Is Nothing Then Return
             _loading = True
             txtText.Text = _text.Text
             Dim i As Integer = cmbFamily.FindStringExact(_text.Font.FontFamily.Name)
@@ -79,6 +80,7 @@ Public Class UText
     End Sub
 
     Private Sub btnColor_Click(sender As Object, e As EventArgs)
+        If _text Is Nothing Then Return
         Using d As New ColorDialog With {.Color = _text.Color}
             If d.ShowDialog() = DialogResult.OK Then
                 _text.Color = d.Color

@@ -181,7 +181,7 @@ Partial Public Class frmEditEtichetteNew
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         ' A successful save is remembered, so FormClosing does not ask again. DialogResult OK then
         ' closes the modal dialog.
-        _OnSaving = SaveLabel(False)
+        _OnSaving = SaveLabel(True)
         If _OnSaving Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 

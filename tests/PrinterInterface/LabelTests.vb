@@ -77,6 +77,37 @@ Public Class LabelTests
     End Sub
 
     <Fact>
+    Public Sub NewWindowsLabel_IsEditedAndSavedThroughTheEditor()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Common.Source = Common.enSource.File
+        Common.SourceDir = folder
+        Dim closedBySave As Boolean = False
+        Using manager As New frmEditEtichette()
+            manager.Show()
+            Application.DoEvents()
+            WhenOpen(Of frmAskType)(Sub(d)
+                                        d.txtLabName.Text = "Shelf"
+                                        d.Controls.OfType(Of RadioButton)().First(Function(r) r.Text = "Windows").Checked = True
+                                        WhenOpen(Of frmEditEtichetteNew)(Sub(editor)
+                                                                             DirectCast(editor.Controls.Find("tsButtons", True).First(), ToolStrip).Items("tsbAddText").PerformClick()
+                                                                             Find(Of Button)(editor, "btnSave").PerformClick()
+                                                                             closedBySave = editor.DialogResult = DialogResult.OK
+                                                                             If closedBySave Then Return
+                                                                             WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "No").PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
+                                                                             Find(Of Button)(editor, "btnUndo").PerformClick()
+                                                                         End Sub)
+                                        Find(Of Button)(d, "btnOK").PerformClick()
+                                    End Sub)
+            Find(Of Button)(manager, "cmdNew").PerformClick()
+        End Using
+        Assert.True(closedBySave)
+        Dim saved As ClassEtichetta = Common.GetLabelFromName("Shelf")
+        Assert.Equal(ClassEtichetta.enLabelType.Windows, saved.LabelType)
+        Assert.Equal("New Text", DirectCast(saved.WindowsLabel.Elements(0), TextElement).Text)
+    End Sub
+
+    <Fact>
     Public Sub BarcodeStructure_BuildsTheGs1ContentFromItsElements()
         Common.Macros = New List(Of Common.stMacro) From {New Common.stMacro("@[WEIGHT]", "", "Weight")}
         Dim weight As Integer = Common.AIs.FindIndex(Function(a) a.Name = "310y")
