@@ -13,6 +13,15 @@ Public Class LabelTests
         Return label
     End Function
 
+    ''' <summary> An empty folder, where the label library keeps its labels as files from now on. </summary>
+    Private Shared Function NewLabelFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Common.Source = Common.enSource.File
+        Common.SourceDir = folder
+        Return folder
+    End Function
+
     <Fact>
     Public Sub SerialLabels_PrintInEachPrintersLanguage()
         Dim weight As New List(Of Common.stMacro) From {New Common.stMacro("@[DATA01]", "12.5", "Weight")}
@@ -44,10 +53,7 @@ Public Class LabelTests
 
     <Fact>
     Public Sub Labels_AreClonedListedReloadedAndDeletedInTheManager()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        Common.Source = Common.enSource.File
-        Common.SourceDir = folder
+        Dim folder As String = NewLabelFolder()
         Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
         File.WriteAllBytes(Path.Combine(folder, "Bench.XML"), label.Serialize())
         Using manager As New frmEditEtichette()
@@ -78,10 +84,7 @@ Public Class LabelTests
 
     <Fact>
     Public Sub NewWindowsLabel_IsEditedAndSavedThroughTheEditor()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        Common.Source = Common.enSource.File
-        Common.SourceDir = folder
+        NewLabelFolder()
         Dim closedBySave As Boolean = False
         Using manager As New frmEditEtichette()
             manager.Show()
