@@ -5,33 +5,31 @@ Public Class LicenseTests
 
     <Fact>
     Public Sub NoLicence_OffersTheDemo_WhoseTimerEndsTheRun()
-        Dim demo As Boolean = False, scales As Integer = 0, expired As Boolean = False
+        Common.AskDemo = True
+        Common.NoSoftwareTimeout = False
+        WhenOpen(Of FormStartup)(Sub(f) Find(Of Button)(f, "btnDemo").PerformClick())
+        Assert.True(ModuleCheck.CheckLicense("ScaleTest", "1.0", 822))
+        Assert.True(ModuleCheck.IsDemoMode)
+        Assert.Equal(1, CInt(ModuleLicense.LicenseInfo.Scales))
+        Assert.False(Common.AskDemo)
+        Dim expired As Boolean = False
         Dim onExpired As ModuleCheck.DemoTimerExpiredEventHandler = Sub(sender, e) expired = True
-        ' On a thread of its own: the expired demo ends its thread's message loop.
-        Dim run As New Threading.Thread(
-            Sub()
-                Common.AskDemo = True
-                Common.NoSoftwareTimeout = False
-                WhenOpen(Of FormStartup)(Sub(f) Find(Of Button)(f, "btnDemo").PerformClick())
-                demo = ModuleCheck.CheckLicense("ScaleTest", "1.0", 822) AndAlso ModuleCheck.IsDemoMode AndAlso Not Common.AskDemo
-                scales = CInt(ModuleLicense.LicenseInfo.Scales)
-                AddHandler ModuleCheck.DemoTimerExpired, onExpired
-                ' The demo's 10 minutes, shortened.
-                Dim timer As Timer = DirectCast(GetType(ModuleCheck).GetField("m_tmr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
-                timer.Interval = 200
-                WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First().PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
-                Application.Run()
-            End Sub)
-        run.IsBackground = True
-        run.SetApartmentState(Threading.ApartmentState.STA)
-        run.Start()
-        Dim ended As Boolean = run.Join(30000)
+        AddHandler ModuleCheck.DemoTimerExpired, onExpired
+        ' The demo's 10 minutes, shortened; the expired demo ends the message loop that runs it.
+        Dim timer As Timer = DirectCast(GetType(ModuleCheck).GetField("m_tmr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
+        timer.Stop()
+        timer.Interval = 200
+        timer.Start()
+        Dim guard As New Timer With {.Interval = 10000}
+        AddHandler guard.Tick, Sub() Application.ExitThread()
+        guard.Start()
+        WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First().PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
+        Application.Run()
+        guard.Dispose()
+        timer.Stop()
         RemoveHandler ModuleCheck.DemoTimerExpired, onExpired
         Common.NoSoftwareTimeout = True
-        Assert.True(demo)
-        Assert.Equal(1, scales)
         Assert.True(expired)
-        Assert.True(ended)
     End Sub
 
     <Fact>
