@@ -80,7 +80,6 @@ Public Class UText
     End Sub
 
     Private Sub btnColor_Click(sender As Object, e As EventArgs)
-        If _text Is Nothing Then Return
         Using d As New ColorDialog With {.Color = _text.Color}
             If d.ShowDialog() = DialogResult.OK Then
                 _text.Color = d.Color
