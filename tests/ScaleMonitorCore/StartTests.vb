@@ -77,18 +77,11 @@ Public Class StartTests
         Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
         Dim port As Integer = StandIn.FreePort()
         Using updates As New StandIn("UpdateServer", """" & server & """ --port " & port)
-            ' First requests ready the server and this process's web stack, which on a busy machine
-            ' can outlast the updater's 2 s timeout on their first use; under Mono, one now and then
-            ' never completes, so each try has its own time limit.
-            For attempt As Integer = 1 To 5
-                Dim warm As Net.HttpWebRequest = CType(Net.WebRequest.Create("http://127.0.0.1:" & port & "/"), Net.HttpWebRequest)
-                warm.Timeout = 5000
-                Try
-                    warm.GetResponse().Close()
-                    Exit For
-                Catch ex As Net.WebException
-                End Try
-            Next
+            ' A first request readies the server and this process's web stack, which on a busy machine
+            ' can outlast the updater's 2 s timeout on their first use.
+            Using warm As New Net.WebClient()
+                warm.DownloadString("http://127.0.0.1:" & port & "/")
+            End Using
             Updater.UpdateManager.ApplicationName = "Bench"
             Updater.UpdateManager.ApplicationVersion = "1.0.0"
             Updater.UpdateManager.ApplicationFolder_PC = program
