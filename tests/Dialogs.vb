@@ -13,6 +13,14 @@ Public Module Dialogs
         timer.Start()
     End Sub
 
+    ''' <summary> Answers the next message box with the button of that text, or with its first button. </summary>
+    Public Sub WhenMessageBox(Optional button As String = Nothing, Optional seen As Action = Nothing)
+        WhenOpen(Of Form)(Sub(box)
+                              If seen IsNot Nothing Then seen()
+                              box.Controls.OfType(Of Button)().First(Function(b) button Is Nothing OrElse b.Text.Replace("&", "") = button).PerformClick()
+                          End Sub, Function(f) f.GetType().Name.Contains("MessageBox"))
+    End Sub
+
     Public Function Find(Of T As Control)(parent As Control, name As String) As T
         Return DirectCast(parent.Controls.Find(name, True).First(), T)
     End Function

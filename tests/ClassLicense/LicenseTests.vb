@@ -23,7 +23,7 @@ Public Class LicenseTests
         Dim guard As New Timer With {.Interval = 10000}
         AddHandler guard.Tick, Sub() Application.ExitThread()
         guard.Start()
-        WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First().PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
+        WhenMessageBox()
         Application.Run()
         guard.Dispose()
         timer.Stop()

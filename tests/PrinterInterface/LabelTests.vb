@@ -75,7 +75,7 @@ Public Class LabelTests
             Dim grid As DataGridView = Find(Of DataGridView)(manager, "dgLista")
             grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) "Bench_CLONE".Equals(c.Value))).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
             Application.DoEvents()
-            WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
+            WhenMessageBox("Yes")
             Find(Of Button)(manager, "cmdDelete").PerformClick()
         End Using
         Assert.Equal({"Bench"}, Common.GetLabelNames().ToArray())
@@ -97,7 +97,7 @@ Public Class LabelTests
                                                                              Find(Of Button)(editor, "btnSave").PerformClick()
                                                                              closedBySave = editor.DialogResult = DialogResult.OK
                                                                              If closedBySave Then Return
-                                                                             WhenOpen(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "No").PerformClick(), Function(f) f.GetType().Name.Contains("MessageBox"))
+                                                                             WhenMessageBox("No")
                                                                              Find(Of Button)(editor, "btnUndo").PerformClick()
                                                                          End Sub)
                                         Find(Of Button)(d, "btnOK").PerformClick()

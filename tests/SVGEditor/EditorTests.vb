@@ -185,10 +185,7 @@ Public Class EditorTests
             Assert.Equal(saved, IO.File.ReadAllText(file))
             Draw(editor, "btnLine", 80, 80, 120, 80)
             Dim asked As Boolean = False
-            WhenOpen(Of Form)(Sub(box)
-                                  asked = True
-                                  box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "No").PerformClick()
-                              End Sub, Function(f) f.GetType().Name.Contains("MessageBox"))
+            WhenMessageBox("No", Sub() asked = True)
             editor.Close()
             Assert.True(asked)
         End Using

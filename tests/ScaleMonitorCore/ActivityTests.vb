@@ -67,10 +67,7 @@ Public Class ActivityTests
         Using standIn As New StandIn("ScaleStandIn", Scale(port) & " --firmware 1,0"), wizard As New FormWizard(New ClassActivity, New CommunicationInterface.ClassScale, New List(Of String))
             Dim told As Boolean = False
             WhenOpen(Of FormWizard)(Sub(f)
-                                        WhenOpen(Of Form)(Sub(box)
-                                                              told = True
-                                                              box.Controls.OfType(Of Button)().First().PerformClick()
-                                                          End Sub, Function(b) b.GetType().Name.Contains("MessageBox"))
+                                        WhenMessageBox(seen:=Sub() told = True)
                                         Walk(f, port, Sub(w)
                                                           Assert.True(told)
                                                           Assert.False(Find(Of Button)(w, "btnNext").Enabled)
@@ -141,10 +138,7 @@ Public Class ActivityTests
         Dim port As Integer = StandIn.FreePort()
         Using standIn As New StandIn("ScaleStandIn", Scale(port)), main As New MDIParentMain()
             Dim refused As Boolean = False
-            WhenOpen(Of Form)(Sub(box)
-                                  refused = True
-                                  box.Controls.OfType(Of Button)().First().PerformClick()
-                              End Sub, Function(b) b.GetType().Name.Contains("MessageBox"))
+            WhenMessageBox(seen:=Sub() refused = True)
             Assert.True(main.StartActivity(Running(port, "TXT")))
             Dim second As ClassActivity = Running(port, "CSV")
             Assert.False(main.StartActivity(second))
