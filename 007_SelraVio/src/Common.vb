@@ -168,8 +168,9 @@ Public Module Common
         End If
         If mySizer Is Nothing Then
             Dim myP As New System.Threading.ParameterizedThreadStart(AddressOf AsincLoadSizer)
-            ' The delegate runs on a pool thread, so SizerLoadDone is not called on the UI thread.
-            myP.BeginInvoke(ctl, Nothing, Nothing)
+            ' The table is built on the calling thread: under Mono, libgdiplus measuring on a pool
+            ' thread while the UI thread draws corrupts its heap and ends the process.
+            myP.Invoke(ctl)
             iRet = -1
         Else
             iRet = mySizer.Values(_Height - 1)

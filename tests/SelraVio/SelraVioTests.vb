@@ -90,6 +90,16 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub Combo_MeetsItsRequestedHeightThroughItsFont()
+        Using form As New Form(), combo As New MyCombo()
+            form.Controls.Add(combo)
+            form.Show()
+            combo.Height = 40
+            Assert.Equal(40, combo.RealHeight())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Forms_ShowTheSelectedLanguage()
         Dim file As String = Path.GetTempFileName()
         IO.File.WriteAllText(file, "[Italiano]" & vbCrLf & "STD002=Conferma" & vbCrLf & "[English]" & vbCrLf & "STD002=Confirm" & vbCrLf & "STD005 = Choose a folder" & vbCrLf)
