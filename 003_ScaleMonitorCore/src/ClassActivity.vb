@@ -110,9 +110,16 @@ Public Class ClassActivity
     End Function
 
     Private Sub TimerTick(state As Object)
-        If DailyWindow AndAlso (Now.TimeOfDay < TimeSpan.Parse(DayStart) OrElse Now.TimeOfDay > TimeSpan.Parse(DayEnd)) Then Exit Sub
+        If DailyWindow AndAlso Not InDailyWindow(Now.TimeOfDay) Then Exit Sub
         Trigger()
     End Sub
+
+    ''' <summary> True from DayStart to DayEnd; when DayEnd is before DayStart, the window runs across midnight. </summary>
+    Public Function InDailyWindow(ByVal time As TimeSpan) As Boolean
+        Dim start As TimeSpan = TimeSpan.Parse(DayStart), [end] As TimeSpan = TimeSpan.Parse(DayEnd)
+        If [end] < start Then Return time >= start OrElse time <= [end]
+        Return time >= start AndAlso time <= [end]
+    End Function
 
     ''' <summary> Records the scale's last reading. </summary>
     Public Sub Trigger()
@@ -186,7 +193,8 @@ Public Class ClassActivity
         If sep = "Tab" Then sep = vbTab
         Dim path As String = DataFile()
         IO.Directory.CreateDirectory(FolderOf(path))
-        IO.File.AppendAllText(path, String.Join(sep, row) & vbCrLf)
+        ' A value that holds the separator or a double quote is written in double quotes, inner quotes doubled.
+        IO.File.AppendAllText(path, String.Join(sep, row.Select(Function(v) If(v.Contains(sep) OrElse v.Contains(""""), """" & v.Replace("""", """""") & """", v))) & vbCrLf)
         If UsbFile <> String.Empty Then IO.File.Copy(path, UsbFile, True)
     End Sub
 

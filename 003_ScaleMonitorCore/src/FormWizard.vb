@@ -579,6 +579,7 @@ ___FINE:
         pnlBilancia.Visible = _wizardStep = eWizard.Bilancia
         pnlFunzionamento.Visible = _wizardStep = eWizard.Funzionamento
         pnlSalvataggio.Visible = _wizardStep = eWizard.Salvataggio
+        btnAdvance.Visible = _wizardStep = eWizard.Bilancia
         lblTitle.Text = _wizardStep.ToString()
         lblStep.Text = String.Format("Step {0}/{1}", CInt(_wizardStep) + 1, [Enum].GetValues(GetType(eWizard)).Length)
         btnBack.Enabled = _wizardStep > eWizard.Lingua

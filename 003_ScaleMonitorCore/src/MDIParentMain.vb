@@ -18,7 +18,7 @@ Public Class MDIParentMain
     ''' <summary> The running activities, one row each with its last reading. </summary>
     Friend ReadOnly lvActivities As New ListView With {.Name = "lvActivities", .Dock = DockStyle.Bottom, .Height = 160, .View = View.Details, .FullRowSelect = True}
     Public ReadOnly Activities As New List(Of ClassActivity)
-    Private ReadOnly Scales As New CommunicationInterface.ClassScales
+    Private WithEvents Scales As New CommunicationInterface.ClassScales
 
     Public Sub New()
         Me.IsMdiContainer = True
@@ -38,6 +38,7 @@ Public Class MDIParentMain
         Me.Controls.Add(MenuMain)
         lvActivities.Columns.Add("Scale", 200)
         lvActivities.Columns.Add("Reading", 600)
+        lvActivities.Columns.Add("State", 200)
         Me.Controls.Add(lvActivities)
         AddHandler mnuWizard.Click, AddressOf mnuWizard_Click
         AddHandler mnuLabelNew.Click, Sub() OpenLabelEditor(New SVGEditor.FormEditor())
@@ -73,12 +74,44 @@ Public Class MDIParentMain
         End If
         Scales.Add(a.ActivityScale)
         Dim item As ListViewItem = lvActivities.Items.Add(a.Name)
-        item.SubItems.Add(String.Empty)
+        item.SubItems.AddRange({String.Empty, String.Empty})
         AddHandler a.GotReading, Sub(sender As ClassActivity, row As String()) Me.BeginInvoke(Sub() item.SubItems(1).Text = String.Join(" ", row))
         Activities.Add(a)
         If Not a.Start() Then item.SubItems(1).Text = "Not connected"
         Return True
     End Function
+
+    ''' <summary> Shows the state of an activity's scale in the activity's row. </summary>
+    Private Sub ShowState(ByVal scale As CommunicationInterface.ClassScale, ByVal state As String)
+        Dim i As Integer = Activities.FindIndex(Function(a) a.ActivityScale Is scale)
+        If i < 0 Then Exit Sub
+        Dim show As Action = Sub() lvActivities.Items(i).SubItems(2).Text = state
+        If InvokeRequired Then BeginInvoke(show) Else show()
+    End Sub
+
+    Private Sub Scales_GotConnection(ByVal Scale As CommunicationInterface.ClassScale) Handles Scales.GotConnection
+        ShowState(Scale, MultiLanguage("0560", "Connessa"))
+    End Sub
+
+    Private Sub Scales_GotDisconnection(ByVal Scale As CommunicationInterface.ClassScale) Handles Scales.GotDisconnection
+        ShowState(Scale, MultiLanguage("0561", "Disconnessa"))
+    End Sub
+
+    Private Sub Scales_GotTimeout(ByVal Scale As CommunicationInterface.ClassScale, ByVal command As String) Handles Scales.GotTimeout
+        ShowState(Scale, MultiLanguage("0562", "Nessuna risposta entro il tempo") & " (" & command & ")")
+    End Sub
+
+    Private Sub Scales_GotConnectionError(ByVal Scale As CommunicationInterface.ClassScale, ByVal ErrorMessage As String) Handles Scales.GotConnectionError
+        ShowState(Scale, MultiLanguage("0563", "Errore di connessione") & ": " & ErrorMessage)
+    End Sub
+
+    Private Sub Scales_GotDisconnectionError(ByVal Scale As CommunicationInterface.ClassScale, ByVal ErrorMessage As String) Handles Scales.GotDisconnectionError
+        ShowState(Scale, MultiLanguage("0564", "Errore di disconnessione") & ": " & ErrorMessage)
+    End Sub
+
+    Private Sub Scales_GotNoAnswer(ByVal Scale As CommunicationInterface.ClassScale) Handles Scales.GotNoAnswer
+        ShowState(Scale, MultiLanguage("0565", "Risposta non valida"))
+    End Sub
 
     ''' <summary> The set-up wizard: a new activity for a new scale, saved and started on OK. </summary>
     Private Sub mnuWizard_Click(sender As Object, e As EventArgs)
@@ -87,8 +120,7 @@ Public Class MDIParentMain
         Using f As New FormWizard(a, New CommunicationInterface.ClassScale, usedPorts)
             If f.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         End Using
-        a.Save()
-        StartActivity(a)
+        If StartActivity(a) Then a.Save()
     End Sub
 
     ''' <summary> The request keys of the activities that read from the PC by keys. </summary>

@@ -97,7 +97,7 @@ Public Class ClassScale
     <XmlIgnore()>
     Public Property Scales As ClassScales = Nothing
 
-    ''' <summary> The last answer (without prefix, address and suffix); the socket API server sends it to its clients. </summary>
+    ''' <summary> The last answer (without prefix, address and suffix), empty after a timeout or a refused frame; the socket API server sends it to its clients. </summary>
     <XmlIgnore()>
     Public ReadOnly Property LastAnswer As String = String.Empty
 
@@ -266,6 +266,7 @@ Public Class ClassScale
         End SyncLock
         Dim frame As String = ReadFrame(AnswerTimeout)
         If frame Is Nothing Then
+            _LastAnswer = String.Empty
             If line IsNot Nothing Then
                 SyncLock _LineLock
                     line.ManageTimeout()
@@ -318,6 +319,7 @@ Public Class ClassScale
             Dim parsed As ClassParser.ClassCommand = Parser.GetCommand(Command, length)
             If parsed IsNot Nothing Then
                 If (length = -1 AndAlso parsed.CommandLenght > 0 AndAlso frame.Length <> parsed.CommandLenght) OrElse Not parsed.ValidateAnswer(frame) Then
+                    _LastAnswer = String.Empty
                     If Scales IsNot Nothing Then Scales.ScaleNoAnswer(Me)
                     Return
                 End If

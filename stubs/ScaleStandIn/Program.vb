@@ -3,8 +3,9 @@
 '   [addr]VER  -> [addr]VER,<firmware>,<type>
 '   [addr]RALL -> [addr]ST,GS,<sign><0000.000>kg   (17 characters, as DEMO.xml describes)
 ' each ended by CR LF; [addr] is the two-digit RS-485 address when the command carries one. The
-' weight is the last number typed on standard input (or given with --weight).
-' Usage: ScaleStandIn.exe [--bind 127.0.0.1] [--tcp 2001] [--udp 3001] [--type DEMO] [--firmware 1.00] [--weight 0]
+' weight is the last number typed on standard input (or given with --weight). With --push, a scale
+' that sends by itself: each typed weight is also sent at once, as a reading, to every TCP client.
+' Usage: ScaleStandIn.exe [--bind 127.0.0.1] [--tcp 2001] [--udp 3001] [--type DEMO] [--firmware 1.00] [--weight 0] [--push]
 Imports System.Globalization
 Imports System.Net
 Imports System.Net.Sockets
@@ -16,6 +17,8 @@ Module Program
     Private _Weight As Decimal = 0
     Private _Type As String = "DEMO"
     Private _Firmware As String = "1.00"
+    ''' <summary> The connected TCP clients; writes to them take this lock. </summary>
+    Private ReadOnly _Clients As New List(Of NetworkStream)
 
     Sub Main(args As String())
         Dim bind As String = Setting(args, "--bind", "127.0.0.1")
@@ -24,6 +27,7 @@ Module Program
         _Type = Setting(args, "--type", _Type)
         _Firmware = Setting(args, "--firmware", _Firmware)
         _Weight = Decimal.Parse(Setting(args, "--weight", "0"), CultureInfo.InvariantCulture)
+        Dim push As Boolean = Array.IndexOf(args, "--push") >= 0
 
         Dim listener As New TcpListener(IPAddress.Parse(bind), tcpPort)
         listener.Start()
@@ -43,6 +47,7 @@ Module Program
             Dim typed As Decimal
             If Decimal.TryParse(line.Trim().Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, typed) Then
                 _Weight = typed
+                If push Then Send(Record() & vbCrLf)
                 Console.WriteLine("weight {0}", Record())
             End If
         Loop
@@ -78,6 +83,20 @@ Module Program
         End Select
     End Function
 
+    ''' <summary> Sends a frame to every connected TCP client. </summary>
+    Private Sub Send(frame As String)
+        Dim bytes As Byte() = Encoding.ASCII.GetBytes(frame)
+        SyncLock _Clients
+            For Each stream As NetworkStream In _Clients
+                Try
+                    stream.Write(bytes, 0, bytes.Length)
+                Catch ex As Exception
+                    Console.Error.WriteLine("push: " & ex.Message)
+                End Try
+            Next
+        End SyncLock
+    End Sub
+
     Private Sub AcceptClients(listener As TcpListener)
         Do
             Dim client As TcpClient = listener.AcceptTcpClient()
@@ -87,9 +106,13 @@ Module Program
     End Sub
 
     Private Sub Serve(client As TcpClient)
+        Dim stream As NetworkStream = Nothing
         Try
             Using client
-                Dim stream As NetworkStream = client.GetStream()
+                stream = client.GetStream()
+                SyncLock _Clients
+                    _Clients.Add(stream)
+                End SyncLock
                 Dim pending As New StringBuilder()
                 Dim buffer(1023) As Byte
                 Do
@@ -102,7 +125,9 @@ Module Program
                         Dim reply As String = Answer(text.Substring(0, i))
                         If reply IsNot Nothing Then
                             Dim bytes As Byte() = Encoding.ASCII.GetBytes(reply)
-                            stream.Write(bytes, 0, bytes.Length)
+                            SyncLock _Clients
+                                stream.Write(bytes, 0, bytes.Length)
+                            End SyncLock
                         End If
                         text = text.Substring(i + 1)
                         i = text.IndexOfAny({ChrW(13), ChrW(10)})
@@ -112,6 +137,10 @@ Module Program
             End Using
         Catch ex As Exception
             Console.Error.WriteLine("client: " & ex.Message)
+        Finally
+            SyncLock _Clients
+                _Clients.Remove(stream)
+            End SyncLock
         End Try
     End Sub
 

@@ -21,14 +21,19 @@ Public Class ActivityTests
         answer(f)
     End Sub
 
-    <Fact>
-    Public Sub Wizard_WithTheStandInScale_StoresAnActivityThatReloadsEqual()
-        LanguageInterface.ModuleLanguage.InitializeLanguages(String.Empty, 1)
+    ''' <summary> The stand-in's driver DEMO.xml in the parser folder. </summary>
+    Private Shared Sub InstallDriver()
         ' The program and its communication library share one folder; a test host puts them apart.
         For Each folder As String In {Common.FOLDER_PARSERs, Path.GetDirectoryName(GetType(CommunicationInterface.ClassParser).Assembly.Location) & "\Configuration\ComConfig\Parser"}
             Directory.CreateDirectory(folder)
             File.Copy(Path.Combine(StandIn.Folder("ScaleStandIn"), "DEMO.xml"), Path.Combine(folder, "DEMO.xml"), True)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Wizard_WithTheStandInScale_StoresAnActivityThatReloadsEqual()
+        LanguageInterface.ModuleLanguage.InitializeLanguages(String.Empty, 1)
+        InstallDriver()
         Dim port As Integer = StandIn.FreePort()
         Dim activity As New ClassActivity
         Using standIn As New StandIn("ScaleStandIn", Scale(port)), wizard As New FormWizard(activity, New CommunicationInterface.ClassScale, New List(Of String))
@@ -114,6 +119,50 @@ Public Class ActivityTests
                 Assert.All(lines, Sub(l) Assert.StartsWith(Now.ToString("yyyyMMdd") & sep, l))
             End Using
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Activity_AfterAFrameTheDriverRefuses_RecordsNothing()
+        InstallDriver()
+        Dim port As Integer = StandIn.FreePort()
+        Using standIn As New StandIn("ScaleStandIn", Scale(port))
+            Dim activity As ClassActivity = Running(port, "TXT")
+            activity.RequestByKeys = True
+            Dim rows As New List(Of String())
+            AddHandler activity.GotReading, Sub(a, row) rows.Add(row)
+            Assert.True(activity.Start())
+            For Each weight As String In {"5", "12345.5"}
+                standIn.Type(weight)
+                Dim until As Date = Now.AddSeconds(5)
+                While Now < until AndAlso activity.ActivityScale.LastAnswer.Contains("0005.000") <> (weight = "5")
+                    Threading.Thread.Sleep(50)
+                End While
+            Next
+            activity.Trigger()
+            activity.StopActivity()
+            Assert.Equal("", activity.ActivityScale.LastAnswer)
+            Assert.Empty(rows)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ActivityCsv_QuotesAValueThatHoldsTheSeparatorOrAQuote()
+        Common.Settings.CSVseparator = ","
+        Dim activity As New ClassActivity With {.SaveToFile = True, .FileType = "CSV", .AutomaticFileName = False, .SaveFilePath = Path.Combine(Path.GetTempPath(), "quoted.csv")}
+        File.Delete(activity.SaveFilePath)
+        activity.Record("ST,GS,+0040.000kg")
+        activity.Record("5""")
+        Dim lines As String() = File.ReadAllLines(activity.SaveFilePath)
+        Assert.EndsWith(",""ST,GS,+0040.000kg""", lines(0))
+        Assert.EndsWith(",""5""""""", lines(1))
+    End Sub
+
+    <Fact>
+    Public Sub ActivityDailyWindow_AcrossMidnight_RunsToMidnightAndOnToItsEnd()
+        Dim activity As New ClassActivity With {.DayStart = "22:00:00", .DayEnd = "06:00:00"}
+        Assert.True(activity.InDailyWindow(New TimeSpan(23, 0, 0)))
+        Assert.True(activity.InDailyWindow(New TimeSpan(5, 0, 0)))
+        Assert.False(activity.InDailyWindow(New TimeSpan(12, 0, 0)))
     End Sub
 
     <Fact>
