@@ -62,7 +62,7 @@ Public Class FormRegistra
         End If
         btnOnline.Enabled = True
         If ok Then
-            lblStatus.Text = "Activated. Restart the program."
+            MsgBox("Activated. Restart the program.", MsgBoxStyle.Information, Me.Text)
             Me.DialogResult = DialogResult.OK
         Else
             lblStatus.Text = String.Format("Activation failed (error {0}). {1}", ModuleLicense.LastErrorCode, ModuleLicense.GetErrorDescription(CInt(ModuleLicense.LastErrorCode), GetType(ModuleLicense.eActivationErrorCodes)))
@@ -77,7 +77,7 @@ Public Class FormRegistra
             Return
         End If
         ModuleLicense.SetLicenseValue(code)
-        lblStatus.Text = "Code saved. Restart the program."
+        MsgBox("Code saved. Restart the program.", MsgBoxStyle.Information, Me.Text)
         Me.DialogResult = DialogResult.OK
     End Sub
 

@@ -7,6 +7,8 @@ Public Class MDIParentMain
 
     ''' <summary> True: the Windows service is to be started again when the window closes. </summary>
     Public FLAG_StartService As Boolean = False
+    ''' <summary> True once the start-up password is refused: the window then closes without asking the closing password. </summary>
+    Private _Refused As Boolean = False
 
     Friend ReadOnly MenuMain As New MenuStrip With {.Name = "MenuMain"}
     Friend ReadOnly mnuLabelNew As New ToolStripMenuItem(MultiLanguage("0553", "Nuova etichetta")) With {.Name = "mnuLabelNew"}
@@ -51,6 +53,7 @@ Public Class MDIParentMain
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
         If Not Common.askPassword() Then
+            _Refused = True
             Me.Close()
         ElseIf Settings.AutostartScaleConnection Then
             For Each a As ClassActivity In ClassActivity.LoadAll()
@@ -132,7 +135,7 @@ Public Class MDIParentMain
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
-        If Common.Settings.PasswordChiusura AndAlso e.CloseReason = CloseReason.UserClosing AndAlso Not Common.askPassword() Then e.Cancel = True
+        If Not _Refused AndAlso Common.Settings.PasswordChiusura AndAlso e.CloseReason = CloseReason.UserClosing AndAlso Not Common.askPassword() Then e.Cancel = True
         MyBase.OnFormClosing(e)
     End Sub
 

@@ -89,7 +89,8 @@ Public Class FormUpdate
             End Using
             status(Language_Backup)
             Dim folder As String = UpdateManager.ApplicationFolder_PC
-            Dim files As String() = Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Where(Function(f) Not f.StartsWith(UpdateManager.BackupsFolder)).ToArray()
+            ' Both paths in one form: Mono lists "/" paths where BackupsFolder holds "\".
+            Dim files As String() = Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Where(Function(f) Not f.Replace("\"c, "/"c).StartsWith(UpdateManager.BackupsFolder.Replace("\"c, "/"c))).ToArray()
             Directory.CreateDirectory(UpdateManager.BackupsFolder)
             Dim backup As String = Path.Combine(UpdateManager.BackupsFolder, String.Format("backup_{0:yyyy-MM-dd}_{1}.zip", Now, UpdateManager.ApplicationVersion))
             If Not CompressionUtils.GenerateArchive_ZIP(files, backup, folder) Then Return False

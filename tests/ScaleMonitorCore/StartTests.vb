@@ -60,6 +60,33 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub MainWindow_StartUpPasswordRefused_ClosesWithoutAskingTheClosingPassword()
+        Common.Settings.ProtezionePassword = True
+        Common.Settings.PasswordChiusura = True
+        Common.Settings.pswd = Common.EncodePassword("s3cret")
+        Dim asked As Integer = 0
+        Dim cancel As New Timer With {.Interval = 100}
+        AddHandler cancel.Tick, Sub()
+                                    For Each login As FormLogin In Application.OpenForms.OfType(Of FormLogin)().Where(Function(f) f.Visible AndAlso f.DialogResult = DialogResult.None).ToList()
+                                        asked += 1
+                                        Find(Of Button)(login, "btnCancel").PerformClick()
+                                    Next
+                                End Sub
+        cancel.Start()
+        Try
+            Dim main As New MDIParentMain()
+            main.Show()
+            Application.DoEvents()
+            Assert.True(main.IsDisposed)
+            Assert.Equal(1, asked)
+        Finally
+            cancel.Dispose()
+            Common.Settings.ProtezionePassword = False
+            Common.Settings.PasswordChiusura = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Updates_AreFoundInstalledAndParsersFetchedFromTheServer()
         Dim server As String = NewFolder()
         Dim package As String = Path.Combine(server, "Updater", "Bench")
@@ -85,7 +112,10 @@ Public Class StartTests
             Updater.UpdateManager.ApplicationName = "Bench"
             Updater.UpdateManager.ApplicationVersion = "1.0.0"
             Updater.UpdateManager.ApplicationFolder_PC = program
-            Updater.UpdateManager.BackupsFolder = Path.Combine(program, "Backups")
+            ' As the program names it (Common.FOLDER_BACKUPs), with an earlier backup that the new one leaves out.
+            Updater.UpdateManager.BackupsFolder = program & "\Backups"
+            Directory.CreateDirectory(Path.Combine(program, "Backups"))
+            File.WriteAllText(Path.Combine(program, "Backups", "earlier.zip"), "")
             Updater.UpdateManager.FileUpdateExtension = Updater.UpdateManager.eFileExtension.ZIP
             Assert.True(Updater.UpdateManager.CheckNewVersion())
             Assert.Equal("9.1", Updater.UpdateManager.getLastPublishVersion().ToString())
@@ -95,9 +125,9 @@ Public Class StartTests
                 Assert.True(form.Install(Updater.UpdateManager.getLastPublishVersion(), AddressOf said.Add), String.Join(" / ", said))
             End Using
             Assert.Equal("version 9.1", File.ReadAllText(Path.Combine(program, "new.txt")))
-            Dim backup As String = Directory.GetFiles(Path.Combine(program, "Backups")).Single()
+            Dim backup As String = Directory.GetFiles(Path.Combine(program, "Backups"), "backup_*").Single()
             Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(backup)
-                Assert.Contains("old.txt", zip.EntryFileNames.Select(Function(n) n.TrimStart("/"c)))
+                Assert.Equal({"old.txt"}, zip.EntryFileNames.Select(Function(n) n.TrimStart("/"c)).ToArray())
             End Using
             Assert.Equal({"DEMO.xml"}, FormParserDownloader.GetAvailableParsers().ToArray())
             FormParserDownloader.DownloadParser("DEMO.xml")
