@@ -116,7 +116,7 @@ Public Class EllipseElement
         End Select
         ' zoneGraph is inset by half the stroke, so the pen, centred on the outline, stays inside
         ' rect: rect at 10,10 with Width 40 and stroke 4 gives 12,12 and width 36.
-        g.FillEllipse(New SolidBrush(System.Drawing.Color.FromArgb(transparency, Me.Fill)), zoneGraph)
+        g.FillEllipse(New SolidBrush(System.Drawing.Color.FromArgb(transparency * Me.Fill.A \ 255, Me.Fill)), zoneGraph)
 
         ' GDI+ draws a zero-width pen as a one-pixel line, so the outline is drawn only for a
         ' positive width.

@@ -493,6 +493,7 @@ Partial Public Class FormEditor
                 RefreshSVG()
             Case eActionType.Move, eActionType.Resize
                 If _mouseDownPosition <> e.Location Then AddToHistory()
+                RefreshAttributes()
                 _actionType = eActionType.None
             Case Else
                 Manage_Selection(e.Location)
@@ -648,6 +649,7 @@ Partial Public Class FormEditor
         _svg.SubElements.Remove(deletedElement)
         _selectedElements.Remove(deletedElement)
         RefreshSVG()
+        AddToHistory()
     End Sub
 
     ''' <summary> The list's top item is drawn last (in front): the document follows the list's order. </summary>

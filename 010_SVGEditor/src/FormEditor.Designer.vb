@@ -974,6 +974,7 @@ Partial Class FormEditor
         Me.Controls.Add(Me.PanelOptimized2)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "FormEditor"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -79,7 +79,7 @@ Public Class RectangleElement
                 Me.Stroke = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
         End Select
         Using path As Drawing2D.GraphicsPath = getRoundRectangle(zoneGraph, Me._cornerRadius)
-            g.FillPath(New SolidBrush(Color.FromArgb(transparency, Me.Fill)), path)
+            g.FillPath(New SolidBrush(Color.FromArgb(transparency * Me.Fill.A \ 255, Me.Fill)), path)
 
             ' A zero width skips the outline, because GDI+ would still draw a one-pixel line.
             If Me.StrokeWidth > 0 Then

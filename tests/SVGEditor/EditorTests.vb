@@ -135,6 +135,32 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Editor_DrawsATransparentFillOverWhatLiesUnder()
+        Dim label As New SVGDocument("label", 200, 100)
+        label.SubElements.Add(New RectangleElement("black") With {.X = 10, .Y = 10, .Width = 80, .Height = 80, .Fill = Color.Black, .Stroke = Color.Black})
+        label.SubElements.Add(New RectangleElement("clear") With {.X = 0, .Y = 0, .Width = 200, .Height = 100, .Fill = Color.Transparent, .Stroke = Color.Black})
+        Using editor As New FormEditor(label)
+            editor.WindowState = FormWindowState.Normal
+            editor.Show()
+            Application.DoEvents()
+            Assert.Equal(Color.Black.ToArgb(), Simulate.Paint(Canvas(editor)).GetPixel(50, 50).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Editor_UndoesARemovalFromTheElementList()
+        Using editor As FormEditor = OpenEditor()
+            Draw(editor, "btnRectangle", 10, 10, 60, 40)
+            Draw(editor, "btnLine", 100, 100, 150, 100)
+            Find(Of PictureBox)(Find(Of UcElements)(editor, "UcElements1"), "imgDelete").Raise("OnClick")
+            Assert.Single(Doc(editor).SubElements)
+            Assert.True(Item(editor, "UndoToolStripMenuItem").Enabled)
+            Item(editor, "UndoToolStripMenuItem").PerformClick()
+            Assert.Equal(2, Doc(editor).SubElements.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Editor_ZoomsShowsTheGridAndChangesColourMode()
         Using editor As FormEditor = OpenEditor()
             Draw(editor, "btnRectangle", 10, 10, 60, 40)
