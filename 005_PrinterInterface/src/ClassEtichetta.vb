@@ -664,9 +664,8 @@ Public Class ClassEtichetta
             'possibile conflitto nel caso ci siano due macro una contenuta dentro l'altra
             'ad esempio [Imball] & [Imballo_Desc]
 
-            Dim nCharPos As Integer = Macro.Name.ToString().Trim().ToUpper().Length
-
-            If FullText.Trim().ToUpper().Substring(FullText.Trim().ToUpper().IndexOf(Macro.Name.ToString.ToUpper), nCharPos) = Macro.Name.ToString().Trim().ToUpper() Then
+            ' The match is this macro when its name, before any ";", is the macro's name.
+            If (elements(0) & "]").Trim().ToUpper() = Macro.Name.ToString().Trim().ToUpper() Then
                 ' Fields after the name: fixed length, padding side, padding char, decimals,
                 ' separator, include-separator flag, maximum length. Any field may be missing.
                 curMacroReplacer.MacroName = elements(0)

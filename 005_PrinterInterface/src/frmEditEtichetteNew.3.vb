@@ -439,8 +439,9 @@ Partial Public Class frmEditEtichetteNew
     End Sub
 
     Public Sub New(Focus As Boolean, label As ClassEtichetta)
-        ' The designer's handlers read the label and the screen resolution (the rulers).
-        _Label = label
+        ' The designer's handlers and Setup read a label and the screen resolution (the rulers). They
+        ' get a stand-in label, whose size they set, so that the label itself keeps its own size.
+        _Label = New ClassEtichetta With {.LabelType = If(label Is Nothing, ClassEtichetta.enLabelType.Serial, label.LabelType)}
         Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
             ScreenDPI = CDec(g.DpiX)
         End Using

@@ -502,8 +502,8 @@ Partial Class frmEditEtichetteNew
         Me.pnlWindows.Panel2.Controls.Add(Me.UImage1)
         Me.pnlWindows.Panel2.Controls.Add(Me.UBox1)
         Me.pnlWindows.Panel2.Controls.Add(Me.UText1)
-        Me.pnlWindows.Panel2.Controls.Add(Me.pnlMacro)
         Me.pnlWindows.Panel2.Controls.Add(Me.UQrCode1)
+        Me.pnlWindows.Panel2.Controls.Add(Me.pnlMacro)
         Me.pnlWindows.Size = New System.Drawing.Size(280, 580)
         Me.pnlWindows.SplitterDistance = 142
         Me.pnlWindows.TabIndex = 0

@@ -15,18 +15,13 @@ Public Class SYTextBox
         Text = 1
         IntegerNumbers = 2
         DecimalNumbers = 3
-        ''' <summary> Any text (as Text). </summary>
+        ' The types below, which 005 names, take any text, as Text does.
         Testo = 4
-        ''' <summary> Any character. </summary>
         All = 5
-        ''' <summary> Digits only. </summary>
         Numeric = 6
-        ''' <summary> Letters and digits. </summary>
         Alfanumeric = 7
         AlphaNumeric = 8
-        ''' <summary> Letters, digits and spaces. </summary>
         TextAndNumber = 9
-        ''' <summary> A name: letters, digits and underscores. </summary>
         ElementName = 10
     End Enum
     Public Property FocusBackColor() As Color
@@ -93,7 +88,7 @@ Public Class SYTextBox
                 oRetVal = "NULL"
             Else
                 Select Case Me.ContentType
-                    Case enContentType.IntegerNumbers, enContentType.DecimalNumbers, enContentType.Numeric
+                    Case enContentType.IntegerNumbers, enContentType.DecimalNumbers
                         oRetVal = Me.DecimalValue.ToString.Replace(",", ".")
                     Case Else
                         oRetVal = "'" & Me.Text.Replace("'", "''") & "'"
@@ -186,14 +181,6 @@ Public Class SYTextBox
                             oCanType = False
                         End If
                     End If
-                Case enContentType.Numeric
-                    oCanType = Char.IsDigit(e.KeyChar)
-                Case enContentType.Alfanumeric, enContentType.AlphaNumeric
-                    oCanType = Char.IsLetterOrDigit(e.KeyChar)
-                Case enContentType.TextAndNumber
-                    oCanType = Char.IsLetterOrDigit(e.KeyChar) OrElse e.KeyChar = " "c
-                Case enContentType.ElementName
-                    oCanType = Char.IsLetterOrDigit(e.KeyChar) OrElse e.KeyChar = "_"c
             End Select
             If Not oCanType Then e.Handled = True
         End If

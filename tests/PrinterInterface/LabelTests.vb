@@ -52,6 +52,25 @@ Public Class LabelTests
     End Sub
 
     <Fact>
+    Public Sub Macros_WithParametersComePaddedToTheirFixedLength()
+        Dim label As New ClassEtichetta With {.Name = "Bench", .Model = ClassPrinterInterface.ePrinterModel.TSC_LP542Plus, .Width = 50, .Height = 30}
+        label.LabelTextList.Add(New LabelText(label.Model) With {.X = 10, .Y = 20, .Font = 1, .Content = "LOT [@[LOTTO;6;dx;0]]"})
+        Dim tsc As String = label.PrintToString(New ClassPrinterInterface(label.Model), New List(Of Common.stMacro) From {New Common.stMacro("@[LOTTO]", "42", "")}, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains(",""LOT [000042]""", tsc)
+    End Sub
+
+    <Fact>
+    Public Sub SerialLabel_KeepsItsSizeThroughItsEditor()
+        NewLabelFolder()
+        Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
+        Using editor As New frmEditEtichetteNew(False, label)
+            editor.Show()
+            Application.DoEvents()
+            Assert.Equal({50, 30}, {label.Width, label.Height})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Labels_AreClonedListedReloadedAndDeletedInTheManager()
         Dim folder As String = NewLabelFolder()
         Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
