@@ -39,8 +39,8 @@ Public Class EditorTests
         Personalization.Use_QRCode = True
     End Sub
 
-    Private Shared Function OpenEditor() As FormEditor
-        Dim editor As New FormEditor(New SVGDocument("label", 400, 300))
+    Private Shared Function OpenEditor(Optional label As SVGDocument = Nothing) As FormEditor
+        Dim editor As New FormEditor(If(label, New SVGDocument("label", 400, 300)))
         editor.WindowState = FormWindowState.Normal
         editor.Show()
         Application.DoEvents()
@@ -139,10 +139,7 @@ Public Class EditorTests
         Dim label As New SVGDocument("label", 200, 100)
         label.SubElements.Add(New RectangleElement("black") With {.X = 10, .Y = 10, .Width = 80, .Height = 80, .Fill = Color.Black, .Stroke = Color.Black})
         label.SubElements.Add(New RectangleElement("clear") With {.X = 0, .Y = 0, .Width = 200, .Height = 100, .Fill = Color.Transparent, .Stroke = Color.Black})
-        Using editor As New FormEditor(label)
-            editor.WindowState = FormWindowState.Normal
-            editor.Show()
-            Application.DoEvents()
+        Using editor As FormEditor = OpenEditor(label)
             Assert.Equal(Color.Black.ToArgb(), Simulate.Paint(Canvas(editor)).GetPixel(50, 50).ToArgb())
         End Using
     End Sub
