@@ -90,7 +90,8 @@ Public Class FormUpdate
             status(Language_Backup)
             Dim folder As String = UpdateManager.ApplicationFolder_PC
             ' Both paths in one form: Mono lists "/" paths where BackupsFolder holds "\".
-            Dim files As String() = Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Where(Function(f) Not f.Replace("\"c, "/"c).StartsWith(UpdateManager.BackupsFolder.Replace("\"c, "/"c))).ToArray()
+            Dim backups As String = UpdateManager.BackupsFolder.Replace("\"c, "/"c)
+            Dim files As String() = Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Where(Function(f) Not f.Replace("\"c, "/"c).StartsWith(backups)).ToArray()
             Directory.CreateDirectory(UpdateManager.BackupsFolder)
             Dim backup As String = Path.Combine(UpdateManager.BackupsFolder, String.Format("backup_{0:yyyy-MM-dd}_{1}.zip", Now, UpdateManager.ApplicationVersion))
             If Not CompressionUtils.GenerateArchive_ZIP(files, backup, folder) Then Return False

@@ -47,8 +47,9 @@ Module Program
             Dim typed As Decimal
             If Decimal.TryParse(line.Trim().Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, typed) Then
                 _Weight = typed
-                If push Then Send(Record() & vbCrLf)
-                Console.WriteLine("weight {0}", Record())
+                Dim reading As String = Record()
+                If push Then Send(reading & vbCrLf)
+                Console.WriteLine("weight {0}", reading)
             End If
         Loop
     End Sub
