@@ -27,10 +27,28 @@ Public Class FormConfiguration
         Me.Controls.AddRange({ucCommunication, txtName, btnOK})
         ucCommunication.Scale = New ClassScale
         AddHandler btnOK.Click, AddressOf btnOK_Click
+        AddHandler ucCommunication.GotSuccess, AddressOf ucCommunication_GotSuccess
+        AddHandler ucCommunication.GotInsuccess, AddressOf ucCommunication_GotInsuccess
+    End Sub
+
+    ''' <summary> Test Connection's result, shown as the wizard's own test shows it. </summary>
+    Private Sub ucCommunication_GotSuccess()
+        MsgBox(MultiLanguage("0320", "Bilancia Trovata"), MsgBoxStyle.Information, ModuleCustomization.NomeProgramma)
+    End Sub
+
+    Private Sub ucCommunication_GotInsuccess(ByVal ErrorMessage As String)
+        MsgBox(MultiLanguage("0321", "Nessuna Bilancia Trovata") & vbNewLine & ErrorMessage, MsgBoxStyle.Exclamation, ModuleCustomization.NomeProgramma)
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs)
-        If ScaleName = String.Empty OrElse Not ucCommunication.SaveConfiguration() Then Exit Sub
+        If ScaleName = String.Empty Then
+            MsgBox(MultiLanguage("0567", "Inserire il nome della bilancia!"), MsgBoxStyle.Exclamation, ModuleCustomization.NomeProgramma)
+            Exit Sub
+        End If
+        If Not ucCommunication.SaveConfiguration() Then
+            MsgBox(MultiLanguage("0344", "Inserire l'indirizzo IP e la Porta corretti!"), MsgBoxStyle.Exclamation, ModuleCustomization.NomeProgramma)
+            Exit Sub
+        End If
         Dim scale As New ClassScale
         scale.LoadScaleConfiguration(FOLDER_TEMP & "\Scale.xml")
         scale.Description = ScaleName

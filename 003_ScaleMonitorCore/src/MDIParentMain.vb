@@ -116,6 +116,19 @@ Public Class MDIParentMain
         ShowState(Scale, MultiLanguage("0565", "Risposta non valida"))
     End Sub
 
+    ''' <summary> A good reading shows the scale connected again; without a driver the driver's state stays. </summary>
+    Private Sub Scales_GotScaleData(ByVal Item As CommunicationInterface.ClassScale, ByVal CommandName As String, ByVal Value As String, ByVal XMLValueArray() As String, ByVal Parser As CommunicationInterface.ClassParser) Handles Scales.GotScaleData
+        If Parser IsNot Nothing Then ShowState(Item, MultiLanguage("0560", "Connessa"))
+    End Sub
+
+    Private Sub Scales_GotParser(ByVal Scale As CommunicationInterface.ClassScale) Handles Scales.GotParser
+        ShowState(Scale, MultiLanguage("0566", "Driver caricato"))
+    End Sub
+
+    Private Sub Scales_GotParserError(ByVal Scale As CommunicationInterface.ClassScale) Handles Scales.GotParserError
+        ShowState(Scale, MultiLanguage("0297", "Nessun driver compatibile trovato!"))
+    End Sub
+
     ''' <summary> The set-up wizard: a new activity for a new scale, saved and started on OK. </summary>
     Private Sub mnuWizard_Click(sender As Object, e As EventArgs)
         Dim a As New ClassActivity

@@ -251,7 +251,14 @@ Public Class ClassScale
                 End If
                 If _Running AndAlso _Port.CommunicationStatus = CommunicationStatus.Disconnected Then
                     If Scales IsNot Nothing Then Scales.ScaleDisconnection(Me)
-                    _Running = False
+                    ' The port's own reconnect, tried once a second until the scale is back.
+                    Do
+                        Thread.Sleep(1000)
+                        SyncLock _LineLock
+                            _Port.TryReconnect()
+                        End SyncLock
+                    Loop While _Running AndAlso _Port.CommunicationStatus = CommunicationStatus.Disconnected
+                    If _Running AndAlso Scales IsNot Nothing Then Scales.ScaleConnection(Me)
                 End If
             End While
         Catch ex As Exception

@@ -55,6 +55,34 @@ Public Class ScaleTests
     End Sub
 
     <Fact>
+    Public Sub Scale_ReadsAgainWhenItsStandInComesBack()
+        Dim port As Integer = StandIn.FreePort()
+        Dim scales As New ClassScales()
+        Dim scale As ClassScale = TcpScale(port)
+        scale.Parser = DemoParser()
+        scales.Add(scale)
+        Dim answers As New Concurrent.BlockingCollection(Of String)
+        AddHandler scale.GotAnswer, Sub(s, command, frame, parser) answers.Add(frame)
+        Dim disconnected As New ManualResetEventSlim()
+        AddHandler scales.GotDisconnection, Sub(s) disconnected.Set()
+        Dim answer As String = Nothing
+        Try
+            Using device As New StandIn("ScaleStandIn", "--tcp " & port & " --udp 0 --weight 1")
+                Assert.True(scale.StartDialog())
+                Assert.True(answers.TryTake(answer, 5000))
+            End Using
+            Assert.True(disconnected.Wait(10000))
+            Using device As New StandIn("ScaleStandIn", "--tcp " & port & " --udp 0 --weight 2")
+                Do
+                    Assert.True(answers.TryTake(answer, 10000))
+                Loop Until answer.Contains("+0002.000")
+            End Using
+        Finally
+            scale.StopDialog()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Scale_ReportsATimeoutWhenTheScaleIsSilent()
         Dim silent As New TcpListener(Net.IPAddress.Loopback, 0)
         silent.Start()
