@@ -352,6 +352,7 @@ Public Class ClassEtichetta
             ' The macros go into the serial elements for this print only: their templates stay.
             Dim texts As String() = LabelTextList.Select(Function(t) t.Content).ToArray()
             Dim bars As String() = LabelBarcodeList.Select(Function(b) b.Content).ToArray()
+            Dim readables As String() = LabelBarcodeList.Select(Function(b) If(b.TextLabel Is Nothing, Nothing, b.TextLabel.Content)).ToArray()
             Dim images As String() = LabelImageList.Select(Function(i) i.FileName).ToArray()
             Dim qrs As String() = LabelQrList.Select(Function(q) q.Testo).ToArray()
             Me.ReplaceMacros(MacrosVal)
@@ -435,6 +436,9 @@ Public Class ClassEtichetta
             End If
             For i As Integer = 0 To texts.Length - 1 : LabelTextList(i).Content = texts(i) : Next
             For i As Integer = 0 To bars.Length - 1 : LabelBarcodeList(i).Content = bars(i) : Next
+            For i As Integer = 0 To readables.Length - 1
+                If readables(i) IsNot Nothing Then LabelBarcodeList(i).TextLabel.Content = readables(i)
+            Next
             For i As Integer = 0 To images.Length - 1 : LabelImageList(i).FileName = images(i) : Next
             For i As Integer = 0 To qrs.Length - 1 : LabelQrList(i).Testo = qrs(i) : Next
             Return _Interface.Output
@@ -533,7 +537,7 @@ Public Class ClassEtichetta
                 If bar.ContentStructure.Count > 0 Then
                     'aggiornato e messo ciclo interno per asn 
                     If ProcessMacro(bar.Content, macro) <> bar.Content Then
-                        bar.Content = ProcessBarcodeStuct(bar, macro)
+                        bar.Content = ProcessBarcodeStuct(bar, MacrosVal)
                     End If
                 Else
                     ' An exact name is replaced with the raw value and no formatting. Names
@@ -544,6 +548,7 @@ Public Class ClassEtichetta
                         bar.Content = ProcessMacro(bar.Content, macro)
                     End If
                 End If
+                If bar.TextLabel IsNot Nothing Then bar.TextLabel.Content = ProcessMacro(bar.TextLabel.Content, macro)
             Next
 
             Dim img As LabelImage = Nothing
@@ -709,8 +714,11 @@ Public Class ClassEtichetta
                     curMacroReplacer.IncludeSeparator = True
                 End If
                 If elements.Length >= 8 AndAlso IsNumeric(elements(7)) Then
-                    If CInt(elements(7)) >= 0 Then 'valori negativi come input non sono consentiti
+                    If CInt(elements(7)) >= 0 Then
                         curMacroReplacer.MaximumLenght = CInt(elements(7))
+                    Else
+                        ' A negative maximum (-1 for a variable-length AI) means no truncation.
+                        curMacroReplacer.MaximumLenght = -1
                     End If
                 Else
                     ' -1 means no truncation.
@@ -795,12 +803,15 @@ Public Class ClassEtichetta
         End Try
     End Sub
     ''' <summary>
-    ''' Rebuilds the content from the structure template, applying only the given macro.
+    ''' Rebuilds the content from the structure template, applying every macro.
     ''' </summary>
-    Private Function ProcessBarcodeStuct(Barcode As LabelBarcode, Macro As Common.stMacro) As String
+    Private Function ProcessBarcodeStuct(Barcode As LabelBarcode, MacrosVal As List(Of Common.stMacro)) As String
         Dim result As String = ""
         For Each BarcodeElement As Common.stStructureElement In Barcode.ContentStructure
-            result &= ProcessMacro(BarcodeElement.MacroStr, Macro)
+            result &= BarcodeElement.MacroStr
+        Next
+        For Each macro As Common.stMacro In MacrosVal
+            result = ProcessMacro(result, macro)
         Next
         Return result
     End Function

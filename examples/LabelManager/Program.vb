@@ -23,6 +23,10 @@ Module Program
             Return
         End If
         Dim label As PrinterInterface.ClassEtichetta = PrinterInterface.Common.GetLabelFromName(args(0))
+        If label Is Nothing Then
+            Console.Error.WriteLine("No label is named " & args(0))
+            Environment.Exit(1)
+        End If
         Dim commands As String = label.PrintToString(New PrinterInterface.ClassPrinterInterface(label.Model), PrinterInterface.Common.Macros, 1, PrinterInterface.ClassEtichetta.enPrintMode.Full)
         Dim err As Exception = Nothing
         Using p As PrinterInterface.IPrinter = New PrinterInterface.Printer(args(1), CInt(args(2)))

@@ -60,6 +60,29 @@ Public Class LabelTests
     End Sub
 
     <Fact>
+    Public Sub Gs1Barcode_GetsEveryMacroOfItsStructure_AVariableLengthOneUncut()
+        Dim label As New ClassEtichetta With {.Name = "Bench", .Model = ClassPrinterInterface.ePrinterModel.TSC_LP542Plus, .Width = 50, .Height = 30}
+        Dim bar As New LabelBarcode With {.X = 10, .Y = 80, .Height = 50, .BarcodeType = ClassPrinterInterface.eBarcodeTypes.EAN128, .Content = "(3103)@[WEIGHT]|3(10)@[LOTTO]|0"}
+        bar.ContentStructure.Add(New Common.stStructureElement With {.MacroStr = "@[WEIGHT;6;sx; ;3;;True;6]"})
+        bar.ContentStructure.Add(New Common.stStructureElement With {.MacroStr = "@[LOTTO;20;sx; ;0;;True;-1]"})
+        label.LabelBarcodeList.Add(bar)
+        Dim macros As New List(Of Common.stMacro) From {New Common.stMacro("@[WEIGHT]", "12.5", ""), New Common.stMacro("@[LOTTO]", "42", "")}
+        Dim tsc As String = label.PrintToString(New ClassPrinterInterface(label.Model), macros, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains(",""12.500" & "42".PadRight(20) & """", tsc)
+    End Sub
+
+    <Fact>
+    Public Sub BarcodeReadableLine_GetsTheMacrosForThePrintAndKeepsItsTemplate()
+        Dim label As New ClassEtichetta With {.Name = "Bench", .Model = ClassPrinterInterface.ePrinterModel.TSC_LP542Plus, .Width = 50, .Height = 30}
+        Dim bar As New LabelBarcode With {.X = 10, .Y = 80, .Height = 50, .BarcodeType = ClassPrinterInterface.eBarcodeTypes.CODE128, .Content = "@[LOTTO;6;dx;0]",
+            .TextLabel = New LabelText(label.Model) With {.X = 15, .Y = 132, .Font = 1, .Content = "@[LOTTO;6;dx;0]"}}
+        label.LabelBarcodeList.Add(bar)
+        Dim tsc As String = label.PrintToString(New ClassPrinterInterface(label.Model), New List(Of Common.stMacro) From {New Common.stMacro("@[LOTTO]", "42", "")}, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Matches("TEXT [^\r\n]*""000042""", tsc)
+        Assert.Equal("@[LOTTO;6;dx;0]", bar.TextLabel.Content)
+    End Sub
+
+    <Fact>
     Public Sub SerialLabel_KeepsItsSizeThroughItsEditor()
         NewLabelFolder()
         Dim label As ClassEtichetta = SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus)
