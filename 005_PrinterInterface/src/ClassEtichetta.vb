@@ -537,7 +537,7 @@ Public Class ClassEtichetta
                 If bar.ContentStructure.Count > 0 Then
                     'aggiornato e messo ciclo interno per asn 
                     If ProcessMacro(bar.Content, macro) <> bar.Content Then
-                        bar.Content = ProcessBarcodeStuct(bar, MacrosVal)
+                        bar.Content = ProcessStructure(bar.ContentStructure, MacrosVal)
                     End If
                 Else
                     ' An exact name is replaced with the raw value and no formatting. Names
@@ -803,12 +803,14 @@ Public Class ClassEtichetta
         End Try
     End Sub
     ''' <summary>
-    ''' Rebuilds the content from the structure template, applying every macro.
+    ''' Rebuilds a text's or a barcode's content from its structure template, applying every macro.
     ''' </summary>
-    Private Function ProcessBarcodeStuct(Barcode As LabelBarcode, MacrosVal As List(Of Common.stMacro)) As String
+    Private Function ProcessStructure(ContentStructure As List(Of Common.stStructureElement), MacrosVal As List(Of Common.stMacro)) As String
         Dim result As String = ""
-        For Each BarcodeElement As Common.stStructureElement In Barcode.ContentStructure
-            result &= BarcodeElement.MacroStr
+        ' Per ogni elemento (es. 400VEST-TNT-BCO-L)
+        For Each StructureElement As Common.stStructureElement In ContentStructure
+            ' Qui ci sarà qualcosa del tipo [Ordine];[5.5.1.1]
+            result &= StructureElement.MacroStr
         Next
         For Each macro As Common.stMacro In MacrosVal
             result = ProcessMacro(result, macro)
@@ -823,15 +825,7 @@ Public Class ClassEtichetta
         Dim tmpSerial As String = ""
 
         If (txt.ContentStructure.Count > 0) Then
-            ' Per ogni TextElement (es. 400VEST-TNT-BCO-L)
-            For Each TextElement As Common.stStructureElement In txt.ContentStructure
-                ' Qui ci sarà qualcosa del tipo [Ordine];[5.5.1.1]
-                tmpSerial &= TextElement.MacroStr
-            Next
-
-            For Each macro As Common.stMacro In MacrosVal
-                tmpSerial = ProcessMacro(tmpSerial, macro)
-            Next
+            tmpSerial = ProcessStructure(txt.ContentStructure, MacrosVal)
         Else ' Sostituisce solo macro (es. [Ordine];[6]) 
             tmpSerial = txt.Content
             For Each macro As Common.stMacro In MacrosVal
