@@ -157,7 +157,16 @@ namespace Communication
         /// </summary>
         private void EndReadCallBack(IAsyncResult result)
         {
-            int read = _pipeServer.EndRead(result);
+            int read;
+            try
+            {
+                read = _pipeServer.EndRead(result);
+            }
+            catch (Exception ex)
+            {
+                System.Diagnostics.Debug.WriteLine("Pipe Server -> EndReadCallBack() Exception: " + ex.Message);
+                return;
+            }
             if (read > 0)
             {
                 byte[] buffResult = new byte[read];
@@ -177,6 +186,8 @@ namespace Communication
                 // The order matters here: the event fires, the old stream is closed, then a fresh
                 // stream is created and a wait is started so another client can connect.
                 onClientDisconnect();
+                if (_isStopping)
+                    return;
                 Stop();
                 CreateServer(this.ServerName, _maxInstances);
                 this.Start();
