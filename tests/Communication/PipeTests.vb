@@ -19,12 +19,16 @@ Public Class PipeTests
                                        End SyncLock
                                    End Sub
         server.Start()
-        Dim client As New TransmissionPipeClient(New TransmissionParams(name, False))
+        Dim client As New TransmissionPipeClient(New TransmissionParams(name, False)) With {.ReadTimeout = 300}
         Try
             Assert.True(client.Connect())
             Assert.True(client.Send("SCLIST"))
             Assert.True(gotLine.Wait(5000))
             Assert.Equal("SCLIST" & vbCrLf, received.ToString())
+            ' An answer that comes after a read timed out is read by the next read.
+            Assert.Equal("", client.ReadString())
+            server.Send(Encoding.ASCII.GetBytes("S1" & vbCrLf))
+            Assert.Equal("S1" & vbCrLf, client.ReadString())
         Finally
             client.Disconnect()
             server.Stop()

@@ -52,6 +52,7 @@ namespace Communication.Transmission
                 // "." means the local machine. Asynchronous is required for the BeginRead used in
                 // Read.
                 _client = new NamedPipeClientStream(".", base.Params.PIPE_Name, PipeDirection.InOut, PipeOptions.Asynchronous);
+                _pendingRead = null;
 
                 try
                 {
@@ -132,8 +133,14 @@ namespace Communication.Transmission
                     if (_sent) break;
                     System.Threading.Thread.Sleep(10);
                 }
-                if (t.IsAlive) t.Abort();
-                return _sent;
+                bool sent = _sent;
+                if (!sent)
+                {
+                    // Closing the pipe ends the blocked write before another send can start.
+                    _client.Dispose();
+                    t.Join();
+                }
+                return sent;
             }
             else return false;
         }
@@ -149,8 +156,12 @@ namespace Communication.Transmission
             {
                 try
                 {
-                    b = (byte)_client.ReadByte();
-                    ret = true;
+                    int v = _client.ReadByte();
+                    if (v >= 0)
+                    {
+                        b = (byte)v;
+                        ret = true;
+                    }
                 }
                 catch (Exception)
                 {
@@ -164,6 +175,7 @@ namespace Communication.Transmission
 
         }
         private int readed = 0;
+        private IAsyncResult _pendingRead = null;
         /// <summary>
         /// Reads chunks of up to 2048 bytes and appends each one. It stops when the data ends with
         /// the terminator or when no bytes arrive within ReadTimeout. Whatever was collected is
@@ -177,19 +189,28 @@ namespace Communication.Transmission
             {
                 do
                 {
-                    _bufferIN = new byte[2048];
+                    if (_pendingRead == null)
+                    {
+                        _bufferIN = new byte[2048];
+                        _pendingRead = _client.BeginRead(_bufferIN, 0, _bufferIN.Length, null, null);
+                    }
 
                     System.Diagnostics.Stopwatch t = new System.Diagnostics.Stopwatch();
                     t.Start();
                     readed = 0;
-                    IAsyncResult ar = _client.BeginRead(_bufferIN, 0, _bufferIN.Length, new AsyncCallback(Read_callback), null);
+                    IAsyncResult ar = _pendingRead;
                     DateTime stopTime = DateTime.Now.AddMilliseconds(this.ReadTimeout);
                     while (DateTime.Now < stopTime)
                     {
-                        if (readed > 0) break;
+                        if (ar.IsCompleted) break;
                         System.Threading.Thread.Sleep(10);
                     }
                     t.Stop();
+                    if (ar.IsCompleted)
+                    {
+                        _pendingRead = null;
+                        readed = _client.EndRead(ar);
+                    }
 
                     if (readed > 0)
                     {
@@ -236,7 +257,7 @@ namespace Communication.Transmission
 
         #region Transmissions with Background Tasks
         /// <summary>
-        /// Read polls readed as its signal; it is set here to the byte count from EndRead.
+        /// Sets readed to the byte count from EndRead.
         /// </summary>
         private void Read_callback(IAsyncResult ar)
         {
