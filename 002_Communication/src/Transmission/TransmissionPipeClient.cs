@@ -256,17 +256,6 @@ namespace Communication.Transmission
         #endregion
 
         #region Transmissions with Background Tasks
-        /// <summary>
-        /// Sets readed to the byte count from EndRead.
-        /// </summary>
-        private void Read_callback(IAsyncResult ar)
-        {
-            readed = 0;
-            if (_client != null) readed = _client.EndRead(ar);
-            Array.Resize<byte>(ref _bufferIN, readed);
-        }
-
-
         private bool _sent = false;
         private void Send_callback(IAsyncResult ar)
         {
