@@ -357,7 +357,8 @@ Public Module ModuleCrypto
         Next
 
         If Nc > 0 Then
-            mstr &= "-" & Right(StrIn, CInt(Nc))
+            If Ngrp > 0 Then mstr &= "-"
+            mstr &= Right(StrIn, CInt(Nc))
         End If
 
         Return mstr
