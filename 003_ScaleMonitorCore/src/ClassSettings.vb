@@ -318,8 +318,11 @@ Public Class ClassSettings
 
             ' Closing in Finally releases the file handle even when Serialize throws.
             If Not aStream Is Nothing Then
-                aStream.Flush()
-                aStream.Close()
+                Try
+                    aStream.Flush()
+                Finally
+                    aStream.Close()
+                End Try
             End If
 
         End Try
@@ -346,9 +349,9 @@ Public Class ClassSettings
             sFileInfo = New FileInfo(FileName)
             If sFileInfo.Exists Then
 
-                ' This constructor opens the file for read/write access, so a read-only settings
-                ' file fails here and the defaults are used.
-                aStream = New FileStream(FileName, FileMode.Open)
+                ' The file is opened for read access only, so a read-only settings file can be
+                ' loaded.
+                aStream = New FileStream(FileName, FileMode.Open, FileAccess.Read)
 
                 'deserializza
                 Result = DirectCast(aSerializer.Deserialize(aStream), ClassSettings)
