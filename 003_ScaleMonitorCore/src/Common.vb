@@ -366,18 +366,22 @@ Public Module Common
             'file esiste procedo
             For Each node As Xml.XmlNode In xdo.FirstChild.ChildNodes
                 If node.Name.ToUpper.Trim = "FONT" Then
-                    Dim font As New SVGEditor.CustomFont(node.Attributes.GetNamedItem("code").InnerText.Trim)
-                    font.Family = node.Attributes.GetNamedItem("family").InnerText
-                    font.Width = node.Attributes.GetNamedItem("width").InnerText.Replace(".", DECIMAL_SEPARATOR)
-                    font.Height = node.Attributes.GetNamedItem("height").InnerText.Replace(".", DECIMAL_SEPARATOR)
-                    font.Style = node.Attributes.GetNamedItem("style").InnerText.Trim
-                    font.Description = MultiLanguage(node.Attributes.GetNamedItem("tag").InnerText, node.InnerText.Trim)
-                    SVGEditor.Personalization.Fonts.Add(font)
+                    Try
+                        Dim font As New SVGEditor.CustomFont(node.Attributes.GetNamedItem("code").InnerText.Trim)
+                        font.Family = node.Attributes.GetNamedItem("family").InnerText
+                        font.Width = node.Attributes.GetNamedItem("width").InnerText.Replace(".", DECIMAL_SEPARATOR)
+                        font.Height = node.Attributes.GetNamedItem("height").InnerText.Replace(".", DECIMAL_SEPARATOR)
+                        font.Style = node.Attributes.GetNamedItem("style").InnerText.Trim
+                        font.Description = MultiLanguage(node.Attributes.GetNamedItem("tag").InnerText, node.InnerText.Trim)
+                        SVGEditor.Personalization.Fonts.Add(font)
+                    Catch exFont As Exception
+                        Debug.WriteLine("ERRORE FONT: " & exFont.Message & " " & exFont.StackTrace)
+                    End Try
                 End If
             Next
 
         Catch ex As Exception
-
+            Debug.WriteLine("ERRORE FILE FONT: " & ex.Message & " " & ex.StackTrace)
 
         End Try
 
