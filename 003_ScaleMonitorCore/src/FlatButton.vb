@@ -104,7 +104,7 @@ Public Class FlatButton
             Return _BorderWidth
         End Get
         Set(ByVal value As Integer)
-            If _BorderWidth <= MyBase.Height AndAlso Not _BorderWidth > MyBase.Width Then
+            If value <= MyBase.Height AndAlso Not value > MyBase.Width Then
                 _BorderWidth = value
             Else
                 _BorderWidth = 1
@@ -196,6 +196,7 @@ Public Class FlatButton
                 Dim lgBrush2 As New LinearGradientBrush(tRectangle2, BackColor, Color.White, LinearGradientMode.Vertical)
                 g.FillRectangle(lgBrush2, tRectangle2)
 
+                lgBrush1.Dispose()
                 lgBrush2.Dispose()
                 lgBrush2 = Nothing
             Case eStyle.Vista
@@ -206,7 +207,9 @@ Public Class FlatButton
                 Dim tRectangle As New Rectangle(0, 0, ClientSize.Width, ClientSize.Height / 2)
                 Dim lgBrush As New LinearGradientBrush(tRectangle, MyColor, BackColor, LinearGradientMode.Vertical)
                 g.FillRectangle(lgBrush, tRectangle)
-                g.FillRectangle(New SolidBrush(BackColor), 0, ClientSize.Height \ 2, ClientSize.Width, ClientSize.Height \ 2)
+                Using sb As New SolidBrush(BackColor)
+                    g.FillRectangle(sb, 0, ClientSize.Height \ 2, ClientSize.Width, ClientSize.Height \ 2)
+                End Using
 
                 lgBrush.Dispose()
                 lgBrush = Nothing
@@ -215,7 +218,9 @@ Public Class FlatButton
         If Not Enabled Then
             ' The semi-transparent grey covers only the background, because the image and text are
             ' drawn after this method returns.
-            g.FillRectangle(New SolidBrush(Color.FromArgb(200, 161, 161, 161)), 0, 0, ClientSize.Width, ClientSize.Height)
+            Using sb As New SolidBrush(Color.FromArgb(200, 161, 161, 161))
+                g.FillRectangle(sb, 0, 0, ClientSize.Width, ClientSize.Height)
+            End Using
         End If
     End Sub
 
@@ -274,7 +279,9 @@ Public Class FlatButton
                 TextX = Width - g.MeasureString(Text, Font, Integer.MaxValue).Width - 2
         End Select
 
-        g.DrawString(Text, Font, New SolidBrush(ForeColor), TextX, TextY)
+        Using sb As New SolidBrush(ForeColor)
+            g.DrawString(Text, Font, sb, TextX, TextY)
+        End Using
     End Sub
 
     Private Sub DrawBorder(ByRef g As Graphics)
@@ -307,7 +314,7 @@ Public Class FlatButton
         Get
             ' The flag OR-ed in is WS_EX_COMPOSITED, which paints the window and its children
             ' double-buffered as one.
-            If System.Environment.OSVersion.Version.Major >= 6 AndAlso System.Environment.OSVersion.Version.Minor >= 1 Then
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 'Best control flicker
                 Dim cp As System.Windows.Forms.CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
