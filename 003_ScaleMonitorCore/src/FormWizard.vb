@@ -122,9 +122,9 @@ Partial Public Class FormWizard
             End If
         End If
         If rdbTCPIP.Checked Then
-            ' Both IP and port must be non-empty. The port text is converted to Integer
-            ' implicitly, so it must be numeric.
-            If txtIP.Text <> "" And txtPorta.Text <> "" Then
+            ' Both IP and port must be non-empty, and the port text must be a valid Integer.
+            Dim portaTest As Integer
+            If txtIP.Text <> "" And Integer.TryParse(txtPorta.Text, portaTest) Then
                 INDIRIZZOIP = txtIP.Text
                 PORTAIP = txtPorta.Text
                 p = New ClassTCPCommunication(txtIP.Text, txtPorta.Text, False, Nothing, Nothing)
@@ -139,6 +139,7 @@ Partial Public Class FormWizard
         Me.Cursor = Cursors.WaitCursor
 
 
+        Try
         p.Connect("")
         Dim chhh As String = String.Empty
         ' The RS-485 address is passed to TestaPorta only when the box is checked and the address
@@ -185,7 +186,7 @@ Partial Public Class FormWizard
                                     ' counts only the payload.
                                     chhh = chhh.Substring(0, chhh.Length - 2)
                                 End If
-                                If chk485.Checked Then
+                                If chk485.Checked AndAlso chhh.Length >= 2 Then
                                     ' With RS-485 the first two characters are also removed before
                                     ' the length check.
                                     chhh = chhh.Substring(2)
@@ -237,6 +238,11 @@ Partial Public Class FormWizard
             End If
             GoTo ___FINE
         End If
+        Catch
+            Me.Cursor = Cursors.Default
+            p.Disconnect("")
+            Throw
+        End Try
 
 ___NONTROVATA:
         Me.Cursor = Cursors.Default
@@ -322,8 +328,10 @@ ___FINE:
         ' DrawItem can arrive with index -1, meaning no item; then only the background is drawn.
         If e.Index >= 0 Then
 
-            e.Graphics.DrawString(ddlSeparatore.Items(e.Index).ToString(), ddlSeparatore.Font,
-                                  New SolidBrush(e.ForeColor), e.Bounds.X + 2, e.Bounds.Y + 2)
+            Using br As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(ddlSeparatore.Items(e.Index).ToString(), ddlSeparatore.Font,
+                                      br, e.Bounds.X + 2, e.Bounds.Y + 2)
+            End Using
 
             Dim h As String = String.Empty
 
