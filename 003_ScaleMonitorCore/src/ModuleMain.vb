@@ -91,7 +91,7 @@ Public Module ModuleMain
 		If Not Common.SERVICE_MODE Then
 			If FindService("ScalemonitorCore", True) Then
 				Dim txt As String = Common.MultiLanguage("0522", "ATTENZIONE:{0}Il programma è già presente in modalità servizio.{0}Si desidera interrompere il servizio per avviare il programma?").Replace("{0}", ControlChars.CrLf)
-				Select Case MsgBox(txt, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, ModuleCustomization.NomeProgramma)
+				Select Case MsgBox(txt, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, ModuleCustomization.NomeProgramma)
 					Case MsgBoxResult.Yes
 						If Common.IsUserAdministrator() Then
 							' stop the service
@@ -233,10 +233,15 @@ Public Module ModuleMain
 	End Sub
 
 	Private Sub StopService(ByVal serviceName As String)
-		' Does not wait for the service to stop, so the main window can open while the service is
-		' still shutting down; sc stop needs administrator rights, hence the check before calling
-		' it.
-		Diagnostics.Process.Start("cmd", "/c sc stop " & serviceName)
+		' Waits for the service to reach the Stopped state before returning, so the main window
+		' does not open while the service is still shutting down; sc stop needs administrator
+		' rights, hence the check before calling it.
+		Using p As Diagnostics.Process = Diagnostics.Process.Start("cmd", "/c sc stop " & serviceName)
+			p.WaitForExit()
+		End Using
+		Using controller As New ServiceController(serviceName)
+			controller.WaitForStatus(ServiceControllerStatus.Stopped)
+		End Using
 	End Sub
 
 End Module
