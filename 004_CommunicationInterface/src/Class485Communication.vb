@@ -116,6 +116,7 @@ Public Class Class485Communication
         ' The event is raised before _State changes, so handlers still see the previous state.
         RaiseEvent GotDisconnection(Me)
         _State = ClassScale.CommunicationStatus.Disconnected
+        Return True
     End Function
 
     Public Sub TryReconnect() Implements InterfacePort.TryReconnect
@@ -152,12 +153,14 @@ Public Class Class485Communication
             Dim dati() As Byte = Enc.GetBytes(Value)
             ' Without a manager the value is discarded and nothing is sent.
             Manager.AddCommand(New Class485QueuedCommand(Me, dati))
+            Return True
         End If
     End Function
 
     Public Function WriteBytes(ByVal Value As Byte()) As Boolean Implements InterfacePort.WriteBytes
         If Not Manager Is Nothing Then
             Manager.AddCommand(New Class485QueuedCommand(Me, Value))
+            Return True
         End If
     End Function
 
