@@ -257,8 +257,13 @@ Public Class ClassAPISerialPort
 
     Public Sub New(ByRef RS232 As ClassAPIRS232)
         _RS232 = RS232
-        ' Only the buffer size is set here. Port, BaudRate and the other fields keep their
-        ' defaults, and Connect applies those defaults to the new port object.
+        _Port = RS232.Port
+        _Baudrate = RS232.BaudRate
+        _DataBit = RS232.DataBit
+        _Parity = RS232.Parity
+        _StopBit = RS232.StopBit
+        ' Only the buffer size is set here. Port, BaudRate and the other fields are copied
+        ' from the given object, and Connect applies them to the new port object.
         _RS232.BufferSize = BUFSIZE
     End Sub
 
@@ -312,6 +317,7 @@ Public Class ClassAPISerialPort
         ' Any existing port object is closed and replaced. The instance given to New(RS232) is
         ' not kept, and neither are changes made through SetBaudRate or BufferSize.
         Try
+            Dim oldPort As ClassAPIRS232 = _RS232
 
             If (Not _RS232 Is Nothing) Then
                 If (_RS232.IsOpen) Then
@@ -321,15 +327,15 @@ Public Class ClassAPISerialPort
             End If
 
             _RS232 = New ClassAPIRS232
-            ' Settings come from the fields saved by the constructor, not from the old port
-            ' object.
+            ' Settings come from the fields saved by the constructor; only the timeout is
+            ' taken from the old port object.
             _RS232.Port = _Port
             _RS232.BaudRate = _Baudrate
             _RS232.DataBit = _DataBit
             _RS232.Parity = _Parity
             _RS232.StopBit = _StopBit
             _RS232.BufferSize = BUFSIZE
-            _RS232.Timeout = ReadTimeOut
+            If (oldPort IsNot Nothing) Then _RS232.Timeout = oldPort.Timeout
             _RS232.Open()
             _ConnectionState = ClassScale.CommunicationStatus.Connected
             Return True
@@ -352,7 +358,7 @@ Public Class ClassAPISerialPort
         ' There is no Try here, so an error from Close reaches the caller and the state stays
         ' unchanged. ErrorMessage is never set, and the result is always True when Close
         ' returns.
-        _RS232.Close()
+        If (_RS232 IsNot Nothing) Then _RS232.Close()
         _ConnectionState = ClassScale.CommunicationStatus.Disconnected
         Return True
     End Function
@@ -401,17 +407,17 @@ Public Class ClassAPISerialPort
             _RS232.Timeout = ReadTimeOut
 
             ' A write that throws is retried after 10 ms. The loop ends once a write returns
-            ' without error.
+            ' without error, or after more than 10 failed writes.
             While Not ret
                 Try
                     Dim data() As Byte = Enc.GetBytes(Value)
                     _RS232.Write(data)
                     ret = True
+                Catch ex As Exception
                     NumLoop = NumLoop + 1
                     If NumLoop > 10 Then
                         Exit While
                     End If
-                Catch ex As Exception
                     Thread.Sleep(10)
                 End Try
             End While
@@ -436,16 +442,16 @@ Public Class ClassAPISerialPort
             _RS232.Timeout = ReadTimeOut
 
             ' Same retry rule as Write: wait 10 ms after each exception, stop after the first
-            ' write that returns.
+            ' write that returns or after more than 10 failed writes.
             While Not ret
                 Try
                     _RS232.Write(data)
                     ret = True
+                Catch ex As Exception
                     NumLoop = NumLoop + 1
                     If NumLoop > 10 Then
                         Exit While
                     End If
-                Catch ex As Exception
                     Thread.Sleep(10)
                 End Try
             End While
