@@ -221,6 +221,11 @@ Public Class ClassCOMCommunication
                 Return True
             Catch ex As Exception
                 ErrorMessage = ex.Message
+                _ConnectionState = CommunicationStatus.Disconnected
+                Try
+                    If _SerialPort IsNot Nothing Then _SerialPort.Dispose()
+                Catch
+                End Try
                 RaiseEvent GotDisconnectionError(Me, ex.Message)
                 Return False
             End Try
