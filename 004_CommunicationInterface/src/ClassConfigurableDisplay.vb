@@ -169,13 +169,15 @@ Public Class ClassConfigurableDisplay
                                         ' answer empty.
                                         Dim VValue As Double = PCommand.GetParameter(field.Value).Value.Replace("PT", "")
                                         Dim VValue2 As Double = PCommand.GetParameter(field.Value2).Value.Replace("PT", "")
+                                        Dim VFormat As String = If(field.Precision >= 0, "F" & field.Precision.ToString(), "F3")
                                         Select Case field.Operation
-                                            ' Three decimals with a dot separator in any culture,
+                                            ' The configured number of decimals (three when none is
+                                            ' given) with a dot separator in any culture,
                                             ' e.g. 1,5 + 2 gives "3.500".
-                                            Case "+" : VAnswer &= (VValue + VValue2).ToString("F3").Replace(",", ".")
-                                            Case "-" : VAnswer &= (VValue - VValue2).ToString("F3").Replace(",", ".")
-                                            Case "*" : VAnswer &= (VValue * VValue2).ToString("F3").Replace(",", ".")
-                                            Case "/" : VAnswer &= (VValue / VValue2).ToString("F3").Replace(",", ".")
+                                            Case "+" : VAnswer &= (VValue + VValue2).ToString(VFormat).Replace(",", ".")
+                                            Case "-" : VAnswer &= (VValue - VValue2).ToString(VFormat).Replace(",", ".")
+                                            Case "*" : VAnswer &= (VValue * VValue2).ToString(VFormat).Replace(",", ".")
+                                            Case "/" : VAnswer &= (VValue / VValue2).ToString(VFormat).Replace(",", ".")
                                             ' An unknown operator discards everything built so
                                             ' far.
                                             Case Else : Return ""
