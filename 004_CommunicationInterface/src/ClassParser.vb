@@ -226,7 +226,7 @@ Imports System.IO
     ''' exception reaches the caller.
     ''' </summary>
     Public Shared Function DeSerializeParser(ByVal _StrFilePath As String) As ClassParser
-        Dim fs As FileStream
+        Dim fs As FileStream = Nothing
         Dim xSerialiser As XmlSerializer = New XmlSerializer(GetType(ClassParser))
         Dim _CntConfig As ClassParser = Nothing
 
@@ -245,6 +245,10 @@ Imports System.IO
             _CntConfig = Nothing
         Finally
             xSerialiser = Nothing
+            If Not fs Is Nothing Then
+                fs.Close()
+                fs = Nothing
+            End If
         End Try
 
         Return _CntConfig
@@ -512,18 +516,16 @@ Imports System.IO
             Dim Index As Integer = -1
             Dim _Parameter As ClassParameter = GetParameter(_Name)
 
-            Index = _ParametersList.IndexOf(_Parameter)
+            If _ParametersList IsNot Nothing Then Index = _ParametersList.IndexOf(_Parameter)
 
             Return Index
         End Function
 
         Public Function Compare(ByVal x As ClassCommand, ByVal y As ClassCommand) As Integer Implements System.Collections.Generic.IComparer(Of ClassCommand).Compare
-            Dim ComparisonResult As Boolean = False
+            Dim ComparisonResult As Integer = String.CompareOrdinal(x.CommandName, y._CommandName)
 
-            If x.CommandName = y._CommandName Then
-                If x.CommandLenght = y._CommandLenght Then
-                    ComparisonResult = True
-                End If
+            If ComparisonResult = 0 Then
+                ComparisonResult = x.CommandLenght.CompareTo(y._CommandLenght)
             End If
 
             Return ComparisonResult
@@ -812,13 +814,12 @@ Imports System.IO
         End Function
 
         Public Function Compare(ByVal x As ClassParameter, ByVal y As ClassParameter) As Integer Implements System.Collections.Generic.IComparer(Of ClassParameter).Compare
-            Dim ComparisonResult As Boolean = False
+            Dim ComparisonResult As Integer = String.CompareOrdinal(x.ParameterName, y._ParameterName)
 
-            If x.ParameterName = y._ParameterName Then
-                If x._ParameterStartIndex = y._ParameterStartIndex Then
-                    If x._ParameterLenght = y._ParameterLenght Then
-                        ComparisonResult = True
-                    End If
+            If ComparisonResult = 0 Then
+                ComparisonResult = x._ParameterStartIndex.CompareTo(y._ParameterStartIndex)
+                If ComparisonResult = 0 Then
+                    ComparisonResult = x._ParameterLenght.CompareTo(y._ParameterLenght)
                 End If
             End If
 
