@@ -274,9 +274,11 @@ Public Class ClassScales
                 If _FileInfo.Exists Then
                     CS = New ClassScale()
                     RaiseEvent GotNewScale(CS, FileName)
-                    SetText(CS)
-                    Add(CS)
-                    Debug.WriteLine("-------------> Aggiunta Bilancia: " + CS.Description + " - " + CS.Address485)
+                    If Not CS Is Nothing Then
+                        SetText(CS)
+                        Add(CS)
+                        Debug.WriteLine("-------------> Aggiunta Bilancia: " + CS.Description + " - " + CS.Address485)
+                    End If
                 End If
             Catch ex As Exception
                 LOG_FILE.FileLog(ex)
