@@ -10,15 +10,9 @@ Public Class ClassTCPListener
     Private _IPHostInfo As IPHostEntry = Nothing
     Private _IPAddress As IPAddress = Nothing
     Private _LocalEndPoint As IPEndPoint = Nothing
-    ''' <summary>
-    ''' VB sizes the array by upper bound, so this holds BUFF_SIZE + 1 = 1025 bytes.
-    ''' </summary>
-    Private _Buffer(BUFF_SIZE) As Byte
     Private _ConnectionState As ClassScale.CommunicationStatus = ClassScale.CommunicationStatus.OffLine
     Private _CommandTerminator As String = String.Empty
     Private _ReceivingSuffix As String = String.Empty
-    Private _ReceivedStringBuffer As String = String.Empty
-    Private _Command As String = String.Empty
     Private _Answer As String = String.Empty
     Private _Accept As Boolean = False
     Public ReadOnly Property CommunicationStatus() As ClassScale.CommunicationStatus
@@ -49,7 +43,6 @@ Public Class ClassTCPListener
                         Exit For
                     End If
                 Next
-                _ReceivedStringBuffer = String.Empty
                 _LocalEndPoint = New IPEndPoint(_IPAddress, TCPPort)
                 _Listener.Bind(_LocalEndPoint)
                 _Listener.Listen(MaxPendingConnectionQueueLenght)
@@ -59,8 +52,8 @@ Public Class ClassTCPListener
                 Dim T As New System.Threading.Thread(AddressOf Listen)
                 ' A background thread does not keep the process alive on exit.
                 T.IsBackground = True
-                T.Start() : RaiseEvent OnLine()
                 _ConnectionState = ClassScale.CommunicationStatus.OnLine
+                T.Start() : RaiseEvent OnLine()
                 Return True
             Catch Ex As Exception
                 FileLog(Ex)
@@ -95,17 +88,27 @@ Public Class ClassTCPListener
             ' Accept blocks. Closing the listener makes it throw, and the empty catch ends this
             ' thread.
             While _Accept
-                Dim NewClient As New Socket(_Listener.AddressFamily, _Listener.SocketType, _Listener.ProtocolType)
+                Dim NewClient As Socket = Nothing
                 NewClient = _Listener.Accept : RaiseEvent ClientConnected(NewClient)
-                NewClient.BeginReceive(_Buffer, 0, _Buffer.Length, SocketFlags.None, New AsyncCallback(AddressOf Me.ReceiveCallBack), NewClient)
+                Dim State As New ClientState With {.Client = NewClient}
+                NewClient.BeginReceive(State.Buffer, 0, State.Buffer.Length, SocketFlags.None, New AsyncCallback(AddressOf Me.ReceiveCallBack), State)
             End While
         Catch Ex As Exception
         End Try
     End Sub
+    Private Class ClientState
+        Public Client As Socket
+        ''' <summary>
+        ''' VB sizes the array by upper bound, so this holds BUFF_SIZE + 1 = 1025 bytes.
+        ''' </summary>
+        Public Buffer(BUFF_SIZE) As Byte
+        Public Received As String = String.Empty
+    End Class
     Private Sub ReceiveCallBack(ByVal InterfaceAsyncResult As IAsyncResult)
         Dim Disconnect As Boolean = False
         Try
-            Dim InterfaceSocket = CType(InterfaceAsyncResult.AsyncState, Socket)
+            Dim State = CType(InterfaceAsyncResult.AsyncState, ClientState)
+            Dim InterfaceSocket = State.Client
             Dim BytesReceived As Integer = InterfaceSocket.EndReceive(InterfaceAsyncResult)
             Dim ByteIP As Byte() = CType(InterfaceSocket.RemoteEndPoint, IPEndPoint).Address.GetAddressBytes
             Dim Cnt As Integer = 0
@@ -116,28 +119,32 @@ Public Class ClassTCPListener
             Next
             If RemoteAddress.EndsWith(".") Then RemoteAddress = RemoteAddress.Substring(0, RemoteAddress.LastIndexOf("."))
             RemotePort = CType(InterfaceSocket.RemoteEndPoint, IPEndPoint).Port.ToString
-            ' Once over 255 characters, only text from the last suffix onward is kept.
-            If _ReceivedStringBuffer.Length > 255 Then _ReceivedStringBuffer = _ReceivedStringBuffer.Substring(_ReceivedStringBuffer.LastIndexOf(_ReceivingSuffix))
+            ' Once over 255 characters, only text from the last suffix onward is kept, or none if there is no suffix.
+            If State.Received.Length > 255 Then State.Received = If(State.Received.LastIndexOf(_ReceivingSuffix) < 0, String.Empty, State.Received.Substring(State.Received.LastIndexOf(_ReceivingSuffix)))
             ' Zero bytes means the peer closed. No new receive is posted, so that client gets no
             ' further commands.
             If BytesReceived > 0 Then
-                _ReceivedStringBuffer &= System.Text.Encoding.ASCII.GetString(_Buffer, 0, BytesReceived)
-                If _ReceivingSuffix IsNot Nothing AndAlso _ReceivedStringBuffer.IndexOf(_ReceivingSuffix) <> -1 Then
+                State.Received &= System.Text.Encoding.ASCII.GetString(State.Buffer, 0, BytesReceived)
+                While _ReceivingSuffix IsNot Nothing AndAlso State.Received.IndexOf(_ReceivingSuffix) <> -1
                     Dim dtnow As Date = Now
-                    ' Only the first command is taken per receive. With suffix CRLF, "W1" CRLF
-                    ' "W2" CRLF gives "W1" and leaves "W2" CRLF buffered.
-                    _Command = _ReceivedStringBuffer.Substring(0, _ReceivedStringBuffer.IndexOf(_ReceivingSuffix))
-                    _ReceivedStringBuffer = _ReceivedStringBuffer.Substring(_ReceivedStringBuffer.IndexOf(_ReceivingSuffix) + _ReceivingSuffix.Length)
-                    RaiseEvent GotCommand(InterfaceSocket, _Command)
-                End If
+                    ' Every complete command is taken per receive. With suffix CRLF, "W1" CRLF
+                    ' "W2" CRLF gives "W1" and then "W2".
+                    Dim Command As String = State.Received.Substring(0, State.Received.IndexOf(_ReceivingSuffix))
+                    State.Received = State.Received.Substring(State.Received.IndexOf(_ReceivingSuffix) + _ReceivingSuffix.Length)
+                    RaiseEvent GotCommand(InterfaceSocket, Command)
+                    If _ReceivingSuffix.Length = 0 Then Exit While
+                End While
                 ' After StopListen clears _Accept, the next data disconnects the client instead of
                 ' re-arming.
                 If _Accept Then
-                    InterfaceSocket.BeginReceive(_Buffer, 0, _Buffer.Length, SocketFlags.None, New AsyncCallback(AddressOf Me.ReceiveCallBack), InterfaceSocket)
+                    InterfaceSocket.BeginReceive(State.Buffer, 0, State.Buffer.Length, SocketFlags.None, New AsyncCallback(AddressOf Me.ReceiveCallBack), State)
                 Else
                     InterfaceSocket.Disconnect(False)
+                    InterfaceSocket.Close()
                     InterfaceSocket = Nothing
                 End If
+            Else
+                InterfaceSocket.Close()
             End If
         Catch Ex As Exception
         End Try

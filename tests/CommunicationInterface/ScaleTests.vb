@@ -125,6 +125,15 @@ Public Class ScaleTests
                     Dim buffer(255) As Byte
                     Dim n As Integer = stream.Read(buffer, 0, buffer.Length)
                     Assert.Equal("ST,GS,+0003.000kg" & vbCrLf, Text.Encoding.ASCII.GetString(buffer, 0, n))
+                    ' Two commands in one packet get two answers.
+                    ask = Text.Encoding.ASCII.GetBytes("W" & vbCrLf & "W" & vbCrLf)
+                    stream.Write(ask, 0, ask.Length)
+                    Dim answers As String = ""
+                    Do While answers.Length < 38
+                        n = stream.Read(buffer, 0, buffer.Length)
+                        answers &= Text.Encoding.ASCII.GetString(buffer, 0, n)
+                    Loop
+                    Assert.Equal(String.Concat(Enumerable.Repeat("ST,GS,+0003.000kg" & vbCrLf, 2)), answers)
                 End Using
             Finally
                 scale.StopListen()
