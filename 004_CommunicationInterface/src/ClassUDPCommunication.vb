@@ -247,12 +247,14 @@ Public Class ClassUDPCommunication
         End If
         Dim b() As Byte = (New Byte() {})
 
-        If (_UdpClient.Client.Available > 0) Then
-            _bufferCol.Add(_UdpClient.Receive(_ReciveEp))
-        End If
-        If Not IsNothing(_bufferCol) AndAlso _bufferCol.Count > 0 Then
-            GetData(b)
-        End If
+        SyncLock _bufferCol
+            If (_UdpClient.Client.Available > 0) Then
+                _bufferCol.Add(_UdpClient.Receive(_ReciveEp))
+            End If
+            If Not IsNothing(_bufferCol) AndAlso _bufferCol.Count > 0 Then
+                GetData(b)
+            End If
+        End SyncLock
 
         Return Enc.GetString(b)
 
@@ -298,7 +300,9 @@ Public Class ClassUDPCommunication
             Dim d As ReceivedData_Delegate = AddressOf ReceivedData
             _SyncObject.Invoke(d, New Object() {data})
         Else
-            _bufferCol.Add(data)
+            SyncLock _bufferCol
+                _bufferCol.Add(data)
+            End SyncLock
         End If
     End Sub
 
