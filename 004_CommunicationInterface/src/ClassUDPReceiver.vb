@@ -106,7 +106,7 @@ Public Class ClassUDPReceiver
                 If _Listener.Client.Available > 0 Then
                     Dim d() As Byte = _Listener.Receive(_ReceiveEp)
 
-                    For Each c As ClassUDPCommunication In Clients
+                    For Each c As ClassUDPCommunication In Clients.ToArray()
                         ' Matching is by sender address only, not port: every client with that
                         ' RemoteIP gets the datagram.
                         If c.RemoteIP = _ReceiveEp.Address.ToString Then
@@ -131,6 +131,10 @@ Public Class ClassUDPReceiver
             End If
 
         Catch ex As Exception
+            If _Listener IsNot Nothing Then
+                _Listener.Close()
+                _Listener = Nothing
+            End If
             If _StopReceiveFlag Then
                 _DisconnectionEx = ex
             End If
