@@ -35,6 +35,10 @@ Public Class FormAutoDetect
     ''' Cleared by the Stop button. Every search level returns as soon as it sees False.
     ''' </summary>
     Private _CanDo As Boolean = True
+    ''' <summary>
+    ''' True while ButtonStart_Click is running a search.
+    ''' </summary>
+    Private _Running As Boolean = False
     Private _UseAdvancedSettings As Boolean = False
 
     ''' <summary>
@@ -648,7 +652,7 @@ Public Class FormAutoDetect
                         ' set back after a "No" answer.
                         TopMost = False
 
-                        Caption += IIf(String.IsNullOrEmpty(_ScaleVersion), _
+                        Caption = "Found scale" & IIf(String.IsNullOrEmpty(_ScaleVersion), _
                                        " ", _
                                        vbCrLf & _ScaleVersion & vbCrLf) & _
                                         "on " & _
@@ -751,7 +755,7 @@ Public Class FormAutoDetect
                 ' Busy-wait for just over 200 ms after the write, pumping messages so the Stop
                 ' button and the gradient bar stay live. Any reply that arrives after this window
                 ' is not read.
-                If (endTime - startTime).Milliseconds > localWaitDelay Then
+                If (endTime - startTime).TotalMilliseconds > localWaitDelay Then
                     Exit While
                 End If
 
@@ -881,8 +885,11 @@ Public Class FormAutoDetect
 
         ' The whole search runs on the UI thread inside this handler. StopDetect restores the idle
         ' controls when it returns, whatever the result.
+        If _Running Then Exit Sub
+        _Running = True
         StartDetect()
         StopDetect()
+        _Running = False
 
         ' On success the form closes itself. The caller then reads Success, Serial and Add485.
         If _ForceClose Then Me.Close()
