@@ -48,8 +48,14 @@ Public Class FormAutomaticSearch
         Dim thrETH As New Thread(AddressOf StartEthSearch)
         thrETH.Start()
 
-        thrSearchCOM = New Thread(AddressOf SearchCOM)
-        thrSearchCOM.Start()
+        Dim prevCOM As Thread = thrSearchCOM
+        If prevCOM IsNot Nothing AndAlso prevCOM.IsAlive Then
+            _TryStopSearchCOM = True
+        Else
+            prevCOM = Nothing
+        End If
+        thrSearchCOM = New Thread(AddressOf SearchCOMAfter)
+        thrSearchCOM.Start(prevCOM)
         lblTitle.Text = LanguageSearching
         imgLoading.Visible = True
         flpDevices.Controls.Clear()
@@ -94,6 +100,15 @@ Public Class FormAutomaticSearch
         sd = New EthSearchDevice()
         sd.TimeoutSeconds = 60
         sd.StartSearch(EthSearchDevice.eDeviceType.Unknown)
+    End Sub
+
+    Private Sub SearchCOMAfter(previous As Object)
+        Dim prev As Thread = TryCast(previous, Thread)
+        If prev IsNot Nothing Then
+            prev.Join()
+            _TryStopSearchCOM = False
+        End If
+        SearchCOM()
     End Sub
 
     Private Sub SearchCOM()
@@ -156,7 +171,7 @@ Public Class FormAutomaticSearch
             ' would stop at its first port.
             _TryStopSearchCOM = False
             _ListCOMUsed = Nothing
-            thrSearchCOM = Nothing
+            If thrSearchCOM Is Thread.CurrentThread Then thrSearchCOM = Nothing
         End Try
     End Sub
 
