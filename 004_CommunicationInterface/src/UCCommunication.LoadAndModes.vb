@@ -228,6 +228,7 @@ Partial Public Class UCCommunication
                     Select Case sd.Type
                         Case (UCDeviceItem.eDeviceType.COM)
                             RadioButtonCOM.Checked = True
+                            RadioButtonCOM_Click(Me, New EventArgs())
                             ComboBoxPorts.Text = sd.COM
                             ComboBoxBaud.Text = CStr(sd.Baudrate)
                             ComboBoxParity.Text = CStr(sd.Parita)
@@ -238,6 +239,7 @@ Partial Public Class UCCommunication
                             TextBox485.Text = "-1"
                         Case (UCDeviceItem.eDeviceType.Ehternet)
                             RadioButtonTCP.Checked = True
+                            RadioButtonTCP_Click(Me, New EventArgs())
                             TextBoxAddress.Text = sd.IP
                             TextBoxPort.Text = sd.TCPPort
                     End Select
@@ -418,7 +420,7 @@ Partial Public Class UCCommunication
                     ' proxy values below, because it clears CheckBox1.
                     RadioButtonCOM_Click(Me, New EventArgs())
                     ComboBoxPorts.SelectedItem = Port.ToString()
-                    ComboBoxParity.SelectedItem = Parity.ToString()
+                    ComboBoxParity.SelectedItem = [Enum].Parse(GetType(System.IO.Ports.Parity), Parity.ToString())
                     ComboBoxBaud.SelectedItem = Baudrate.ToString()
                     ComboBoxData.SelectedItem = Databits.ToString()
                     ComboBoxStop.SelectedItem = Stopbit.ToString()
@@ -431,6 +433,7 @@ Partial Public Class UCCommunication
                     TextBoxAddress.Text = IPAddress
                     TextBoxPort.Text = TCPPort
                     CheckBox1.Checked = UseProxy
+                    CheckBox1_Click(Me, New EventArgs())
                     TextBoxProxyAddress.Text = ProxyAddress
                     TextBoxProxyPort.Text = ProxyPort
                 Case ClassScale.ComunicationMode.UseUDP
@@ -441,6 +444,7 @@ Partial Public Class UCCommunication
                     TextBoxAddress.Text = IPAddress
                     TextBoxPort.Text = TCPPort
                     CheckBox1.Checked = UseProxy
+                    CheckBox1_Click(Me, New EventArgs())
                     TextBoxProxyAddress.Text = ProxyAddress
                     TextBoxProxyPort.Text = ProxyPort
             End Select
