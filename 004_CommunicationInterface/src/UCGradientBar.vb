@@ -97,9 +97,11 @@ Public Class UCGradientBar
         ' wider than its fill, so the fill stays inside the brush's colour range.
         Dim _GradientLeft As New LinearGradientBrush(New Rectangle(_Position - (_GradientLenght + 1), 0, _GradientLenght + 1, Me.Height), Color.Transparent, GradientForeColor, LinearGradientMode.Horizontal)
         e.Graphics.FillRectangle(_GradientLeft, New Rectangle(_Position - _GradientLenght, 0, _GradientLenght, Me.Height))
+        _GradientLeft.Dispose()
 
         Dim _GradientRight As New LinearGradientBrush(New Rectangle(_Position - 1, 0, _GradientLenght + 1, Me.Height), Me.GradientForeColor, Color.Transparent, LinearGradientMode.Horizontal)
         e.Graphics.FillRectangle(_GradientRight, New Rectangle(_Position, 0, _GradientLenght, Me.Height))
+        _GradientRight.Dispose()
 
     End Sub
 
