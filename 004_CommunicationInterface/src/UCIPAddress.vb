@@ -38,7 +38,7 @@ Public Class UCIPAddress
             ss = vArr(0) & "." & vArr(1) & "." & vArr(2) & "." & vArr(3)
             MaskEdBox1.Text = ss
             MaskEdBox1.SelectionStart = cPosn
-            nKey = 0
+            e.Handled = True
         End If
 
     End Sub
@@ -56,9 +56,9 @@ Public Class UCIPAddress
             If vArr(ii) = "" Or ii = UBound(vArr) Then
                 If Val(Trim(vArr(ii - 1))) > 255 Or (ii = UBound(vArr) And Val(Trim(vArr(ii))) > 255) Then
                     MsgBox("Invalid value")
-                    ' When the fourth part holds a value, the index moves on so the part after the
-                    ' tested one is cleared and the caret goes to its start.
-                    If Val(vArr(3)) > 0 Then
+                    ' When the tested part is in range, the fourth part is the bad one, so the index
+                    ' moves on so that part is cleared and the caret goes to its start.
+                    If Val(Trim(vArr(ii - 1))) <= 255 Then
                         ii = ii + 1
                     End If
                     vArr(ii - 1) = ""
