@@ -550,6 +550,7 @@ Public Class UCKeyboard
                             If .SelectionStart > 0 Then
                                 'Elimino l'ultimo carattere
                                 .Text = .Text.Remove(.SelectionStart - 1, 1)
+                                SelectionPos -= 1
 
                             End If
                         End If
@@ -565,7 +566,7 @@ Public Class UCKeyboard
                             ' which is replaced by Minimum.
                             Dim TestoCompleto As String = .Value.ToString.Substring(0, .Value.ToString.Length - 1)
 
-                            If TestoCompleto = "" Then
+                            If TestoCompleto = "" Or TestoCompleto = "-" Then
                                 TestoCompleto = CStr(.Minimum)
                             End If
 
@@ -601,18 +602,18 @@ Public Class UCKeyboard
                     With DirectCast(_TargetControl, TextBox)
 
                         ' A selection is replaced by the typed character. SelectionPos is read
-                        ' after the removal, so insertion starts where the selection began.
+                        ' before the removal, so insertion starts where the selection began.
+                        Dim SelectionPos As Integer = .SelectionStart
                         If .SelectedText.Length > 0 Then
                             .Text = .Text.Remove(.SelectionStart, .SelectedText.Length)
 
                         End If
 
-                        Dim SelectionPos As Integer = .SelectionStart
                         'Se Textbox non focused e 0, vorrà dire che è stata selezionata da un'altra tastiera,
                         'quindi cambio la selectionPos per inserire l'ultimo carattere
                         If SelectionPos = 0 And (Not .Focused) Then
                             If .Text.Length > 0 Then
-                                SelectionPos = .Text.Length - 1
+                                SelectionPos = .Text.Length
                             End If
                         End If
 
@@ -634,9 +635,12 @@ Public Class UCKeyboard
                             ' ignored.
                             If IsNumeric(_PressedKey.Text(0)) Then
                                 ' Digits are appended to the decimal text of Value, for example 12
-                                ' and "3" give 123. Setting Value outside Minimum..Maximum raises
-                                ' ArgumentOutOfRangeException.
-                                .Value = CDec(.Value.ToString() & _PressedKey.Text(0))
+                                ' and "3" give 123. A result outside Minimum..Maximum is not
+                                ' assigned.
+                                Dim NuovoValore As Decimal = CDec(.Value.ToString() & _PressedKey.Text(0))
+                                If NuovoValore >= .Minimum And NuovoValore <= .Maximum Then
+                                    .Value = NuovoValore
+                                End If
                             End If
                         End If
 
