@@ -72,13 +72,14 @@ Public Class UCParametro
             Return _IsCompleteRx
         End Get
         Set(ByVal value As Boolean)
-            _IsCompleteRx = value
-
             'cambio formato dell'UC per visualizzazione full length
-            Parametro = "Complete Rx"
-            ' Every assignment widens the control again, whether True or False. For example, 394
-            ' becomes 793, and a second assignment gives 1591.
-            Me.Width = Me.Width * 2 + 5
+            If value And Not _IsCompleteRx Then
+                Parametro = "Complete Rx"
+                ' Only switching the mode on widens the control. For example, 394 becomes 793.
+                Me.Width = Me.Width * 2 + 5
+            End If
+
+            _IsCompleteRx = value
         End Set
     End Property
 
@@ -179,9 +180,8 @@ Public Class UCParametro
                             If .DefaultValuesList.Count > 0 Then
 
                                 Dim DefaultVal As ClassParser.ClassParameterDefaultValue = .GetDefaultValueByValue(.Value)
-                                ' When no default entry matches, _DefaultValue keeps the name from
-                                ' the previous reading.
-                                If Not DefaultVal Is Nothing Then _DefaultValue = DefaultVal.Name
+                                ' When no default entry matches, _DefaultValue is cleared.
+                                If Not DefaultVal Is Nothing Then _DefaultValue = DefaultVal.Name Else _DefaultValue = ""
 
                             Else
                                 _DefaultValue = ""
