@@ -435,7 +435,7 @@ Public Sub GetParameters()
 	_UseKeepAliveCommand = chkKeepAliveCommand.Checked
 	_EnableLog = CheckBoxEnableLog.Checked
 
-	_ConnectionTimeout = Convert.ToInt32(NumericUpDownConnectionTimeout.Value)
+	If NumericUpDownConnectionTimeout.Value > 0 Then _ConnectionTimeout = Convert.ToInt32(NumericUpDownConnectionTimeout.Value)
 	If ComboBoxCodePage.SelectedValue IsNot Nothing Then
 		_CodePage = ComboBoxCodePage.SelectedValue
 	End If
@@ -473,7 +473,7 @@ Private Sub UpdateValues()
 	_MyScale.ConnectionTimeout = ConnectionTimeout
 
 	_MyScale.ExpertMode = ExpertMode
-	' With expert mode off, the expert fields are cleared rather than kept.
+	' With expert mode off, the expert fields other than the command timeout are cleared rather than kept.
 	If ExpertMode Then
 		_MyScale.ParserXMLFile = ParserXMLFile
 		_MyScale.CommunicationCommand = CommunicationCommand
@@ -483,7 +483,7 @@ Private Sub UpdateValues()
 		_MyScale.ParserXMLFile = ""
 		_MyScale.CommunicationCommand = ""
 		_MyScale.CommunicationCommandLenght = ""
-		_MyScale.CommunicationCommandTimeout = ""
+		_MyScale.CommunicationCommandTimeout = CommunicationCommandTimeout
 	End If
 
 	_MyScale.EnableLog = EnableLog
