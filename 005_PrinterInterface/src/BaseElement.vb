@@ -15,7 +15,7 @@ Public MustInherit Class BaseElement
 
         Try
             If Me._description.Contains(".") Then
-                If Me._description.LastIndexOf(".") > Me._description.Length Then
+                If Me._description.LastIndexOf(".") < Me._description.Length Then
                     Me._description = Me._description.Substring(Me._description.LastIndexOf(".") + 1)
                 End If
             End If
