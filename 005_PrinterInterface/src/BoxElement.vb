@@ -122,10 +122,13 @@ Public Class BoxElement
         End Get
         Set(ByVal value As System.Drawing.Color)
             Me._penColor = value
-            ' Recolours the existing pen in place, so _pen must not be Nothing here; the
-            ' parameterless constructor always creates one, the other keeps whatever pen is
-            ' passed.
-            Me._pen.Color = Me._penColor
+            ' Recolours the existing pen in place; the parameterless constructor always creates
+            ' one, the other keeps whatever pen is passed, so a pen is created when it is Nothing.
+            If Me._pen Is Nothing Then
+                Me._pen = New System.Drawing.Pen(Me._penColor)
+            Else
+                Me._pen.Color = Me._penColor
+            End If
         End Set
     End Property
 
@@ -176,8 +179,8 @@ Public Class BoxElement
 
     ''' <summary>
     ''' Keeps the passed pen and brush as given, Nothing included; the border colour is read from
-    ''' the pen, black when Pen is Nothing. _brushColor is not taken from FillerBrush and keeps its
-    ''' default value.
+    ''' the pen, black when Pen is Nothing. _brushColor is taken from FillerBrush when it is a
+    ''' SolidBrush, otherwise it keeps its default value.
     ''' </summary>
     Sub New(ByVal Pen As System.Drawing.Pen, ByVal X As Integer, ByVal Y As Integer, ByVal Width As Integer, ByVal Height As Integer, ByVal Filled As Boolean, ByVal FillerBrush As System.Drawing.Brush)
         If Pen IsNot Nothing Then
@@ -194,6 +197,21 @@ Public Class BoxElement
 
         Me._filled = Filled
         Me._fillerBrush = FillerBrush
+        If TypeOf FillerBrush Is System.Drawing.SolidBrush Then
+            Me._brushColor = DirectCast(FillerBrush, System.Drawing.SolidBrush).Color
+        End If
+    End Sub
+
+    Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
+        Me._penColor = DirectCast(info.GetValue("PenColor", GetType(System.Drawing.Color)), System.Drawing.Color)
+        Me._pen = New System.Drawing.Pen(Me._penColor, info.GetSingle("PenWidth"))
+        Me._x = info.GetInt32("X")
+        Me._y = info.GetInt32("Y")
+        Me._width = info.GetInt32("Width")
+        Me._height = info.GetInt32("Height")
+        Me._filled = info.GetBoolean("Filled")
+        Me._brushColor = DirectCast(info.GetValue("BrushColor", GetType(System.Drawing.Color)), System.Drawing.Color)
+        Me._fillerBrush = New System.Drawing.SolidBrush(Me._brushColor)
     End Sub
 
     ''' <summary>
@@ -201,13 +219,13 @@ Public Class BoxElement
     ''' key changes the stored data.
     ''' </summary>
     Public Overloads Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext) Implements ISerializable.GetObjectData
-        info.AddValue("Pen", Me.Pen)
+        info.AddValue("PenColor", Me._penColor)
         info.AddValue("X", Me.X)
         info.AddValue("Y", Me.Y)
         info.AddValue("Width", Me.Width)
         info.AddValue("Height", Me.Height)
         info.AddValue("Filled", Me.Filled)
-        info.AddValue("FillerBrush", Me.FillerBrush)
+        info.AddValue("PenWidth", If(Me._pen IsNot Nothing, Me._pen.Width, 1.0F))
         info.AddValue("BrushColor", Me.FillerBrushColor)
     End Sub
 
