@@ -483,20 +483,20 @@ Public Class ClassPrinterInterface
                     ' which is passed on to the caller.
                     Select Case Fonts(_Font)
                         Case "1"
-                            X_Offset = 12
-                            Y_Offset = 11
+                            X_Offset = (_x + 12).ToString
+                            Y_Offset = (_y + 11).ToString
                         Case "2"
-                            X_Offset = 12
-                            Y_Offset = 17
+                            X_Offset = (_x + 12).ToString
+                            Y_Offset = (_y + 17).ToString
                         Case "3"
-                            X_Offset = 11
-                            Y_Offset = 12
+                            X_Offset = (_x + 11).ToString
+                            Y_Offset = (_y + 12).ToString
                         Case "4"
-                            X_Offset = 10
-                            Y_Offset = 12
+                            X_Offset = (_x + 10).ToString
+                            Y_Offset = (_y + 12).ToString
                         Case "7"
-                            X_Offset = 12
-                            Y_Offset = 12
+                            X_Offset = (_x + 12).ToString
+                            Y_Offset = (_y + 12).ToString
                     End Select
 
                 Case ePrinterModel.TSC_LP542Plus
@@ -922,6 +922,8 @@ Public Class ClassPrinterInterface
                     If _Height < 1 Then _Height = 1
                     h = _Height.ToString
 
+                    _Text = _Text.Replace("""", "''")
+
                     Select Case _Type
                         Case eBarcodeTypes.B_3OF9
                             t = "39"
@@ -1208,6 +1210,8 @@ Public Class ClassPrinterInterface
                     If _CellSize > 10 Then _CellSize = 10
                     s = _CellSize.ToString
 
+                    _Text = _Text.Replace("""", "''")
+
                 Case ePrinterModel.ITALORA_witty280
                     PrinterQRcode = ITALORA_witty280_Barcode
                     X_Offset = _x.ToString
@@ -1373,7 +1377,8 @@ Public Class ClassPrinterInterface
                             ConvertHandler = Process.Start(Converter, """" & MonoBMP_Path & """")
                             ' Waits at most 20 seconds. If the PCX is not there afterwards,
                             ' opening it below throws.
-                            ConvertHandler.WaitForExit(20000)
+                            If Not ConvertHandler.WaitForExit(20000) Then ConvertHandler.Kill()
+                            ConvertHandler.Dispose()
                         Else
                         End If
 
@@ -1386,13 +1391,14 @@ Public Class ClassPrinterInterface
                     Return Nothing
             End Select
 
-            Dim fs As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            Dim img(fs.Length - 1) As Byte
-            fs.Read(img, 0, fs.Length)
+            Using fs As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                Dim img(fs.Length) As Byte
+                fs.Read(img, 0, fs.Length)
 
-            'Last char is unneeded for line aligning
-            If img(img.Length - 1) = 0 Then Array.Resize(img, img.Length - 1)
-            Return img
+                'Last char is unneeded for line aligning
+                If img(img.Length - 1) = 0 Then Array.Resize(img, img.Length - 1)
+                Return img
+            End Using
 
         Catch ex As Exception
             Throw ex
@@ -1427,7 +1433,7 @@ Public Class ClassPrinterInterface
     Private Function GetItaloraBitmapStream(ByVal FileName As String) As Byte()
 
         Try
-            Dim b As New Bitmap(FileName)
+            Using b As New Bitmap(FileName)
             Dim ImageStream As String = ""
 
             Dim w As Integer = b.Width
@@ -1498,6 +1504,7 @@ Public Class ClassPrinterInterface
             If OutBytes(OutBytes.Length - 1) = 0 Then Array.Resize(OutBytes, OutBytes.Length - 1)
 
             Return OutBytes
+            End Using
 
         Catch ex As Exception
             Throw ex
@@ -1542,13 +1549,13 @@ Public Class ClassPrinterInterface
 #End Region
 
     ''' <summary>
-    ''' The whole file content becomes the marker, including any trailing newline. If the file is
+    ''' The whole file content, less any trailing line break, becomes the marker. If the file is
     ''' missing or unreadable, "~" stays.
     ''' </summary>
     Private Sub SetUpBildEscapeCharacter()
         Try
             If System.IO.File.Exists(AppPath() & "PrinterInterface_BoldChar.txt") Then
-                BoldEscChar = System.IO.File.ReadAllText(AppPath() & "PrinterInterface_BoldChar.txt")
+                BoldEscChar = System.IO.File.ReadAllText(AppPath() & "PrinterInterface_BoldChar.txt").TrimEnd(ControlChars.Cr, ControlChars.Lf)
             End If
         Catch
         End Try

@@ -35,6 +35,7 @@ Public Class LabelTests
         Assert.Contains("W [12.5]", datamax)
         Assert.Contains("590123412345", datamax)
         Dim italora As String = SerialLabel(ClassPrinterInterface.ePrinterModel.ITALORA_witty280).PrintToString(New ClassPrinterInterface(ClassPrinterInterface.ePrinterModel.ITALORA_witty280), weight, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains("?52&10,22,31,1,11;W [12.5]", italora)
         Assert.Contains(";W [12.5]", italora)
         Assert.Contains("?15&5,60,200,2,2", italora)
     End Sub
