@@ -444,7 +444,8 @@ Public Module Common
 #Region "EXPANDTEXT"
     Public Function ExpandText(ByVal _Text As LabelText, ByVal _TextToShow As String) As List(Of LabelText)
         'crea un oggetto bitmap che mi serve per misurare le stringhe
-        Dim _GraphicsTemp As Graphics = Graphics.FromImage(New Bitmap(100, 100))
+        Dim _BitmapTemp As New Bitmap(100, 100)
+        Dim _GraphicsTemp As Graphics = Graphics.FromImage(_BitmapTemp)
         Dim _FontTemp As New Font(_Text.GetRenderFont, _Text.GetRenderSize, FontStyle.Regular, GraphicsUnit.Pixel)
         'Calcola l'altezza necessaria a disegnare il testo
         Dim _HeightNeeded As Integer = CInt((_GraphicsTemp.MeasureString("Qq", _FontTemp).Height * _Text.FinalStretchY) + _Text.MultilineInterline)
@@ -521,6 +522,7 @@ Public Module Common
         Next
 
         _GraphicsTemp.Dispose()
+        _BitmapTemp.Dispose()
         _FontTemp.Dispose()
 
         Return retList
@@ -777,10 +779,10 @@ Public Module Common
                         If _Text Is Nothing Then Throw New Exception("ImageElement is nothing")
                         If _Text.Image IsNot Nothing Then
                             e.Graphics.DrawImage(_Text.Image, _Text.X, _Text.Y, _Text.Width, _Text.Height)
-                        ElseIf _Text.Image Is Nothing And ForCompilation = False Then
-                            e.Graphics.DrawImage(My.Resources.Resources.ImgNoImage, _Text.X, _Text.Y, _Text.Width, _Text.Height)
                         ElseIf _Text.Macro <> "" Then
                             e.Graphics.DrawImage(My.Resources.Resources.ImgMacro, _Text.X, _Text.Y, _Text.Width, _Text.Height)
+                        ElseIf _Text.Image Is Nothing And ForCompilation = False Then
+                            e.Graphics.DrawImage(My.Resources.Resources.ImgNoImage, _Text.X, _Text.Y, _Text.Width, _Text.Height)
                         End If
 
                         If SelectedElement IsNot Nothing Then
@@ -805,14 +807,20 @@ Public Module Common
 
                 'disegno il rettangolo giallo con bordo rosso per evidenziare l'elemento selezionato
                 If _rectSelected <> Nothing Then
-                    e.Graphics.FillRectangle(New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(120, 255, 255, 0)), _rectSelected)
-                    e.Graphics.DrawRectangle(New System.Drawing.Pen(Color.Red, 2), _rectSelected)
+                    Using _brushSel As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(120, 255, 255, 0))
+                        e.Graphics.FillRectangle(_brushSel, _rectSelected)
+                    End Using
+                    Using _penSel As New System.Drawing.Pen(Color.Red, 2)
+                        e.Graphics.DrawRectangle(_penSel, _rectSelected)
+                    End Using
                     _rectSelected = Nothing
                 End If
 
                 'Disegno il bordo dell'elemento da scalare
                 If _rectEdit <> Nothing Then
-                    e.Graphics.DrawRectangle(New System.Drawing.Pen(Color.Blue, 1), _rectEdit)
+                    Using _penEdit As New System.Drawing.Pen(Color.Blue, 1)
+                        e.Graphics.DrawRectangle(_penEdit, _rectEdit)
+                    End Using
                     _rectEdit = Nothing
                 End If
 
