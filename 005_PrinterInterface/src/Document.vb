@@ -83,6 +83,7 @@ Public Class Document
             Exception = ex
         Finally
             If Not sw Is Nothing Then
+                sw.Close()
                 sw = Nothing
             End If
         End Try
@@ -97,10 +98,10 @@ Public Class Document
             If String.IsNullOrEmpty(FileName) Then Throw New System.Exception("Filename invalid")
             sw = New StreamWriter(FileName, False)
 
-            ' Only String entries are written. With no elements StringCollection returns Nothing,
-            ' the loop throws, and the save returns False.
+            ' Only String entries are written, as stored: a loaded line keeps its vbCrLf. With no
+            ' elements StringCollection returns Nothing, the loop throws, and the save returns False.
             For Each [String] In Me._elements.StringCollection()
-                sw.Write([String] + vbCrLf)
+                sw.Write([String])
             Next
 
             sw.Flush()
@@ -111,6 +112,7 @@ Public Class Document
             Exception = ex
         Finally
             If Not sw Is Nothing Then
+                sw.Close()
                 sw = Nothing
             End If
         End Try
@@ -144,6 +146,7 @@ Public Class Document
         Dim CR As Document = Nothing
 
         Try
+            Exception = Nothing
             If String.IsNullOrEmpty(FileName) Then Throw New System.Exception("Filename invalid")
             CRSerializer = New XmlSerializer(GetType(Document))
 
@@ -166,6 +169,7 @@ Public Class Document
             Exception = ex
         Finally
             If Not sr Is Nothing Then
+                sr.Close()
                 sr = Nothing
             End If
         End Try
@@ -190,7 +194,7 @@ Public Class Document
             Do
                 Line = sr.ReadLine()
                 ' ReadLine strips the line break, so one vbCrLf is added back to each stored line.
-                _elements.AddElement(Line + vbCrLf)
+                If Line IsNot Nothing Then _elements.AddElement(Line + vbCrLf)
             Loop Until Line Is Nothing
 
             sr.Close()
@@ -200,6 +204,7 @@ Public Class Document
             Exception = ex
         Finally
             If Not sr Is Nothing Then
+                sr.Close()
                 sr = Nothing
             End If
         End Try
