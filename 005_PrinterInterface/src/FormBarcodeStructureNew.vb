@@ -215,7 +215,7 @@ L:
     Private Sub cmdAddAI_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAddAI.Click
         Dim UC As UcAI = New UcAI(Real_AI_List)
         AddHandlers(UC)
-        Uc_AI_List.Add(UC)
+        If Not Uc_AI_List.Contains(UC) Then Uc_AI_List.Add(UC)
         ' AddHandlers has already appended the new element, so the button is moved back to the
         ' end.
         flpAIList.Controls.Remove(cmdAddAI)
