@@ -138,10 +138,11 @@ Public Class ImageElement
         info.AddValue("Height", Me.Height)
         info.AddValue("Image", Me.Image)
         info.AddValue("UseEmbeddedColorManagement", Me.UseEmbeddedColorManagement)
+        info.AddValue("Macro", Me.Macro)
     End Sub
 
     ''' <summary>
-    ''' Saves in the image's own RawFormat and encodes as Base64, so every 3 bytes become 4
+    ''' Saves in the image's own RawFormat (PNG for an in-memory bitmap) and encodes as Base64, so every 3 bytes become 4
     ''' characters: a 3,000-byte file gives 4,000 characters. Any failure returns String.Empty,
     ''' which reads back as no image.
     ''' </summary>
@@ -153,7 +154,11 @@ Public Class ImageElement
 
         Try
             memoryStream = New MemoryStream()
-            Me.Image.Save(memoryStream, Image.RawFormat)
+            Dim saveFormat As System.Drawing.Imaging.ImageFormat = Me.Image.RawFormat
+            If saveFormat.Guid = System.Drawing.Imaging.ImageFormat.MemoryBmp.Guid Then
+                saveFormat = System.Drawing.Imaging.ImageFormat.Png
+            End If
+            Me.Image.Save(memoryStream, saveFormat)
 
             byteArray = memoryStream.ToArray()
             ImageToString = System.Convert.ToBase64String(byteArray)
