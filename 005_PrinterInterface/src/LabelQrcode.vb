@@ -12,8 +12,8 @@ Public Class LabelQrcode
     Private m_macro As String = ""
     Private m_testo As String = ""
     ''' <summary>
-    ''' The image stays Nothing until Testo or CellSize is set. EditorSize reads it, so one of the
-    ''' two must be set first.
+    ''' The image stays Nothing until Testo or CellSize is set, or until EditorSize first reads it,
+    ''' which generates it when it is still missing.
     ''' </summary>
     Private m_Image As Image = Nothing
 
@@ -47,6 +47,7 @@ Public Class LabelQrcode
         Get
             ' Width × 0.125 × CellSize, converted to Integer with rounding to even. A width of 84
             ' and a CellSize of 5 give 52.5, which becomes 52.
+            If m_Image Is Nothing Then m_Image = Me.GenerateQRCode()
             Return m_Image.Width * 0.125 * m_CellSize
         End Get
         'Caso particolare:
