@@ -106,7 +106,7 @@ Public Class LabelText
             Else
                 ' Outside preview a blank element still needs a visible caption: "[]" when empty,
                 ' "[..]" when it holds only whitespace.
-                If Content.Trim <> "" Then
+                If Content IsNot Nothing AndAlso Content.Trim <> "" Then
                     Return Content
                 Else
                     If String.IsNullOrEmpty(m_Text) = True Then
