@@ -136,7 +136,7 @@ Public Class LineElement
     ''' key changes the stored data.
     ''' </summary>
     Public Overloads Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext) Implements ISerializable.GetObjectData
-        info.AddValue("Pen", Me.Pen)
+        info.AddValue("ARGBColor", Me.ARGBColor)
         info.AddValue("X1", Me.X1)
         info.AddValue("X2", Me.X2)
         info.AddValue("Y1", Me.Y1)
