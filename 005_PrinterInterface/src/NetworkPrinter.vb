@@ -57,7 +57,10 @@ Friend Class NetworkPrinter
         Finally
             ' These fields are cleared so each Print builds a fresh connection from _address and
             ' _port.
-            If Me._socket IsNot Nothing Then Me._socket = Nothing
+            If Me._socket IsNot Nothing Then
+                Me._socket.Close()
+                Me._socket = Nothing
+            End If
             If Me._remoteIP IsNot Nothing Then Me._remoteIP = Nothing
             If Me._endPoint IsNot Nothing Then Me._endPoint = Nothing
         End Try
