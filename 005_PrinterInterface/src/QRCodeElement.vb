@@ -113,7 +113,7 @@ Public Class QRCodeElement : Inherits BaseElement : Implements ISerializable
     Public Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext) Implements System.Runtime.Serialization.ISerializable.GetObjectData
         info.AddValue("X", X)
         info.AddValue("Y", Y)
-        info.AddValue("Width", Size)
+        info.AddValue("Width", _width)
         info.AddValue("Height", Size)
         info.AddValue("Image", Image)
     End Sub
