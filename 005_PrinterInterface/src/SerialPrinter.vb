@@ -33,15 +33,17 @@ Friend Class SerialPrinter
                 System.Threading.Thread.Sleep(0)
             Next
             Me.WriteDebugMessage("END PRINTING LABEL")
-            Me._serialPort.Close()
-            RemoveHandler Me._serialPort.DataReceived, AddressOf Me.OnDataReceived
         Catch ex As Exception
             Me.ExceptionCatched(ex)
         Finally
             ' The port reference is cleared after every print, successful or not. A second Print
             ' on the same instance therefore throws "Serial port is nothing", which is caught and
             ' logged.
-            If Me._serialPort IsNot Nothing Then Me._serialPort = Nothing
+            If Me._serialPort IsNot Nothing Then
+                If Me._serialPort.IsOpen Then Me._serialPort.Close()
+                RemoveHandler Me._serialPort.DataReceived, AddressOf Me.OnDataReceived
+                Me._serialPort = Nothing
+            End If
             Me._inBuffer = String.Empty
             Me._outBuffer = String.Empty
         End Try
@@ -51,7 +53,9 @@ Friend Class SerialPrinter
     ''' </summary>
     Protected Friend Overridable Sub OnDataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
         Dim s As String = String.Empty
-        s = Me._serialPort.ReadExisting()
+        Dim port As SerialPort = TryCast(sender, SerialPort)
+        If port Is Nothing OrElse Not port.IsOpen Then Return
+        s = port.ReadExisting()
         System.Diagnostics.Debug.WriteLine("RECEIVING : " & s)
         Me._inBuffer &= s
     End Sub
