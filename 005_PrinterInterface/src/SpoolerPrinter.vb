@@ -65,7 +65,9 @@ Friend Class SpoolerPrinter
                                 Case TypeOf obj Is TextElement
                                     Dim drawInfo As TextElement = CType(obj, TextElement)
                                     If drawInfo Is Nothing Then Throw New Exception("TextElement is nothing")
-                                    ev.Graphics.DrawString(drawInfo.Text, drawInfo.drawingFont, drawInfo.Brush, drawInfo.X, drawInfo.Y, New StringFormat())
+                                    Using br As Brush = drawInfo.Brush, sf As New StringFormat()
+                                        ev.Graphics.DrawString(drawInfo.Text, drawInfo.drawingFont, br, drawInfo.X, drawInfo.Y, sf)
+                                    End Using
                                 Case TypeOf obj Is LineElement
                                     Dim drawInfo As LineElement = CType(obj, LineElement)
                                     If drawInfo Is Nothing Then Throw New Exception("LineElement is nothing")
