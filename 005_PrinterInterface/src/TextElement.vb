@@ -81,8 +81,9 @@ Public Class TextElement
     XmlIgnore()> _
     Public Overridable Property Brush As Brush
         Get
-            ' Every read returns a new SolidBrush of the current color, and the caller owns it. A
-            ' brush given to the setter or constructor is stored but never returned.
+            ' Every read returns a new brush, and the caller owns it. A brush given to the setter or
+            ' constructor is returned as a copy; without one, a SolidBrush of the current color.
+            If Me._brush IsNot Nothing Then Return DirectCast(Me._brush.Clone(), Brush)
             Return New System.Drawing.SolidBrush(Me._brushColor)
         End Get
         Set(value As Brush)
@@ -110,9 +111,9 @@ Public Class TextElement
             Return Me._brushColor.ToArgb
         End Get
         Set(value As Integer)
-            ' Unlike the Color setter, this does not rebuild _brush. The Brush getter builds its
-            ' brush from _brushColor anyway.
+            ' Like the Color setter, this rebuilds _brush, so the Brush getter uses the new color.
             Me._brushColor = System.Drawing.Color.FromArgb(value)
+            Me._brush = New System.Drawing.SolidBrush(Me._brushColor)
         End Set
     End Property
     Private _x As Integer = 0
@@ -156,8 +157,8 @@ Public Class TextElement
             ' Take the last portion.
             If Me._text.LastIndexOf(".") > Me._text.Length Then Me._text = Me._text.Substring(Me._text.LastIndexOf(".") + 1)
         End If
-        ' Color stays black whatever brush is passed, because drawing reads Brush, which is built
-        ' from this color.
+        ' Color stays black whatever brush is passed; drawing reads Brush, which returns a copy of
+        ' the passed brush.
         Me._brushColor = System.Drawing.Color.Black
         Me._text = Text
         ' Assigned to the field directly, so FontString stays empty. Font may be Nothing here, but
@@ -171,12 +172,12 @@ Public Class TextElement
 
 #Region "ISerializable"
     ''' <summary>
-    ''' Values are written under these keys. Font and Brush are added as objects, not as strings.
+    ''' Values are written under these keys. Font is added as an object; Brush is added as its color.
     ''' </summary>
     Public Sub GetObjectData(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext) Implements System.Runtime.Serialization.ISerializable.GetObjectData
         info.AddValue("Text", Me.Text)
         info.AddValue("Font", Me.Font)
-        info.AddValue("Brush", Me.Brush)
+        info.AddValue("Brush", If(TypeOf Me._brush Is SolidBrush, DirectCast(Me._brush, SolidBrush).Color, Me.Color))
         info.AddValue("BrushColor", Me.Color)
         info.AddValue("X", Me.X)
         info.AddValue("Y", Me.Y)
