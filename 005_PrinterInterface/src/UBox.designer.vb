@@ -215,7 +215,7 @@ Partial Class UBox
 		Me.NumUpDownX.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
 		Me.NumUpDownX.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.NumUpDownX.Location = New System.Drawing.Point(110, 261)
-		Me.NumUpDownX.Maximum = New Decimal(New Integer() {50000, 0, 0, 0})
+		Me.NumUpDownX.Maximum = New Decimal(New Integer() {500000, 0, 0, 0})
 		Me.NumUpDownX.Name = "NumUpDownX"
 		Me.NumUpDownX.Size = New System.Drawing.Size(109, 35)
 		Me.NumUpDownX.TabIndex = 3
