@@ -28,10 +28,14 @@ Public Class UImage
             With finestraCaricaImage
                 ' On cancel the element is left unchanged and no event is raised.
                 If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+                    Dim vecchiaImmagine As Drawing.Image = _image.Image
+                    Dim vecchiaAnteprima As Drawing.Image = pbxAnteprima.Image
                     _image.Image = Drawing.Image.FromFile(.FileName)
                     ' A second FromFile gives the preview its own Image object, separate from the
                     ' element's.
                     pbxAnteprima.Image = Drawing.Image.FromFile(.FileName)
+                    If vecchiaImmagine IsNot Nothing Then vecchiaImmagine.Dispose()
+                    If vecchiaAnteprima IsNot Nothing Then vecchiaAnteprima.Dispose()
                     pbxAnteprima.SizeMode = PictureBoxSizeMode.Zoom
                     RaiseEvent PropertyChanged(_image, New System.EventArgs())
                 End If
@@ -75,6 +79,7 @@ Public Class UImage
             NumUpDownX.Value = .X
             NumUpDownY.Value = .Y
             pbxAnteprima.Image = _image.Image
+            txtMacro.Text = .Macro
         End With
 
     End Sub
