@@ -85,7 +85,7 @@ Public Class ULabelBarcode
     Private Sub GestisciLabelText()
         'SE L'ETICHETTA DEVE AVERE ANCHE L'INTERPRETAZIONE UMANA DEVO MOSTRARE LE IMPOSTAZIONI PER IL TESTO
         Dim _Vis As Boolean = ((MyBarcode.BarcodeType = ClassPrinterInterface.eBarcodeTypes.EAN128 Or MyBarcode.BarcodeType = ClassPrinterInterface.eBarcodeTypes.CODE128) _
-            And (Not String.IsNullOrEmpty(MyBarcode.Content) Or MyBarcode.Content.Trim.Length = 0) And MyBarcode.HumanReadable)
+            And (Not (String.IsNullOrEmpty(MyBarcode.Content) OrElse MyBarcode.Content.Trim.Length = 0)) And MyBarcode.HumanReadable)
 
         cbLabelPos.Visible = _Vis
         pnlFont.Visible = _Vis
@@ -214,7 +214,7 @@ Public Class ULabelBarcode
 #End Region
 
     Private Sub btnStrutturaEAN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStrutturaEAN.Click
-        Dim _Form As New FormBarcodeStructureNew(Common.Macros)
+        Using _Form As New FormBarcodeStructureNew(Common.Macros)
         _Form.ContentStructure = MyBarcode.ContentStructure
         If _Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             MyBarcode.Content = _Form.lblBarcodePreview.Text
@@ -223,6 +223,7 @@ Public Class ULabelBarcode
             ' text label.
             txtTesto.Text = MyBarcode.Content
         End If
+        End Using
     End Sub
 
     Private Sub nudDensity_ValueChanged(sender As System.Object, e As System.EventArgs) Handles nudDensity.ValueChanged
