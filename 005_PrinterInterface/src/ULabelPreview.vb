@@ -136,8 +136,8 @@ Public Class ULabelPreview
     End Sub
     Private Sub ULabelPreview_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If Me._Etichetta Is Nothing Then Exit Sub
-        ' Static flag shared by every call. While one hit test runs, any reentrant call, including
-        ' the one below, returns without acting until the flag is cleared at the end.
+        ' Static flag shared by every call. While one hit test runs, any reentrant call returns
+        ' without acting; the flag is cleared before the call below and again at the end.
         Static j As Boolean = False
         If Not j Then
             j = True
@@ -213,7 +213,10 @@ Public Class ULabelPreview
                 End If
 
                 If rtrov Then
-                    Me.ULabelPreview_MouseDown(Me, New Windows.Forms.MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
+                    j = False
+                    If e.X >= SelectionX1 And e.X <= SelectionX2 And e.Y >= SelectionY1 And e.Y <= SelectionY2 And Not Me.SelectedElement Is Nothing Then
+                        Me.ULabelPreview_MouseDown(Me, New Windows.Forms.MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
+                    End If
                 Else
                     ' A press on empty space clears the selection, which repaints through the
                     ' setter.
@@ -294,6 +297,8 @@ Public Class ULabelPreview
                 elt.ParentX2 = Me.ScaledValue(elt.X + elt.MultilineWidth)
                 elt.ParentY1 = Me.ScaledValue(elt.Y)
                 elt.ParentY2 = last.ParentY1 + (e.Graphics.MeasureString(last.DisplayText, f2).Height * last.FinalStretchY)
+                f2.Dispose()
+                f2 = Nothing
 
             Else 'Testo singolo linea
                 e.Graphics.ScaleTransform(elt.FinalStretchX, elt.FinalStretchY)
@@ -348,7 +353,7 @@ Public Class ULabelPreview
                     If .GetReverse Then
                         reversedRectHeight = e.Graphics.MeasureString(.DisplayText, f).Height
                         reversedRectWidth = e.Graphics.MeasureString(.DisplayText, f).Width
-                        e.Graphics.FillRectangle(Brushes.Black, Me.ScaledValue(.X + 10) / .FinalStretchX, Me.ScaledValue(.Y + 9) / .FinalStretchY, reversedRectWidth, reversedRectHeight)
+                        e.Graphics.FillRectangle(Brushes.Black, Me.ScaledValue(.X + 10) / .FinalStretchX, Me.ScaledValue(.Y + IIf(b.TextLabelPosition = LabelBarcode.eTextLabelPosition.DOWN, 9, 0)) / .FinalStretchY, reversedRectWidth, reversedRectHeight)
                     End If
 
                     e.Graphics.DrawString(.DisplayText, f, IIf(.GetReverse, Brushes.White, Brushes.Black), Me.ScaledValue(.X + 10) / .FinalStretchX, Me.ScaledValue(.Y + IIf(b.TextLabelPosition = LabelBarcode.eTextLabelPosition.DOWN, 11, 0)) / .FinalStretchY)
@@ -471,6 +476,10 @@ Public Class ULabelPreview
                     SelectionX2 = SelectionX1 + Me.ScaledValue(CInt(Img.Width * _FattoreW_Img))
                     SelectionY1 = Me.ScaledValue(ssx.Y)
                     SelectionY2 = SelectionY1 + Me.ScaledValue(CInt(Img.Height * _FattoreH_Img))
+                    If Not Img Is Nothing Then
+                        Img.Dispose()
+                    End If
+                    Img = Nothing
 
                     ssx = Nothing
                 ElseIf TypeOf Me.SelectedElement Is LabelQrcode Then
@@ -491,8 +500,10 @@ Public Class ULabelPreview
 
         ' The selection is drawn only when it has a nonzero width and height.
         If SelectionX1 <> SelectionX2 And SelectionY1 <> SelectionY2 And Not Me.SelectedElement Is Nothing Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(120, 255, 255, 0)), SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
-            e.Graphics.DrawRectangle(New Pen(Color.Red, 2), SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
+            Using selBrush As New SolidBrush(Color.FromArgb(120, 255, 255, 0)), selPen As New Pen(Color.Red, 2)
+                e.Graphics.FillRectangle(selBrush, SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
+                e.Graphics.DrawRectangle(selPen, SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
+            End Using
         End If
 
 
@@ -548,7 +559,7 @@ Public Class ULabelPreview
     End Sub
 
     Private Sub ULabelPreview_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
-        ' Releasing at or past the right or bottom edge commits nothing and leaves Moving set.
+        ' Releasing at or past the right or bottom edge commits nothing and ends the drag.
         ' Negative coordinates still pass this test.
         If Me.Moving And e.X < Me.Width And e.Y < Me.Height Then
             If TypeOf Me.SelectedElement Is LabelLine Then
@@ -575,8 +586,8 @@ Public Class ULabelPreview
                 eli = Nothing
             ElseIf TypeOf Me.SelectedElement Is LabelQrcode Then
                 Dim elq As LabelQrcode = CType(Me.SelectedElement, LabelQrcode)
-                elq.X = CInt((Me.SelectionX1) * (1 / Me.Scala))
-                elq.Y = CInt((Me.SelectionY1) * (1 / Me.Scala))
+                elq.X = CInt((Me.SelectionX1 + 4) * (1 / Me.Scala))
+                elq.Y = CInt((Me.SelectionY1 + 4) * (1 / Me.Scala))
                 elq = Nothing
             End If
             ' Moving is cleared only after the new coordinates are stored, so the next Paint
@@ -584,6 +595,10 @@ Public Class ULabelPreview
             Me.Moving = False
             Me.Cursor = Cursors.Arrow
             RaiseEvent EndMoving(Me, New System.EventArgs)
+        ElseIf Me.Moving Then
+            Me.Moving = False
+            Me.Cursor = Cursors.Arrow
+            Me.Invalidate()
         End If
     End Sub
 
