@@ -29,9 +29,11 @@ Public Class ULabelQr
     End Sub
     Public Sub New()
         MyBase.New()
+        loading = True
 
         ' Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
+        loading = False
     End Sub
     Public Sub CaricaDati()
         ' While set, the X, Y and size handlers skip writing back the values being loaded from
