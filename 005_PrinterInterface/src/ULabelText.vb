@@ -200,5 +200,6 @@ Public Class ULabelText
       MyText.ContentStructure = frmStructure.ContentStructure
       txtTesto.Text = frmStructure.lblBarcodePreview.Text
     End If
+    frmStructure.Dispose()
   End Sub
 End Class
