@@ -34,7 +34,7 @@ Public Class UQrCode
     End Sub
 
     Private Function GenerateQRCode() As System.Drawing.Image
-        Dim ret As System.Drawing.Image = New System.Drawing.Bitmap(New Bitmap(QrCodeControl1.Size.Width, QrCodeControl1.Size.Height))
+        Dim ret As System.Drawing.Image = New System.Drawing.Bitmap(QrCodeControl1.Size.Width, QrCodeControl1.Size.Height)
         QrCodeControl1.DrawToBitmap(CType(ret, System.Drawing.Bitmap), New System.Drawing.Rectangle(New Drawing.Point(0, 0), ret.Size))
         Return ret
     End Function
