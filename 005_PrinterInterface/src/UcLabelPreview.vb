@@ -35,12 +35,11 @@ Public Class UcLabelPreview : Inherits UserControl
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Not Environment.OSVersion.Version.Minor < 1 Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 ' Adds the Win32 WS_EX_COMPOSITED extended style, so the control and its children
                 ' are painted together in one double-buffered pass, which cuts flicker while
-                ' scrolling and zooming. It is applied only when the major version is at least 6
-                ' and the minor version is at least 1.
+                ' scrolling and zooming. It is applied only from version 6.1 onward.
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
             Else
@@ -121,6 +120,23 @@ Public Class UcLabelPreview : Inherits UserControl
         Set(ByVal value As ClassEtichetta)
             ' Every assignment redraws the whole preview, including clearing the serial selection
             ' and rebuilding the printer interface.
+            If Not _Label Is Nothing Then
+                For Each ElemLine As LabelLine In _Label.LabelLineList
+                    RemoveHandler ElemLine.Changed, AddressOf ElementChanged
+                Next
+                For Each ElemText As LabelText In _Label.LabelTextList
+                    RemoveHandler ElemText.Changed, AddressOf ElementChanged
+                Next
+                For Each ElemBarcode As LabelBarcode In _Label.LabelBarcodeList
+                    RemoveHandler ElemBarcode.Changed, AddressOf ElementChanged
+                Next
+                For Each ElemImage As LabelImage In _Label.LabelImageList
+                    RemoveHandler ElemImage.Changed, AddressOf ElementChanged
+                Next
+                For Each ElemQr As LabelQrcode In _Label.LabelQrList
+                    RemoveHandler ElemQr.Changed, AddressOf ElementChanged
+                Next
+            End If
             _Label = value
             ' Ridisegno l'etichetta
             SetLabel()
@@ -212,6 +228,9 @@ Public Class UcLabelPreview : Inherits UserControl
                 For Each ElemImage As LabelImage In Label.LabelImageList
                     RemoveHandler ElemImage.Changed, AddressOf ElementChanged
                 Next
+                For Each ElemQr As LabelQrcode In Label.LabelQrList
+                    RemoveHandler ElemQr.Changed, AddressOf ElementChanged
+                Next
             Else
                 ' On any failure the function returns the message box result as a non-empty
                 ' string. It returns String.Empty only on success.
@@ -219,7 +238,7 @@ Public Class UcLabelPreview : Inherits UserControl
             End If
 
             ' Creo la Label
-            Me.Label = ClassEtichetta.DeSerialize(bContent)
+            _Label = ClassEtichetta.DeSerialize(bContent)
 
             Select Case Me.Label.LabelType
                 Case ClassEtichetta.enLabelType.Serial
@@ -319,6 +338,9 @@ Public Class UcLabelPreview : Inherits UserControl
                 Next
                 For Each ElemImage As LabelImage In Label.LabelImageList
                     RemoveHandler ElemImage.Changed, AddressOf ElementChanged
+                Next
+                For Each ElemQr As LabelQrcode In Label.LabelQrList
+                    RemoveHandler ElemQr.Changed, AddressOf ElementChanged
                 Next
             Else
                 Return MsgBox("Label Not set !", MsgBoxStyle.OkOnly)
@@ -637,6 +659,7 @@ Public Class UcLabelPreview : Inherits UserControl
             End If
 
         End If
+        If Not Cancel Then SelectedItem = Nothing
         LoadFields()
     End Sub
     Public Sub Edit()
@@ -667,15 +690,15 @@ Public Class UcLabelPreview : Inherits UserControl
             End Select
             EditWin.Text = _Label.Name & " - EDIT"
             If EditWin.ShowDialog = DialogResult.OK Then
-                ' This assigns the field, not the Label property, so SetLabel() does not run; the
-                ' preview is only resized and invalidated below.
-                _Label = EditWin.Label
+                ' This assigns the Label property, so SetLabel() redraws the preview for the
+                ' edited label.
+                Me.Label = EditWin.Label
                 OldSelected = EditWin.Label.Name
             End If
             Status = enStatus.View
         End Using
-        SerialLabel.Width = _Label.WindowsLabel.Width
-        SerialLabel.Height = _Label.WindowsLabel.Height
+        SerialLabel.Width = _Label.Width
+        SerialLabel.Height = _Label.Height
         SerialLabel.Invalidate()
     End Sub
     Public Sub Delete()
@@ -791,6 +814,7 @@ Public Class UcLabelPreview : Inherits UserControl
                     MsgBox("Nome non valido.")
                 End If
             Else
+                _CloneWin.Dispose()
                 Exit Sub
             End If
             _CloneWin.Dispose()
