@@ -26,6 +26,9 @@ Partial Public Class frmEditEtichetteNew
                 For Each item As LabelImage In _Label.LabelImageList
                     RemoveHandler item.Changed, AddressOf ElementChanged
                 Next
+                For Each item As LabelQrcode In _Label.LabelQrList
+                    RemoveHandler item.Changed, AddressOf ElementChanged
+                Next
             End If
             If bContent IsNot Nothing Then
                 _Label = ClassEtichetta.DeSerialize(bContent)
@@ -258,6 +261,7 @@ Partial Public Class frmEditEtichetteNew
             Select Case MsgBox("Salvare Prima di Uscire ?", vbYesNoCancel)
                 Case vbYes
                     btnSave.PerformClick()
+                    If Not _OnSaving Then e.Cancel = True
                 Case vbNo
                 Case vbCancel
                     e.Cancel = True
@@ -484,9 +488,11 @@ Partial Public Class frmEditEtichetteNew
         UQrCode1.Visible = False
         ' The order of these items fixes the indexes used elsewhere: 0 Pixels, 1 Inches, 2
         ' Centimeters.
-        cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI096", "Pixels"))
-        cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI097", "Inches"))
-        cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI098", "Centimeters"))
+        If cbUnitMeasure.Items.Count = 0 Then
+            cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI096", "Pixels"))
+            cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI097", "Inches"))
+            cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI098", "Centimeters"))
+        End If
         SetUnitMeasure()
         nudHeight.Value = _Label.Height
         nudWidth.Value = _Label.Width
