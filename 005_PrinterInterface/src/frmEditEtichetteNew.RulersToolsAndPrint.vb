@@ -414,6 +414,7 @@ Partial Public Class frmEditEtichetteNew
             f = Me.CreateGraphics()
             _dpiX = f.DpiX
             _dpiY = f.DpiY
+            f.Dispose()
 
             ' PaperSize is in hundredths of an inch, so dividing by 100 gives inches and
             ' multiplying by the screen DPI gives pixels. For example, a width of 400 (4 in) at 96
@@ -473,9 +474,9 @@ Partial Public Class frmEditEtichetteNew
         UText1.Visible = False
         UImage1.Visible = False
         UQrCode1.Visible = False
-        Me.cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI096", "Pixels"))
-        Me.cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI097", "Inches"))
-        Me.cbUnitMeasure.Items.Add(LanguageInterface.ModuleLanguage.Languages.GetValue("PRI098", "Centimeters"))
+        Me.cbUnitMeasure.Items.Add(If(LanguageInterface.ModuleLanguage.Languages Is Nothing, "Pixels", LanguageInterface.ModuleLanguage.Languages.GetValue("PRI096", "Pixels")))
+        Me.cbUnitMeasure.Items.Add(If(LanguageInterface.ModuleLanguage.Languages Is Nothing, "Inches", LanguageInterface.ModuleLanguage.Languages.GetValue("PRI097", "Inches")))
+        Me.cbUnitMeasure.Items.Add(If(LanguageInterface.ModuleLanguage.Languages Is Nothing, "Centimeters", LanguageInterface.ModuleLanguage.Languages.GetValue("PRI098", "Centimeters")))
         SetUnitMeasure()
         LoadStandardSizes()
 
@@ -497,7 +498,7 @@ Partial Public Class frmEditEtichetteNew
         RefreshTreeView()
     End Sub
     Private Sub btnSetMacro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Me.cbMacros.SelectedItem Is Nothing OrElse Me.SelectedElement Is Nothing Then Exit Sub
+        If Me.cbMacros.SelectedItem Is Nothing OrElse Not TypeOf Me.cbMacros.SelectedItem Is Common.stMacro OrElse Me.SelectedElement Is Nothing Then Exit Sub
 
         If TypeOf (Me.SelectedElement) Is TextElement Then
             ' The macro name is written into the editor control of the matching element type, and
@@ -536,9 +537,9 @@ Partial Public Class frmEditEtichetteNew
             'It was a line. Let's cast our element to a line.
             Dim line As LineElement = DirectCast(element, LineElement)
             ' A line is hit inside its bounding box grown by 5 pixels on each side. This margin
-            ' does not scale with Zoom, and the test matches only when X1 <= X2 and Y1 <= Y2.
-            Return mousePosition.X >= line.X1 * Zoom - 5 And mousePosition.X <= line.X2 * Zoom + 5 _
-                 And mousePosition.Y >= line.Y1 * Zoom - 5 And mousePosition.Y <= line.Y2 * Zoom + 5
+            ' does not scale with Zoom, and the endpoints may be in either order.
+            Return mousePosition.X >= Math.Min(line.X1, line.X2) * Zoom - 5 And mousePosition.X <= Math.Max(line.X1, line.X2) * Zoom + 5 _
+                 And mousePosition.Y >= Math.Min(line.Y1, line.Y2) * Zoom - 5 And mousePosition.Y <= Math.Max(line.Y1, line.Y2) * Zoom + 5
 
 
         ElseIf TypeOf (element) Is BoxElement Then
@@ -556,11 +557,12 @@ Partial Public Class frmEditEtichetteNew
         ElseIf TypeOf (element) Is TextElement Then
             'Was it text?
             Dim text As TextElement = DirectCast(element, TextElement)
-            Dim G As Graphics = Graphics.FromHwnd(Me.pnlPreview.Handle)
-            ' The text is measured at its unzoomed size on the preview's graphics and then scaled,
-            ' matching the scaled origin.
-            Return mousePosition.X >= text.X * Zoom And mousePosition.X <= (text.X + G.MeasureString(text.Text, text.GetFont, Integer.MaxValue).Width) * Zoom _
-                 And mousePosition.Y >= text.Y * Zoom And mousePosition.Y <= (text.Y + G.MeasureString(text.Text, text.GetFont, Integer.MaxValue).Height) * Zoom
+            Using G As Graphics = Graphics.FromHwnd(Me.pnlPreview.Handle)
+                ' The text is measured at its unzoomed size on the preview's graphics and then scaled,
+                ' matching the scaled origin.
+                Return mousePosition.X >= text.X * Zoom And mousePosition.X <= (text.X + G.MeasureString(text.Text, text.GetFont, Integer.MaxValue).Width) * Zoom _
+                     And mousePosition.Y >= text.Y * Zoom And mousePosition.Y <= (text.Y + G.MeasureString(text.Text, text.GetFont, Integer.MaxValue).Height) * Zoom
+            End Using
         ElseIf TypeOf (element) Is ImageElement Then
             Dim img As ImageElement = DirectCast(element, ImageElement)
             X = img.X * Zoom
