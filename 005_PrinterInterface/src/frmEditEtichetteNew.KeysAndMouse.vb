@@ -77,9 +77,9 @@ Partial Public Class frmEditEtichetteNew
                     Select Case True
                         Case TypeOf (SelectedElement) Is LineElement
                             Dim linea As LineElement = SelectedElement
-                            ' The limit is the preview control's height and is compared directly
-                            ' against element coordinates.
-                            If linea.Y1 < pnlPreview.Height And linea.Y2 < pnlPreview.Height Then
+                            ' The limit is the preview control's height divided by Zoom, so it is
+                            ' compared in element coordinates.
+                            If linea.Y1 < pnlPreview.Height / Zoom And linea.Y2 < pnlPreview.Height / Zoom Then
                                 linea.Y1 += 1
                                 linea.Y2 += 1
                             End If
@@ -95,14 +95,14 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If box.Y < pnlPreview.Height Then
+                                If box.Y < pnlPreview.Height / Zoom Then
                                     box.Y += 1
                                 End If
                             End If
 
                         Case TypeOf (SelectedElement) Is TextElement
                             Dim testo As TextElement = SelectedElement
-                            If testo.Y < pnlPreview.Height Then
+                            If testo.Y < pnlPreview.Height / Zoom Then
                                 testo.Y += 1
                             End If
                         Case TypeOf (SelectedElement) Is ImageElement
@@ -116,7 +116,7 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If img.Y < pnlPreview.Height Then
+                                If img.Y < pnlPreview.Height / Zoom Then
                                     img.Y += 1
                                 End If
                             End If
@@ -131,7 +131,7 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If qr.Y < pnlPreview.Height Then
+                                If qr.Y < pnlPreview.Height / Zoom Then
                                     qr.Y += 1
                                 End If
                             End If
@@ -230,7 +230,7 @@ Partial Public Class frmEditEtichetteNew
                             If e.Modifiers = Keys.Shift Then
                                 linea.X2 += 1
                             Else
-                                If linea.X1 < pnlPreview.Width And linea.X2 < pnlPreview.Width Then
+                                If linea.X1 < pnlPreview.Width / Zoom And linea.X2 < pnlPreview.Width / Zoom Then
                                     linea.X1 += 1
                                     linea.X2 += 1
                                 End If
@@ -238,7 +238,7 @@ Partial Public Class frmEditEtichetteNew
 
                         Case TypeOf (SelectedElement) Is TextElement
                             Dim testo As TextElement = SelectedElement
-                            If testo.X < pnlPreview.Width Then
+                            If testo.X < pnlPreview.Width / Zoom Then
                                 testo.X += 1
                             End If
                         Case TypeOf (SelectedElement) Is ImageElement
@@ -252,7 +252,7 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If img.X < pnlPreview.Width Then
+                                If img.X < pnlPreview.Width / Zoom Then
                                     img.X += 1
                                 End If
                             End If
@@ -268,7 +268,7 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If box.X < pnlPreview.Width Then
+                                If box.X < pnlPreview.Width / Zoom Then
                                     box.X += 1
                                 End If
                             End If
@@ -285,7 +285,7 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If qr.X < pnlPreview.Width Then
+                                If qr.X < pnlPreview.Width / Zoom Then
                                     qr.X += 1
                                 End If
                             End If
@@ -300,7 +300,7 @@ Partial Public Class frmEditEtichetteNew
 
                                 End Try
                             Else
-                                If SelectedElement.x < pnlPreview.Width Then
+                                If SelectedElement.x < pnlPreview.Width / Zoom Then
                                     SelectedElement.X += 1
                                 End If
                             End If
