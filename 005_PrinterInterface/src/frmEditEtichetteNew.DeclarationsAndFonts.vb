@@ -133,11 +133,11 @@ Partial Public Class frmEditEtichetteNew
                         _Line.Y1 = 0
                         _Line.Y2 = qw
                     End If
-                    If ((e.X + qt) / Zoom) - _OffsetX >= _Label.WindowsLabel.Width Then
+                    If ((e.X / Zoom) + qt) - _OffsetX >= _Label.WindowsLabel.Width Then
                         _Line.X1 = _Label.WindowsLabel.Width - qt
                         _Line.X2 = _Label.WindowsLabel.Width
                     End If
-                    If ((e.Y + qw) / Zoom) - _OffsetY >= _Label.WindowsLabel.Height Then
+                    If ((e.Y / Zoom) + qw) - _OffsetY >= _Label.WindowsLabel.Height Then
                         _Line.Y1 = _Label.WindowsLabel.Height - qw
                         _Line.Y2 = _Label.WindowsLabel.Height
                     End If
@@ -155,6 +155,7 @@ Partial Public Class frmEditEtichetteNew
                     ' width, so the size is that of unwrapped text, not of any wrapped layout.
                     If _Text.X + g.MeasureString(_Text.Text, _Text.GetFont, Integer.MaxValue).Width > _Label.WindowsLabel.Width Then _Text.X = _Label.WindowsLabel.Width - g.MeasureString(_Text.Text, _Text.GetFont, Integer.MaxValue).Width
                     If _Text.Y + g.MeasureString(_Text.Text, _Text.GetFont, Integer.MaxValue).Height > _Label.WindowsLabel.Height Then _Text.Y = _Label.WindowsLabel.Height - g.MeasureString(_Text.Text, _Text.GetFont, Integer.MaxValue).Height
+                    g.Dispose()
                     Me.UText1.Testo = _Text
                 Case TypeOf SelectedElement Is ImageElement
                     Dim _Image As ImageElement
