@@ -56,11 +56,15 @@ Public Module Common
             myForm.Refresh()
             Dim iVal As Single = 1
             Dim iLast As Integer = 0
+            Dim usedFont As System.Drawing.Font = Nothing
             ' Whole-point steps from 1 pt until the combo grows past MAX_COMBOHEIGHT. When two
             ' sizes give the same height the larger one is kept. For example, if 9 pt and 10 pt
             ' both give 21 px, Values(20) = 10.
             Do While iLast < MAX_COMBOHEIGHT
-                myForm.Combo.Font = New System.Drawing.Font(FontFamily, iVal, FontStyle, GraphicsUnit.Point)
+                Dim oldFont As System.Drawing.Font = usedFont
+                usedFont = New System.Drawing.Font(FontFamily, iVal, FontStyle, GraphicsUnit.Point)
+                myForm.Combo.Font = usedFont
+                If oldFont IsNot Nothing Then oldFont.Dispose()
                 If myForm.Combo.Height <= MAX_COMBOHEIGHT Then
                     Values(myForm.Combo.Height - 1) = iVal
                 End If
@@ -86,7 +90,7 @@ Public Module Common
                     If Values(nImpost) = 0 Then
                         Dim fFromValue As Single = Values(nImpost - 1)
                         Dim fToValue As Single = 0
-                        If nImpost < Values.Length - 2 Then
+                        If nImpost < Values.Length - 1 Then
                             For npost = nImpost + 1 To Values.Length - 1
                                 If Values(npost) > 0 Then
                                     fToValue = Values(npost)
@@ -102,7 +106,10 @@ Public Module Common
                         ' 10.75, down to a step of 1/32 pt.
                         For n = 0 To 4
                             Dim newSize As Single = (fFromValue + fToValue) / 2
-                            myForm.Combo.Font = New System.Drawing.Font(FontFamily, newSize, FontStyle, GraphicsUnit.Point)
+                            Dim prevFont As System.Drawing.Font = usedFont
+                            usedFont = New System.Drawing.Font(FontFamily, newSize, FontStyle, GraphicsUnit.Point)
+                            myForm.Combo.Font = usedFont
+                            If prevFont IsNot Nothing Then prevFont.Dispose()
                             If myForm.Combo.Height = nImpost + 1 Then
                                 Values(nImpost) = newSize
                                 Exit For
@@ -124,6 +131,7 @@ Public Module Common
             End If
             myForm.Dispose()
             myForm = Nothing
+            If usedFont IsNot Nothing Then usedFont.Dispose()
         End Sub
     End Class
 
@@ -140,12 +148,14 @@ Public Module Common
     Private Function GetComboSizer(ByVal _Family As String, _
                                    ByVal _Style As System.Drawing.FontStyle) As cComboSizer
         Dim Impl As cComboSizer = Nothing
-        For Each cs As cComboSizer In ComboSizers
-            If cs.FontFamily = _Family And cs.FontStyle = _Style Then
-                Impl = cs
-                Exit For
-            End If
-        Next
+        SyncLock ComboSizers
+            For Each cs As cComboSizer In ComboSizers
+                If cs.FontFamily = _Family And cs.FontStyle = _Style Then
+                    Impl = cs
+                    Exit For
+                End If
+            Next
+        End SyncLock
         Return Impl
     End Function
 
@@ -164,7 +174,9 @@ Public Module Common
         mySizer = GetComboSizer(ctl.Font.FontFamily.Name, ctl.Font.Style)
         If ctl.GetIsDesignMode AndAlso mySizer Is Nothing Then
             mySizer = New cComboSizer(ctl.Font.FontFamily.Name, ctl.Font.Style)
-            ComboSizers.Add(mySizer)
+            SyncLock ComboSizers
+                ComboSizers.Add(mySizer)
+            End SyncLock
         End If
         If mySizer Is Nothing Then
             Dim myP As New System.Threading.ParameterizedThreadStart(AddressOf AsincLoadSizer)
@@ -185,27 +197,31 @@ Public Module Common
     Private Sub AsincLoadSizer(ByVal par As Object)
         Dim ctl As MyCombo = par
         Dim mySizer As stPendingComboSizer = Nothing
-        For Each s As stPendingComboSizer In ComboPendingLoads
-            If s.FontFamily = ctl.Font.FontFamily.Name And s.FontStyle = ctl.Font.Style Then
-                mySizer = s
-                Exit For
+        SyncLock ComboPendingLoads
+            For Each s As stPendingComboSizer In ComboPendingLoads
+                If s.FontFamily = ctl.Font.FontFamily.Name And s.FontStyle = ctl.Font.Style Then
+                    mySizer = s
+                    Exit For
+                End If
+            Next
+            If mySizer Is Nothing Then
+                mySizer = New stPendingComboSizer
+                mySizer.FontFamily = ctl.Font.FontFamily.Name
+                mySizer.FontStyle = ctl.Font.Style
+                ComboPendingLoads.Add(mySizer)
+                Dim myS As New cComboSizer(ctl.Font.FontFamily.Name, ctl.Font.Style)
+                ' The table is added before Done is set, so waiters find it in ComboSizers once they
+                ' wake.
+                SyncLock ComboSizers
+                    ComboSizers.Add(myS)
+                End SyncLock
+                mySizer.Done = True
+            Else
+                Do While Not mySizer.Done
+                    Threading.Thread.Sleep(1)
+                Loop
             End If
-        Next
-        If mySizer Is Nothing Then
-            mySizer = New stPendingComboSizer
-            mySizer.FontFamily = ctl.Font.FontFamily.Name
-            mySizer.FontStyle = ctl.Font.Style
-            ComboPendingLoads.Add(mySizer)
-            Dim myS As New cComboSizer(ctl.Font.FontFamily.Name, ctl.Font.Style)
-            ' The table is added before Done is set, so waiters find it in ComboSizers once they
-            ' wake.
-            ComboSizers.Add(myS)
-            mySizer.Done = True
-        Else
-            Do While Not mySizer.Done
-                Threading.Thread.Sleep(1)
-            Loop
-        End If
+        End SyncLock
         ctl.SizerLoadDone()
     End Sub
 
