@@ -94,6 +94,7 @@ Public Class FlatProgressBar
             End If
             'se si cambia il valore a runtime/desig-time scatena evento ValueChanged
             RaiseEvent ValueChanged(Me, _Value, _LastValue)
+            _LastValue = _Value
             'disegna il controllo
             Me.Invalidate()
         End Set
@@ -212,6 +213,7 @@ Public Class FlatProgressBar
             ElseIf ValueSet > 28 Then
                 _DecimalValueNumber = 28
             End If
+            Me.Invalidate()
         End Set
     End Property
 
@@ -224,7 +226,7 @@ Public Class FlatProgressBar
         End Get
         Set(ValueSet As Integer)
             'controlla se lo spessore del bordo non varchi l'altezza minima e la larghezza minima
-            If _BorderWidth <= Me.Height AndAlso _BorderWidth <= Me.Width Then
+            If ValueSet <= Me.Height AndAlso ValueSet <= Me.Width Then
                 _BorderWidth = ValueSet
             Else
                 _BorderWidth = 1
@@ -292,7 +294,9 @@ Public Class FlatProgressBar
             Case eStyle.Flat
                 ' The bar starts at the left edge and fills the full height; its length in
                 ' pixels comes from OnPaint.
-                g.FillRectangle(New SolidBrush(_ColorProgress), 0, 0, _Lunghezza, Me.ClientSize.Height)
+                Using BrushProgress As New SolidBrush(_ColorProgress)
+                    g.FillRectangle(BrushProgress, 0, 0, _Lunghezza, Me.ClientSize.Height)
+                End Using
             Case eStyle.Glossy
                 g.FillRectangle(New SolidBrush(_ColorProgress), 0, 0, _Lunghezza, Me.ClientSize.Height)
                 'disegna gradiente lucido
@@ -446,7 +450,9 @@ Public Class FlatProgressBar
                 XPos = Width - (g.MeasureString(ValueTxt, Font, Integer.MaxValue).Width) - 2
         End Select
         'disegna la stringa della percentuale
-        g.DrawString(ValueTxt, Font, New SolidBrush(ForeColor), XPos, YPos)
+        Using BrushText As New SolidBrush(ForeColor)
+            g.DrawString(ValueTxt, Font, BrushText, XPos, YPos)
+        End Using
     End Sub
 
 #End Region
