@@ -671,6 +671,7 @@ Public Class FormAnagBase
 
             Dim pth As GraphicsPath = GetButtonsPanelShape(rcr, True)
             e.Graphics.FillPath(BRUSH_SHADOW, pth)
+            pth.Dispose()
 
             pth = GetButtonsPanelShape(rc, False)
 
@@ -686,7 +687,11 @@ Public Class FormAnagBase
             blend.Factors = myFactors
 
             e.Graphics.FillPath(BRUSH_BACK, pth)
-            e.Graphics.DrawPath(New Pen(COLOR_BORDER), pth)
+            Using borderPen As New Pen(COLOR_BORDER)
+                e.Graphics.DrawPath(borderPen, pth)
+            End Using
+            pth.Dispose()
+            BRUSH_BACK.Dispose()
 
         End If
     End Sub
