@@ -71,7 +71,8 @@ Public Class FormAnagBaseTouch
 
     Protected Property ListSource() As DataTable
         Get
-            Return CType(dgLista.DataSource, DataTable)
+            If dvDati Is Nothing Then Return Nothing
+            Return dvDati.Table
         End Get
         Set(ByVal Value As DataTable)
             dvDati = New DataView(Value)
@@ -564,6 +565,7 @@ Public Class FormAnagBaseTouch
 
         Dim BorderPath As Drawing2D.GraphicsPath = GetButtonsPanelShape(BorderRect, False)
 
+        If BRUSH_BACK IsNot Nothing Then BRUSH_BACK.Dispose()
         BRUSH_BACK = GetButtonsPanelGradient(BorderRect)
 
         Dim Factors() As Single = {0.0F, 0.2F, 0.6F, 0.8F, 1.0F, 1.0F}
@@ -576,7 +578,9 @@ Public Class FormAnagBaseTouch
         Bl.Factors = Factors
 
         e.Graphics.FillPath(BRUSH_BACK, BorderPath)
-        e.Graphics.DrawPath(New Pen(COLOR_BORDER), BorderPath)
+        Using BorderPen As New Pen(COLOR_BORDER)
+            e.Graphics.DrawPath(BorderPen, BorderPath)
+        End Using
 
 
     End Sub
