@@ -93,7 +93,7 @@ Public Class FormBase
 
             b_recalculate = False
 
-            m_image = My.Resources.close
+            If m_image Is Nothing Then m_image = My.Resources.close
 
             m_rect = New System.Drawing.Rectangle(m_margin.Left, _
                                                   m_margin.Top, _
@@ -151,7 +151,9 @@ Public Class FormBase
 
         If b_SelezionatoPulsanteEsci Then
             ' The pressed image is drawn at the size of the normal image.
-            graph.DrawImage(My.Resources.close_pressed, m_image_location.X, m_image_location.Y, m_image.Width, m_image.Height)
+            Using pressed As System.Drawing.Bitmap = My.Resources.close_pressed
+                graph.DrawImage(pressed, m_image_location.X, m_image_location.Y, m_image.Width, m_image.Height)
+            End Using
         Else
             graph.DrawImage(m_image, m_image_location.X, m_image_location.Y, m_image.Width, m_image.Height)
         End If
@@ -189,7 +191,7 @@ Public Class FormBase
 
         ' richiedo il ridisegno del form
         If b_SelezionatoPulsanteEsci Then
-            Me.Invalidate(New Region(m_rect_Button))
+            Me.Invalidate(m_rect_Button)
         Else
             Me.Invalidate()
         End If
