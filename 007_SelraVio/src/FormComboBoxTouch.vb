@@ -85,6 +85,10 @@ Public Class FormComboBoxTouch
 
     End Sub
     Private Sub LoadItems(Optional search As String = "")
+        If bwLoad.IsBusy Then bwLoad.CancelAsync()
+        Do While flpItems.Controls.Count > 0
+            flpItems.Controls(0).Dispose()
+        Loop
         flpItems.Controls.Clear()
         Me.Refresh()
 
@@ -104,14 +108,14 @@ Public Class FormComboBoxTouch
         ' filled from the screen.
         bmp = New Bitmap(My.Computer.Screen.WorkingArea.Width, My.Computer.Screen.WorkingArea.Height + 35, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Using bmp
-            Dim graph As Graphics = Graphics.FromImage(bmp)
+            Using graph As Graphics = Graphics.FromImage(bmp)
             graph.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality ' Rende più Fluida l'immagine
             graph.CompositingQuality = System.Drawing.Drawing2D.CompositingQuality.HighQuality ' Qualità dell'immagine stessa
             graph.CopyFromScreen(New Point(0, 0), New Point(0, 0), New Size(My.Computer.Screen.WorkingArea.Width, My.Computer.Screen.WorkingArea.Height))
 
-            ' A separate image is built from the handle because bmp is disposed when the Using
-            ' block ends.
-            Return System.Drawing.Image.FromHbitmap(bmp.GetHbitmap())
+            ' A copy is returned because bmp is disposed when the Using block ends.
+            Return New Bitmap(bmp)
+            End Using
         End Using
 
     End Function
@@ -259,11 +263,13 @@ Public Class FormComboBoxTouch
 
     Private Sub bwLoad_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwLoad.DoWork
         Dim search As String = e.Argument
+        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         ' _loading is read on the UI thread by TLoading and TScroll to lock search, keyboard and
         ' scroll while items are added.
         _loading = True
         Dim nItem As Integer = 0
         For Each z In _comboboxControl.Items
+            If worker.CancellationPending Then Exit For
             Dim valida As Boolean = True
             ' An empty or blank search lets every item through; otherwise an item matches when its
             ' lower-cased text contains the lower-cased search.
@@ -290,6 +296,7 @@ Public Class FormComboBoxTouch
                 ' combo's SelectedItem.
                 btn.Tag = z
                 ' AddItem goes through Invoke, because flpItems belongs to the UI thread.
+                If worker.CancellationPending Then Exit For
                 AddItem(btn)
                 nItem += 1
                 AddHandler btn.Click, AddressOf btnItem_Click
@@ -308,7 +315,7 @@ Public Class FormComboBoxTouch
             RefreshLoading()
 
         Next
-        _loading = False
+        If sender Is bwLoad Then _loading = False
 
     End Sub
 
