@@ -252,13 +252,14 @@ Public Class FormFolderDialog
         Try
             ' Path.Combine("C:\Dati", "Nuova") gives "C:\Dati\Nuova". A rooted name replaces the
             ' parent path entirely.
+            If txtNewFolderName.Text.Trim.Length = 0 Then Exit Sub
             Dim NewFolderPath As String = Path.Combine(CStr(trwFolders.SelectedNode.Tag), txtNewFolderName.Text.Trim)
             Dim newNode As New TreeNode(New DirectoryInfo(NewFolderPath).Name)
             newNode.Tag = NewFolderPath
             ' The node is added only after the folder is created, so a failure leaves the tree
             ' unchanged.
             Directory.CreateDirectory(NewFolderPath)
-            trwFolders.SelectedNode.Nodes.Add(newNode)
+            If Not NodeExists(trwFolders.SelectedNode, newNode) Then trwFolders.SelectedNode.Nodes.Add(newNode)
             trwFolders.SelectedNode.ExpandAll()
 
         Catch ex As Exception
