@@ -249,7 +249,7 @@ Public Class FormKeyboard
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            MyBase.OnMouseDoubleClick(e)
+            MyBase.OnMouseDown(e)
 
             If Not m_isKeyDown Then
                 m_isKeyDown = True
@@ -352,7 +352,7 @@ Public Class FormKeyboard
                         ' In lowercase mode the key value is shifted by 32. Key value 65 gives "a"
                         ' (97). In other modes the key value is used as is.
                         If CInt(m_KeybMode) = 0 Then
-                            buttonToPress = Chr(e.KeyValue + 32)
+                            buttonToPress = ChrW(e.KeyValue + 32)
                         Else
                             buttonToPress = Chr(e.KeyValue)
                         End If
@@ -405,9 +405,7 @@ Public Class FormKeyboard
     ''' key and counts its width in key units, then places the row.
     ''' </summary>
     Private Sub PaintAll(ByRef g As System.Drawing.Graphics)
-        If char_array Is Nothing Then
-            char_array = GetCharsArray()
-        End If
+        char_array = GetCharsArray()
 
         g.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
@@ -970,6 +968,7 @@ Public Class FormKeyboard
 
         Dim path_TB As Drawing2D.GraphicsPath = GetButtonPath(rect)
 
+        shadowBrush.Dispose()
         shadowBrush = New System.Drawing.Drawing2D.LinearGradientBrush(rect, TextBoxBackColorFrom, TextBoxBackColorTo, Drawing2D.LinearGradientMode.Vertical)
 
         g.FillPath(shadowBrush, path_TB)
@@ -1002,7 +1001,9 @@ Public Class FormKeyboard
         With m_TargetObject
             .Size = m_Target_Original_Size
             .Location = m_Target_Original_Location
+            Dim fittedFont As Font = .Font
             .Font = m_Target_Original_Font
+            If (TypeOf m_TargetObject Is SYTextBox OrElse TypeOf m_TargetObject Is SYMaskedTextBox) AndAlso fittedFont IsNot m_Target_Original_Font Then fittedFont.Dispose()
             .Dock = m_Target_Original_Dock
             If TypeOf m_TargetObject Is SYTextBox Then
 
@@ -1073,8 +1074,10 @@ Public Class FormKeyboard
                 Else
                     m_KeybMode = eKeybMode.LETTERS_UPPERCASE
                 End If
-                PressKey(20)
-                ReleaseKey(20)
+                If virtualPress Then
+                    PressKey(20)
+                    ReleaseKey(20)
+                End If
 
             Case "@[BLOC_MAIUSC]"
                 toStartTimer = False
@@ -1187,7 +1190,9 @@ Public Class FormKeyboard
                 End If
 
             Case "@[SPACE]"
-                PressKey(32)
+                If virtualPress Then
+                    PressKey(32)
+                End If
 
             Case "@[ESC]", "@[ENTER]"
                 toStartTimer = False
