@@ -16,6 +16,7 @@ Public Class MyCombo
     Private AutoChangingFont As Boolean
     Private PreviousAutoCompleteMode As System.Windows.Forms.AutoCompleteMode
     Private _autoUpdateSearch As Boolean
+    Private HookedParent As Control
 
     ''' <summary>
     ''' Get reports the requested height, not the native one. Set applies the width directly but
@@ -57,6 +58,10 @@ Public Class MyCombo
     End Property
     Protected Overloads Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         MyBase.OnParentChanged(e)
+        If HookedParent IsNot Nothing Then
+            RemoveHandler HookedParent.SizeChanged, New EventHandler(AddressOf OnParentResize)
+        End If
+        HookedParent = Me.Parent
         If Me.Parent IsNot Nothing Then
             ' The parent height is the baseline for the deltas in OnParentResize. MyHeight is
             ' resynced because the control may have been sized before it had a parent.
@@ -167,7 +172,9 @@ Public Class MyCombo
         MyBase.OnDropDown(e)
         ' Autocomplete is off while the list is open; OnSelectedIndexChanged restores the
         ' saved mode after it closes.
-        PreviousAutoCompleteMode = AutoCompleteMode
+        If AutoCompleteMode <> AutoCompleteMode.None Then
+            PreviousAutoCompleteMode = AutoCompleteMode
+        End If
         AutoCompleteMode = AutoCompleteMode.None
     End Sub
     Public Sub SimulateClick()
