@@ -86,7 +86,9 @@ Public Class SYButton
 
                 Else
 
-                    e.Graphics.FillPath(New System.Drawing.SolidBrush(_ButtonColor), g)
+                    Using fb As New System.Drawing.SolidBrush(_ButtonColor)
+                        e.Graphics.FillPath(fb, g)
+                    End Using
 
                 End If
 
@@ -98,6 +100,7 @@ Public Class SYButton
             Dim tw As Integer = CInt(e.Graphics.MeasureString(Me.Text, Me.Font).Width)
 
 
+            Using tb As New SolidBrush(Me.ForeColor)
             If _image IsNot Nothing Then
 
 
@@ -114,7 +117,7 @@ Public Class SYButton
                             Case eTextAlign.Left
                                 ' A 5 px gap always separates image and text.
                                 e.Graphics.DrawImage(_image, (Margin.Left), CInt(rect.Height / 2) - CInt(isize / 2), isize, isize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), Margin.Left + isize + 5, vcenter)
+                                e.Graphics.DrawString(Me.Text, Me.Font, tb, Margin.Left + isize + 5, vcenter)
 
                             Case eTextAlign.Center
 
@@ -122,13 +125,13 @@ Public Class SYButton
                                 ' With width 100, isize 23 and tw 40, the image is at 18 and the
                                 ' text at 46.
                                 e.Graphics.DrawImage(_image, CInt(rect.Width / 2) - CInt((isize + tw) / 2), CInt(rect.Height / 2) - CInt(isize / 2), isize, isize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(rect.Width / 2) - CInt((isize + tw) / 2) + isize + 5, vcenter)
+                                e.Graphics.DrawString(Me.Text, Me.Font, tb, CInt(rect.Width / 2) - CInt((isize + tw) / 2) + isize + 5, vcenter)
 
                             Case eTextAlign.Right
                                 ' The text sits flush against the right margin, with the image
                                 ' placed before it.
                                 e.Graphics.DrawImage(_image, rect.Width - Margin.Right - tw - 5 - isize, CInt(rect.Height / 2) - CInt(isize / 2), isize, isize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), rect.Width - Margin.Right - tw, vcenter)
+                                e.Graphics.DrawString(Me.Text, Me.Font, tb, rect.Width - Margin.Right - tw, vcenter)
 
                         End Select
 
@@ -138,19 +141,19 @@ Public Class SYButton
 
                             Case eTextAlign.Left
                                 e.Graphics.DrawImage(_image, Margin.Left + tw + 5, CInt(rect.Height / 2) - CInt(isize / 2), isize, isize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), Margin.Left, vcenter)
+                                e.Graphics.DrawString(Me.Text, Me.Font, tb, Margin.Left, vcenter)
 
                             Case eTextAlign.Center
                                 ' Same numbers as above: the text is at 16 and ends at 56, and the
                                 ' image is at 61, so the 5 px gap is kept.
                                 e.Graphics.DrawImage(_image, CInt(rect.Width / 2) - CInt((isize - tw - 5) / 2), CInt(rect.Height / 2) - CInt(isize / 2), isize, isize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(rect.Width / 2) - CInt((isize + tw + 5) / 2), vcenter)
+                                e.Graphics.DrawString(Me.Text, Me.Font, tb, CInt(rect.Width / 2) - CInt((isize + tw + 5) / 2), vcenter)
 
                             Case eTextAlign.Right
                                 ' The image sits flush against the right margin, with the text
                                 ' placed to its left.
                                 e.Graphics.DrawImage(_image, rect.Width - Margin.Right - isize, CInt(rect.Height / 2) - CInt(isize / 2), isize, isize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), rect.Width - Margin.Right - tw - isize - 5, vcenter)
+                                e.Graphics.DrawString(Me.Text, Me.Font, tb, rect.Width - Margin.Right - tw - isize - 5, vcenter)
 
                         End Select
 
@@ -160,14 +163,15 @@ Public Class SYButton
 
                 Select Case _textAlign
                     Case eTextAlign.Left
-                        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), (Margin.Left), vcenter)
+                        e.Graphics.DrawString(Me.Text, Me.Font, tb, (Margin.Left), vcenter)
                     Case eTextAlign.Center
-                        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(rect.Width / 2) - CInt(e.Graphics.MeasureString(Me.Text, Me.Font).Width / 2), vcenter)
+                        e.Graphics.DrawString(Me.Text, Me.Font, tb, CInt(rect.Width / 2) - CInt(e.Graphics.MeasureString(Me.Text, Me.Font).Width / 2), vcenter)
                     Case eTextAlign.Right
-                        e.Graphics.DrawString(Me.Text, Me.Font, New System.Drawing.SolidBrush(Me.ForeColor), rect.Width - e.Graphics.MeasureString(Me.Text, Me.Font).Width - Margin.Right, vcenter)
+                        e.Graphics.DrawString(Me.Text, Me.Font, tb, rect.Width - e.Graphics.MeasureString(Me.Text, Me.Font).Width - Margin.Right, vcenter)
                 End Select
 
             End If
+            End Using
 
 
             ' Paint handlers run here, so they draw over the fill and text but under the border
@@ -177,7 +181,7 @@ Public Class SYButton
             ' The border is drawn after the fill and text so it covers their edges. A width of 0
             ' draws no border.
             If _ButtonBorderWidth > 0 Then
-                Using p As New Drawing.Pen(New Drawing.SolidBrush(_ButtonBorderColor), _ButtonBorderWidth)
+                Using p As New Drawing.Pen(_ButtonBorderColor, _ButtonBorderWidth)
                     e.Graphics.DrawPath(p, g)
                 End Using
             End If
@@ -185,7 +189,9 @@ Public Class SYButton
             ' Drawn last, so the 50/255 black wash darkens everything inside the path, border
             ' included.
             If Me.Enabled = False Then
-                e.Graphics.FillPath(New SolidBrush(Color.FromArgb(50, 0, 0, 0)), g)
+                Using db As New SolidBrush(Color.FromArgb(50, 0, 0, 0))
+                    e.Graphics.FillPath(db, g)
+                End Using
             End If
 
         End Using
