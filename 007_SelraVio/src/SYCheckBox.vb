@@ -44,9 +44,13 @@ Public Class SYCheckBox
             If (borderWidth < 1) Then borderWidth = 1
 
             'Border1
-            g.DrawRectangle(New Pen(_Border1Color), _CheckRectangle)
+            Using border1Pen As New Pen(_Border1Color)
+                g.DrawRectangle(border1Pen, _CheckRectangle)
+            End Using
             'Border2
-            g.FillRectangle(New SolidBrush(_Border2Color), _CheckRectangle.X + 1, _CheckRectangle.Y + 1, _CheckRectangle.Width - 1, _CheckRectangle.Height - 1)
+            Using border2Brush As New SolidBrush(_Border2Color)
+                g.FillRectangle(border2Brush, _CheckRectangle.X + 1, _CheckRectangle.Y + 1, _CheckRectangle.Width - 1, _CheckRectangle.Height - 1)
+            End Using
 
             'Border3
             Dim x As Integer = _CheckRectangle.X + borderWidth + 1
@@ -57,11 +61,13 @@ Public Class SYCheckBox
             Dim lgBorder3 As New System.Drawing.Drawing2D.LinearGradientBrush(New System.Drawing.Point(x, y), New System.Drawing.Point(x + w, y + h), _Border3Color1, _Border3Color2)
             lgBorder3.RotateTransform(0.25)
             g.FillRectangle(lgBorder3, x, y, w, h)
+            lgBorder3.Dispose()
 
             'Border4
             Dim lgBorder4 As New System.Drawing.Drawing2D.LinearGradientBrush(New System.Drawing.Point(x + 1, y + 1), New System.Drawing.Point(x + w - 1, y + h - 1), _Border4Color1, _Border4Color2)
             lgBorder4.RotateTransform(0.25)
             g.FillRectangle(lgBorder4, x + 1, y + 1, w - 2, h - 2)
+            lgBorder4.Dispose()
 
             If Me.Checked Then
                 'We Use the smoothing mode antialias so the drawing line is smoother.
@@ -82,7 +88,9 @@ Public Class SYCheckBox
                 points(3) = New PointF(_CheckRectangle.X + _CheckRectangle.Width * 9 / 12, _CheckRectangle.Y + _CheckRectangle.Height * 1 / 12)
                 points(4) = New PointF(_CheckRectangle.X + _CheckRectangle.Width * 11 / 12, _CheckRectangle.Y + _CheckRectangle.Height * 2 / 12)
                 points(5) = New PointF(_CheckRectangle.X + _CheckRectangle.Width * 5 / 12, _CheckRectangle.Y + _CheckRectangle.Height * 11 / 12)
-                g.FillPolygon(New SolidBrush(Color.FromArgb(255, 76, 97, 152)), points, Drawing2D.FillMode.Alternate)
+                Using checkBrush As New SolidBrush(Color.FromArgb(255, 76, 97, 152))
+                    g.FillPolygon(checkBrush, points, Drawing2D.FillMode.Alternate)
+                End Using
             End If
             ' Size is forced on every paint: height 40 in touch mode and 16 otherwise, with width
             ' at least the height. A change here raises OnResize, which rebuilds the box.
