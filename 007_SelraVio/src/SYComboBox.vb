@@ -250,13 +250,17 @@ Public Class SYComboBox
         If Common.TouchScreenMode Then
             ' Draws straight onto the control instead of invalidating; the next full paint
             ' restores the normal button.
-            DrawButtonHilighted(ButtonRect, CreateGraphics)
+            Dim gHover As Graphics = CreateGraphics()
+            DrawButtonHilighted(ButtonRect, gHover)
+            gHover.Dispose()
         End If
     End Sub
     Protected Overrides Sub OnMouseLeave(ByVal e As System.EventArgs)
         MyBase.OnMouseLeave(e)
         If Common.TouchScreenMode Then
-            DrawButton(ButtonRect, CreateGraphics)
+            Dim gLeave As Graphics = CreateGraphics()
+            DrawButton(ButtonRect, gLeave)
+            gLeave.Dispose()
         End If
     End Sub
     Private Sub UCombo_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
@@ -300,6 +304,7 @@ Public Class SYComboBox
                 txt = Mid(txt, 1, txt.Length - 1)
                 sz = g.MeasureString(txt, m_combo.Font, 999)
             Else
+                t.Dispose()
                 Exit Sub
             End If
         Loop
@@ -436,10 +441,11 @@ Public Class SYComboBox
         Dim p As New Pen(Color.FromArgb(255, 171, 173, 179), 1)
         g.DrawLine(p, New PointF(0, 0), New PointF(m_rect.Width, 0))
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(255, 226, 227, 234), 1)
         g.DrawLine(p, New PointF(0, 0), New PointF(0, m_rect.Height))
         g.DrawLine(p, New PointF(0, m_rect.Height - 1), New PointF(m_rect.Width, m_rect.Height - 1))
-        g.DrawLine(p, New PointF(m_rect.Width, 0), New PointF(m_rect.Width, m_rect.Height))
+        g.DrawLine(p, New PointF(m_rect.Width - 1, 0), New PointF(m_rect.Width - 1, m_rect.Height))
 
         p.Dispose()
         p = Nothing
@@ -461,6 +467,7 @@ Public Class SYComboBox
                 maxWidth = testWidth
             End If
         Next x
+        graphic.Dispose()
         m_combo.DropDownWidth = maxWidth
     End Sub
 
