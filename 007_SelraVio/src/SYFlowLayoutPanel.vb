@@ -89,14 +89,20 @@ Public Class SYFlowLayoutPanel
 
     Public Sub pnlflow_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Dim str As String = DragTypeStr  'ottiene lo stringa che identifica l'oggetto da trascinare
+        For Each f As String In e.Data.GetFormats()
+            If TypeOf e.Data.GetData(f) Is Control Then
+                str = f
+                Exit For
+            End If
+        Next
         Dim obj As Object = e.Data.GetData(str)  'ottiene l'oggetto trascinato
         Dim flow As FlowLayoutPanel = CType(sender, FlowLayoutPanel)  'ottiene il controllo dove inserire l'oggetto trascinato
         'VERIFICA CHE L'OGGETTO TRASCINATO NON PROVENGA DALLO STESSO FLOW
         If obj IsNot Nothing Then
-            ' The dragged control's parent must be a FlowLayoutPanel. Panels are compared by Name,
-            ' so two panels with the same Name count as the same one.
+            ' The dragged control's parent must be a FlowLayoutPanel. Panels are compared by
+            ' reference.
             Dim fl As FlowLayoutPanel = CType(obj.Parent, FlowLayoutPanel)
-            If fl.Name <> flow.Name Then   'caso che l'oggetto provenga da altro FlowLayoutPanel
+            If fl IsNot flow Then   'caso che l'oggetto provenga da altro FlowLayoutPanel
                 ' Adding the control moves it out of its old panel. It also raises ControlAdded
                 ' here, which resets its Tag.
                 flow.Controls.Add(obj) 'aggiunge l'oggetto al Flow
@@ -138,6 +144,12 @@ Public Class SYFlowLayoutPanel
 
         ' The radius is in squared pixels; see ControlMouseMove.
         e.Control.Tag = New DragStruct(True, False, 40, 0, 0)
+    End Sub
+
+    Private Sub pnlFlow_ControlRemoved(ByVal sender As Object, ByVal e As ControlEventArgs) Handles Me.ControlRemoved
+        RemoveHandler e.Control.MouseDown, AddressOf ControlMouseDown
+        RemoveHandler e.Control.MouseMove, AddressOf ControlMouseMove
+        RemoveHandler e.Control.MouseUp, AddressOf ControlMouseUp
     End Sub
 End Class
 #End Region
