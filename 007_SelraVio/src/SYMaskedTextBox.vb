@@ -84,7 +84,7 @@ Public Class SYMaskedTextBox
                 temp = "NULL"
             Else
                 Select Case ContentType
-                    Case enContentType.Text
+                    Case enContentType.Text, enContentType.Time
                         temp = "'" & Me.Text.Replace("'", "''") & "'"
                     Case enContentType.DecimalNumbers, enContentType.IntegerNumbers
                         ' Comma becomes dot, so 3,5 becomes 3.5. Numeric text that fails to parse
@@ -150,12 +150,12 @@ Public Class SYMaskedTextBox
     ''' The colour depends on Focused, so it is recomputed when focus changes.
     ''' </summary>
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
-        MyBase.OnEnter(e)
+        MyBase.OnGotFocus(e)
         AggiornaBackColor()
     End Sub
 
     Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
-        MyBase.OnLeave(e)
+        MyBase.OnLostFocus(e)
         AggiornaBackColor()
     End Sub
 
