@@ -49,7 +49,7 @@ Public Class SYNumberPicker
             Return m_Maximum
         End Get
         Set(value As Integer)
-            If m_Maximum >= m_minimum Then
+            If value >= m_minimum Then
                 m_Maximum = value
                 If m_Value > m_Maximum Then
                     Me.Value = m_Maximum
@@ -63,7 +63,7 @@ Public Class SYNumberPicker
             Return m_minimum
         End Get
         Set(value As Integer)
-            If m_minimum <= m_Maximum Then
+            If value <= m_Maximum Then
                 m_minimum = value
                 If m_Value < m_minimum Then
                     Me.Value = m_minimum
@@ -84,7 +84,7 @@ Public Class SYNumberPicker
                 m_Value = value
                 ' Only the number area is repainted, since the buttons do not change with the
                 ' value.
-                Invalidate(New Region(m_RectNum))
+                Invalidate(m_RectNum)
 
                 ' The event is raised after m_Value is stored, so handlers reading Value see the
                 ' new number.
@@ -283,6 +283,8 @@ Public Class SYNumberPicker
         DirectCast(LG, LinearGradientBrush).Blend = BL
         g.FillPath(LG, GraphPath)
 
+        GraphPath.Dispose()
+        LG.Dispose()
         TmpRect.Inflate(-m_internalBorderWidth, -m_internalBorderWidth)
         Dim TmpArcPixels As Integer = m_ArcPixels
         ' The inner panel uses half the corner arc so its curve fits inside the outer one (20
@@ -302,6 +304,7 @@ Public Class SYNumberPicker
         LG = Nothing
         TmpRect = Nothing
 
+        GraphPath.Dispose()
         GraphPath = GetItemPath(m_RectAll, eItemPos.ALL)
 
         ' The text and button overlays are drawn after the fills and before the divider lines and
@@ -442,6 +445,9 @@ Public Class SYNumberPicker
     End Sub
     '**********************************************
     Private Sub RecalculateFonts()
+        If m_FontPlus IsNot Nothing Then m_FontPlus.Dispose()
+        If m_FontMinus IsNot Nothing Then m_FontMinus.Dispose()
+        If m_FontNum IsNot Nothing Then m_FontNum.Dispose()
         m_FontPlus = GetMaxFontPlus()
         m_FontMinus = GetMaxFontMinus()
         m_FontNum = GetMaxFontNum()
@@ -458,8 +464,11 @@ Public Class SYNumberPicker
             FontFounded = New Font(_OrFont.FontFamily, Siz, FontStyle.Regular, GraphicsUnit.Point)
             StringSize = g.MeasureString(New String(_Char, MaxChar), FontFounded)
             If StringSize.Width > (_Rect.Width * 0.8) Or StringSize.Height > (_Rect.Height * 0.8) Then
-                Return New Font(FontFounded.FontFamily, FontFounded.Size - 1, FontStyle.Regular, GraphicsUnit.Point)
+                Dim Result As New Font(FontFounded.FontFamily, FontFounded.Size - 1, FontStyle.Regular, GraphicsUnit.Point)
+                FontFounded.Dispose()
+                Return Result
             Else
+                FontFounded.Dispose()
                 Siz += 1
             End If
         Loop
