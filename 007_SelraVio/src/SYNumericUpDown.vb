@@ -12,10 +12,10 @@ Public Class SYNumericUpDown
             Dim fnumber As New FormSelectNumber
             fnumber.Value = Me.Value
             If fnumber.ShowDialog = Windows.Forms.DialogResult.OK Then
-                ' This runs only on OK. A result outside Minimum..Maximum makes the Value setter
-                ' throw.
-                Me.Value = fnumber.Value
+                ' This runs only on OK. A result outside Minimum..Maximum is limited to that range.
+                Me.Value = Math.Max(Me.Minimum, Math.Min(Me.Maximum, CDec(fnumber.Value)))
             End If
+            fnumber.Dispose()
         End If
 
     End Sub
