@@ -142,10 +142,12 @@ Public Class SYTextBox
         End If
     End Sub
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         AggiornaBackColor()
     End Sub
 
     Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
+        MyBase.OnLostFocus(e)
         AggiornaBackColor()
     End Sub
 
@@ -214,7 +216,7 @@ Public Class SYTextBox
         ' In touch mode the balloon tip message is swallowed for password fields, returning zero
         ' without reaching the base.
         If m.Msg = EM_SHOWBALLOONTIP Then
-            If TouchScreenMode And (Not String.IsNullOrEmpty(PasswordChar) Or UseSystemPasswordChar) Then
+            If TouchScreenMode And (PasswordChar <> ControlChars.NullChar Or UseSystemPasswordChar) Then
                 m.Result = IntPtr.Zero
                 Return
             End If
