@@ -76,9 +76,13 @@ Public Class SYRadioButton
 
 #End Region
 
-            g.DrawEllipse(New Pen(_Border1Color), _CheckRectangle)
+            Using borderPen As New Pen(_Border1Color)
+                g.DrawEllipse(borderPen, _CheckRectangle)
+            End Using
 
-            g.FillEllipse(New SolidBrush(_Border2Color), _CheckRectangle.X + 1, _CheckRectangle.Y + 1, _CheckRectangle.Width - 1, _CheckRectangle.Height - 1)
+            Using innerBrush As New SolidBrush(_Border2Color)
+                g.FillEllipse(innerBrush, _CheckRectangle.X + 1, _CheckRectangle.Y + 1, _CheckRectangle.Width - 1, _CheckRectangle.Height - 1)
+            End Using
 
             Dim rectX As Integer = _CheckRectangle.X + x + 1
             Dim rectY As Integer = _CheckRectangle.Y + x + 1
@@ -89,18 +93,23 @@ Public Class SYRadioButton
             Dim lgBrush As LinearGradientBrush = New LinearGradientBrush(New System.Drawing.Point(rectX, rectY), New Point(rectX + rectW, rectY + rectH), _Border3Color1, _Border3Color2)
             lgBrush.RotateTransform(0.25F)
             g.FillEllipse(lgBrush, rectX, rectY, rectW, rectH)
+            lgBrush.Dispose()
 
             Dim lgBrushInner As LinearGradientBrush = New LinearGradientBrush(New Point(rectX + 1, rectY + 1), New Point(rectX + rectW - 1, rectY + rectH - 1), _Border4Color1, _Border4Color2)
             lgBrushInner.RotateTransform(0.25F)
             g.FillEllipse(lgBrushInner, rectX + 1, rectY + 1, rectW - 2, rectH - 2)
+            lgBrushInner.Dispose()
 
             ' The checked dot sits 2 px inside the inner ellipse.
             If Me.Checked Then
                 Dim lgBrush2 As LinearGradientBrush = New LinearGradientBrush(New Point(rectX + 2, rectY + 2), New Point(rectX + rectW - 2, rectY + rectH - 2), System.Drawing.Color.FromArgb(255, 255, 255, 255), System.Drawing.Color.DarkBlue)
                 lgBrush2.RotateTransform(0.25F)
 
-                g.DrawEllipse(New Pen(System.Drawing.Color.FromArgb(255, 24, 51, 72), 1), rectX + 2, rectY + 2, rectW - 4, rectH - 4)
+                Using dotPen As New Pen(System.Drawing.Color.FromArgb(255, 24, 51, 72), 1)
+                    g.DrawEllipse(dotPen, rectX + 2, rectY + 2, rectW - 4, rectH - 4)
+                End Using
                 g.FillEllipse(lgBrush2, rectX + 2, rectY + 2, rectW - 4, rectH - 4)
+                lgBrush2.Dispose()
             End If
         End If
     End Sub
