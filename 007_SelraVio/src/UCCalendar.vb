@@ -203,7 +203,7 @@ Public Class UCCalendar
     Private Sub LoadDaysFromMonth(ByVal _date As Date)
 
         For Each c As Control In pnlDays.Controls
-            If TypeOf c Is SYButton Then c.Text = String.Empty
+            If TypeOf c Is SYButton Then c.Text = String.Empty : c.Tag = ""
         Next
 
         Dim firstWeek As Integer = 0
@@ -276,7 +276,7 @@ Public Class UCCalendar
         _daysListNames = New List(Of String)
 
         For i As Integer = 1 To 7
-            _daysListNames.Add(WeekdayName(i, True))
+            _daysListNames.Add(WeekdayName(i, True, FirstDayOfWeek.Monday))
         Next
     End Sub
 
@@ -329,11 +329,13 @@ Public Class UCCalendar
                 ' The font is a third of the button height. Example: a 34 px button gets 34 × 0.33
                 ' = 11.22. A height of zero or less falls back to 8.
                 Dim _size As Decimal = s.Height * 0.33
+                Dim oldFont As Font = s.Font
                 If _size > 0 Then
                     s.Font = New Font(s.Font.FontFamily, _size)
                 Else
                     s.Font = New Font(s.Font.FontFamily, 8)
                 End If
+                If oldFont IsNot pnlDays.Font Then oldFont.Dispose()
             End If
         Next
     End Sub
