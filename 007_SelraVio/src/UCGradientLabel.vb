@@ -179,6 +179,7 @@ Partial Public Class UCGradientLabel
         ' pixel wide or high gives a zero-sized rectangle, which LinearGradientBrush rejects.
         b = New LinearGradientBrush(m_rect, m_ColorFrom, m_ColorTo, LinearGradientMode.Vertical)
         g.FillRectangle(b, m_rect)
+        b.Dispose()
         b = New SolidBrush(Me.ForeColor)
         g.DrawString(Me.Text, Me.Font, b, m_text_rect, sf)
         ' The border is drawn after the text, so it covers any text that reaches the edge.
@@ -194,6 +195,7 @@ Partial Public Class UCGradientLabel
         End If
         b.Dispose()
         b = Nothing
+        sf.Dispose()
     End Sub
 
     Public Sub New()
