@@ -38,6 +38,7 @@ Public Class UCListItem
         End Get
         Set(ByVal value As String)
             m_Desc = value
+            Me.chkitem.Text = value
         End Set
     End Property
 
@@ -62,8 +63,7 @@ Public Class UCListItem
     Private Sub UClistitem_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.chkitem.Font = Me.Font
         Me.chkitem.ForeColor = Me.ForeColor
-        ' The description is copied only on Load, so a later change to Descrizione does not
-        ' update the shown text.
+        ' The description is copied on Load, and the Descrizione setter also updates the shown text.
         Me.chkitem.Text = m_Desc
 
     End Sub
