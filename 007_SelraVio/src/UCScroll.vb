@@ -373,6 +373,7 @@ Public Class UCScroll
             ' Draw the background of the ListBox control for each item.
             b = New SolidBrush(BACK_COLOR)
             g.FillRectangle(b, rect)
+            b.Dispose()
 
             If (e.State And DrawItemState.Selected) <> 0 Then
                 b = New LinearGradientBrush(rect, m_BACK_COLOR_SELECTED, Color.White, Drawing2D.LinearGradientMode.Horizontal)
@@ -386,7 +387,10 @@ Public Class UCScroll
 
             ' Draw Separator
             Dim gpSeparator As GraphicsPath = GetSeparatorPath(rect)
-            g.FillPath(New LinearGradientBrush(rect, SEPARATOR_COLOR, BACK_COLOR, Drawing2D.LinearGradientMode.Horizontal), gpSeparator)
+            Dim bSeparator As Brush = New LinearGradientBrush(rect, SEPARATOR_COLOR, BACK_COLOR, Drawing2D.LinearGradientMode.Horizontal)
+            g.FillPath(bSeparator, gpSeparator)
+            bSeparator.Dispose()
+            gpSeparator.Dispose()
 
             ' Draw text
             Dim itm As String = lst.Items(e.Index).ToString()
@@ -424,6 +428,7 @@ Public Class UCScroll
             ' Estatico
             Dim rec As New RectangleF(e.Bounds.X + rect.Width - CIRCLE_DIAMETER - CIRCLE_RIGHT_MARGIN, e.Bounds.Y + rect.Height / 2 - CIRCLE_DIAMETER / 2, CIRCLE_DIAMETER, CIRCLE_DIAMETER)
             ' draw circle back
+            b2.Dispose()
             b2 = New LinearGradientBrush(rec, CIRCLE_BACK_COLOR, BACK_COLOR, LinearGradientMode.ForwardDiagonal)
             g.FillEllipse(b2, rec)
 
@@ -474,7 +479,7 @@ Public Class UCScroll
     End Sub
 
     Private Sub pnlCont_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlCont.Paint
-        Dim rect As Rectangle = e.ClipRectangle
+        Dim rect As Rectangle = pnlCont.ClientRectangle
         Dim path As GraphicsPath = GetExternalPath(rect, ARC_PIXELS)
 
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
@@ -519,15 +524,16 @@ Public Class UCScroll
     End Sub
 
     ''' <summary>
-    ''' An index at or past the item count is ignored. The flag is cleared again afterwards, so
-    ''' events resume for later user clicks.
+    ''' An index at or past the item count is ignored. The flag is restored afterwards, so
+    ''' events resume for later user clicks unless they were disabled before.
     ''' </summary>
     Public Sub SelectIndexWitoutEvent(ByVal _index As Integer)
+        Dim bPrevious As Boolean = bManualSelection
         bManualSelection = True
         If _index < lst.Items.Count Then
             lst.SelectedIndex = _index
         End If
-        bManualSelection = False
+        bManualSelection = bPrevious
     End Sub
 #End Region
 
