@@ -110,6 +110,8 @@ Public Class UcRicerca
                                     FieldType = enFieldType.NumberType
                                 Case "DateTime"
                                     FieldType = enFieldType.DateType
+                                Case Else
+                                    FieldType = enFieldType.TextType
                             End Select
                             FieldsList.Add(New cField(dtg.Columns(i).DataPropertyName.ToString(), dtg.Columns(i).HeaderText.ToString(), FieldType, CStr(dtg.Columns(i).Tag)))
                         End If
@@ -180,21 +182,21 @@ Public Class UcRicerca
                     strFiltro = " AND  ( " & StrNomeCampo & " LIKE '%" & Me.txtKeyword.Text.Replace("'", "''") & "%' ) "
                 Case ">"
                     If IsNumeric(txtKeyword.Text) Then
-                        strFiltro = " AND  ( " & StrNomeCampo & " > " & Me.txtKeyword.Text.Replace("'", "''") & " ) "
+                        strFiltro = " AND  ( " & StrNomeCampo & " > " & CDbl(Me.txtKeyword.Text).ToString("R", Globalization.CultureInfo.InvariantCulture) & " ) "
                     Else
                         flgErrore = True
                     End If
 
                 Case "<"
                     If IsNumeric(txtKeyword.Text) Then
-                        strFiltro = " AND  ( " & StrNomeCampo & " < " & Me.txtKeyword.Text.Replace("'", "''") & " ) "
+                        strFiltro = " AND  ( " & StrNomeCampo & " < " & CDbl(Me.txtKeyword.Text).ToString("R", Globalization.CultureInfo.InvariantCulture) & " ) "
                     Else
                         flgErrore = True
                     End If
 
                 Case "="
                     If IsNumeric(txtKeyword.Text) Then
-                        strFiltro = " AND  ( " & StrNomeCampo & " = " & Me.txtKeyword.Text.Replace("'", "''") & " ) "
+                        strFiltro = " AND  ( " & StrNomeCampo & " = " & CDbl(Me.txtKeyword.Text).ToString("R", Globalization.CultureInfo.InvariantCulture) & " ) "
                     Else
                         flgErrore = True
                     End If
@@ -205,7 +207,12 @@ Public Class UcRicerca
             If Not flgErrore Then
                 RaiseEvent SearchChanged(Me, New System.EventArgs)
             Else
-                txtKeyword.Text = ""
+                strFiltro = " AND  (1=1) "
+                If txtKeyword.Text = "" Then
+                    RaiseEvent SearchChanged(Me, New System.EventArgs)
+                Else
+                    txtKeyword.Text = ""
+                End If
             End If
         End If
 
