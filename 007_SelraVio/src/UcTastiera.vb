@@ -298,8 +298,10 @@ Partial Public Class UcTastiera
         _CurrentButtonDown = CType(sender, SYButton)
         _ButtonDownTime = Now
 
-        ' Enabling only when stopped leaves a running timer at its current interval, so pressing
-        ' another key during fast repeat stays fast.
+        ' Stopping first restarts the countdown, so each new press waits the full slow interval
+        ' before its first repeat.
+        TButtonPress.Enabled = False
+        TButtonPress.Interval = 200
         If TButtonPress.Enabled = False Then
             TButtonPress.Enabled = True
         End If
