@@ -15,7 +15,7 @@ Friend Class User32
         Public y As Long
         Public ReadOnly Property MOUSE_X() As Long
             Get
-                Return x And &HFFFF
+                Return (x << 32) >> 32
             End Get
         End Property
         Public ReadOnly Property MOUSE_Y() As Long
@@ -40,7 +40,7 @@ Friend Class User32
     ''' </summary>
     Declare Function ReleaseDC Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal hdc As IntPtr) As Integer
     <DllImport("user32.dll", EntryPoint:="InvalidateRect")>
-    Public Shared Function InvalidateRect(ByVal hWnd As IntPtr, ByVal lpRect As RECT, ByVal bErase As Boolean) As Boolean
+    Public Shared Function InvalidateRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT, ByVal bErase As Boolean) As Boolean
     End Function
     ''' <summary>
     ''' Visibility follows a counter: each hide must be matched by a show.
