@@ -7,14 +7,17 @@ Public Module Base64Encoder
 
         ' The text up to and including the first comma, the data URI header, is dropped; with no
         ' comma, the whole string is kept.
-        data = data.Trim().Substring(data.IndexOf(",") + 1)
+        data = data.Trim()
+        data = data.Substring(data.IndexOf(",") + 1)
 
         ' An empty payload returns Nothing instead of throwing.
         If (data.Length() > 0) Then
             Dim byt As Byte() = System.Convert.FromBase64String(data)
 
             Using ms As New MemoryStream(byt)
-                img = System.Drawing.Image.FromStream(ms)
+                Using tmp As Image = System.Drawing.Image.FromStream(ms)
+                    img = New System.Drawing.Bitmap(tmp)
+                End Using
             End Using
         End If
 
