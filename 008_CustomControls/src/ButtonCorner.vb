@@ -54,7 +54,9 @@ Public Class ButtonCorner
             _corner = value
             ' The Region is rebuilt from the current client area so that drawing and mouse input
             ' outside the rounded shape are clipped. OnSizeChanged repeats this for new sizes.
-            Me.Region = New Region(getRoundRectangle(Me.ClientRectangle, _corner))
+            Using pth As GraphicsPath = getRoundRectangle(Me.ClientRectangle, _corner)
+                Me.Region = New Region(pth)
+            End Using
             Invalidate()
         End Set
     End Property
@@ -302,9 +304,8 @@ Public Class ButtonCorner
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            ' The extra extended style is applied only when both the major version is 6 or more
-            ' and the minor version is 1 or more.
-            If (System.Environment.OSVersion.Version.Major >= 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1) Then
+            ' The extra extended style is applied only when the version is 6.1 or later.
+            If (System.Environment.OSVersion.Version.Major > 6) OrElse ((System.Environment.OSVersion.Version.Major = 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1)) Then
                 Dim parameters As System.Windows.Forms.CreateParams = MyBase.CreateParams
                 parameters.ExStyle = (parameters.ExStyle Or 33554432)
                 Return parameters
@@ -315,7 +316,9 @@ Public Class ButtonCorner
     End Property
     Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         ' Runs before the base call, so SizeChanged handlers already see the reshaped region.
-        Me.Region = New Region(getRoundRectangle(Me.ClientRectangle, _corner))
+        Using pth As GraphicsPath = getRoundRectangle(Me.ClientRectangle, _corner)
+            Me.Region = New Region(pth)
+        End Using
         MyBase.OnSizeChanged(e)
     End Sub
     Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
@@ -327,9 +330,13 @@ Public Class ButtonCorner
 #Region " Dibujo "
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         ' Inset by the border width on every side. For example, 100x40 with border 2 gives
-        ' (2,2,96,36). Width and Height must exceed twice the border, or the gradient brush gets
-        ' an empty rectangle.
+        ' (2,2,96,36). Nothing is drawn unless Width and Height exceed twice the border, since the
+        ' gradient brush needs a non-empty rectangle.
         Dim rect As New Rectangle(_borderWidth, _borderWidth, Me.Width - (_borderWidth * 2), Me.Height - (_borderWidth * 2))
+        If rect.Width <= 0 OrElse rect.Height <= 0 Then
+            MyBase.OnPaint(e)
+            Return
+        End If
         With e.Graphics
             .SmoothingMode = SmoothingMode.AntiAlias
             .InterpolationMode = InterpolationMode.HighQualityBicubic
@@ -378,16 +385,20 @@ Public Class ButtonCorner
                 ' SubText
                 If _subText.Length > 0 Then
                     Dim pointTextBack As Point = getTextLocation(Me._subText, _subTextFont, _subTextAlign)
-                    .DrawString(_subText, _subTextFont, New SolidBrush(_subTextColor), pointTextBack.X, pointTextBack.Y)
+                    Using br As New SolidBrush(_subTextColor)
+                        .DrawString(_subText, _subTextFont, br, pointTextBack.X, pointTextBack.Y)
+                    End Using
                 End If
                 ' Text
                 If Me.Text.Trim.Length > 0 Then
                     Dim pointText As Point = getTextLocation(Me.Text, Me.Font, _textAlign)
-                    .DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), pointText.X, pointText.Y)
+                    Using br As New SolidBrush(Me.ForeColor)
+                        .DrawString(Me.Text, Me.Font, br, pointText.X, pointText.Y)
+                    End Using
                 End If
                 ' Border
                 If _borderWidth > 0 Then
-                    Using pen As Pen = New Pen(New SolidBrush(ColorBorder), _borderWidth)
+                    Using pen As Pen = New Pen(ColorBorder, _borderWidth)
                         ' The pen is centered on the inset path, so half of the border width lies
                         ' outside rect.
                         .DrawPath(pen, p)
@@ -396,7 +407,9 @@ Public Class ButtonCorner
                 ' Disabled
                 If Not Me.Enabled Then
                     ' Painted last, so it darkens every layer beneath it.
-                    .FillPath(New SolidBrush(Color.FromArgb(100, Color.Black)), p)
+                    Using br As New SolidBrush(Color.FromArgb(100, Color.Black))
+                        .FillPath(br, p)
+                    End Using
                 End If
             End Using
         End With
