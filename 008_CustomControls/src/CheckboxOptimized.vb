@@ -146,9 +146,9 @@ Partial Public Class CheckboxOptimized
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
             ' Use double buffering
-            If (Environment.OSVersion.Version.Major >= 6) AndAlso _
-                (Environment.OSVersion.Version.Minor >= 1) Then
-                ' Reached only when Major >= 6 and Minor >= 1 both hold, for example 6.1.
+            If (Environment.OSVersion.Version.Major > 6) OrElse _
+                ((Environment.OSVersion.Version.Major = 6) AndAlso (Environment.OSVersion.Version.Minor >= 1)) Then
+                ' Reached for version 6.1 or later, for example 6.1 or 10.0.
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = (cp.ExStyle Or &H2000000)   ' WS_EX_COMPOSITED
                 Return cp
@@ -186,7 +186,11 @@ Partial Public Class CheckboxOptimized
         MyBase.OnHandleDestroyed(e)
 
         ' Images assigned through the properties are disposed here too, so the caller must not use
-        ' them after the handle is destroyed.
+        ' them after the handle is destroyed for good (a handle recreation keeps them).
+        If (RecreatingHandle) Then
+            Return
+        End If
+
         If (_imgStandard IsNot Nothing) Then
             _imgStandard.Dispose()
         End If
@@ -215,7 +219,9 @@ Partial Public Class CheckboxOptimized
         If (Me.Text.Trim().Length > 0) Then
             ' The caption starts 2 px right of the box and is centred vertically: Height 20 with
             ' text height 14 gives y = 10 - 7 = 3.
-            e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), rect.Right + 2, Convert.ToInt32(Me.Height / 2 - e.Graphics.MeasureString(Me.Text, Me.Font).Height / 2))
+            Using brush As New SolidBrush(Me.ForeColor)
+                e.Graphics.DrawString(Me.Text, Me.Font, brush, rect.Right + 2, Convert.ToInt32(Me.Height / 2 - e.Graphics.MeasureString(Me.Text, Me.Font).Height / 2))
+            End Using
         End If
 
     End Sub
@@ -234,6 +240,8 @@ Partial Public Class CheckboxOptimized
         ' The timestamp updates even for ignored clicks, so a rapid series stays ignored until a
         ' 0.2 s gap.
         _lastMouseUp = Now
+
+        MyBase.OnMouseUp(e)
     End Sub
 
 End Class
