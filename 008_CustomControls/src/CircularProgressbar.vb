@@ -264,7 +264,9 @@ Public Class CircularProgressbar
         End If
 
         'backcolor
-        g.FillEllipse(New SolidBrush(_colorBackground), rect)
+        Using b As New SolidBrush(_colorBackground)
+            g.FillEllipse(b, rect)
+        End Using
 
         'progress background
         Using penShadow As New Pen(_colorProgressBackground, _strokeProgressBackground)
@@ -297,7 +299,9 @@ Public Class CircularProgressbar
         'main text
         locX = CInt(((Me.Width / 2) - (g.MeasureString(Me.Text, Me.Font).Width / 2)))
         locY = CInt(((Me.Height / 2) - (g.MeasureString(Me.Text, Me.Font).Height / 2)))
-        g.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), locX, locY)
+        Using b As New SolidBrush(Me.ForeColor)
+            g.DrawString(Me.Text, Me.Font, b, locX, locY)
+        End Using
 
         'subtitle
         If (TextSubtitle.Length > 0) Then
@@ -305,7 +309,9 @@ Public Class CircularProgressbar
             ' The main text's half heights cancel, so the subtitle starts one subtitle height
             ' below the centre. For a height of 100 and a subtitle 14 high, Y is 64.
             locY = CInt(((Me.Height / 2) - (g.MeasureString(Me.Text, Me.Font).Height / 2) + (g.MeasureString(Me.Text, Me.Font).Height / 2) + g.MeasureString(TextSubtitle, _fontSubtitle).Height))
-            g.DrawString(TextSubtitle, _fontSubtitle, New SolidBrush(_forecolorSubtitle), locX, locY)
+            Using b As New SolidBrush(_forecolorSubtitle)
+                g.DrawString(TextSubtitle, _fontSubtitle, b, locX, locY)
+            End Using
         End If
 
         If (_textToptitle.Length > 0) Then
@@ -313,7 +319,9 @@ Public Class CircularProgressbar
             ' The top title ends where the centred main text begins. For a height of 100, main
             ' text 20 high and top title 14 high, Y is 50 - 10 - 14 = 26.
             locY = CInt(((Me.Height / 2) - (g.MeasureString(Me.Text, Me.Font).Height / 2) - +g.MeasureString(_textToptitle, _fontToptitle).Height))
-            g.DrawString(_textToptitle, _fontToptitle, New SolidBrush(_forecolorToptitle), locX, locY)
+            Using b As New SolidBrush(_forecolorToptitle)
+                g.DrawString(_textToptitle, _fontToptitle, b, locX, locY)
+            End Using
         End If
 
     End Sub
@@ -342,7 +350,7 @@ Public Class CircularProgressbar
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.SupportsTransparentBackColor, True)
         UpdateStyles()
         ' A state set before the control was created starts the animation once the control exists.
-        If (_indeterminateState) Then StartIndeterminate()
+        If (_indeterminateState AndAlso (thInderminate Is Nothing OrElse Not thInderminate.IsAlive)) Then StartIndeterminate()
     End Sub
     Protected Overrides Sub OnHandleDestroyed(ByVal e As System.EventArgs)
         MyBase.OnHandleDestroyed(e)
@@ -356,10 +364,9 @@ Public Class CircularProgressbar
 
     Protected Overrides ReadOnly Property CreateParams As System.Windows.Forms.CreateParams
         Get
-            ' The composited style is added only when the reported major version is at least 6 and
-            ' the minor version at least 1.
+            ' The composited style is added only when the reported version is at least 6.1.
             If Environment.OSVersion.Version.Major >= 6 Then
-                If Environment.OSVersion.Version.Minor >= 1 Then
+                If Environment.OSVersion.Version.Major > 6 OrElse Environment.OSVersion.Version.Minor >= 1 Then
                     Dim parameters As System.Windows.Forms.CreateParams = MyBase.CreateParams
                     ' The composited extended style makes Windows paint the window and its
                     ' children double-buffered, which cuts flicker during frequent repaints.
