@@ -51,7 +51,7 @@ Public Class CornerPanel
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            If (System.Environment.OSVersion.Version.Major >= 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1) Then
+            If (System.Environment.OSVersion.Version.Major > 6) OrElse ((System.Environment.OSVersion.Version.Major = 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1)) Then
                 Dim parameters As System.Windows.Forms.CreateParams = MyBase.CreateParams
                 parameters.ExStyle = (parameters.ExStyle Or 33554432)
                 Return parameters
@@ -64,6 +64,7 @@ Public Class CornerPanel
 
 #Region " Dibujar "
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        If Me.ClientRectangle.Width <= 0 OrElse Me.ClientRectangle.Height <= 0 Then Return
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
         Using p As GraphicsPath = Common.getRoundRectangle(Me.ClientRectangle, Me._corner)
             ' The brush spans the full client area, so BackgroundTop is at the top edge and
