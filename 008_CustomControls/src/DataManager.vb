@@ -143,6 +143,8 @@ Public Class DataManager
                     result = True
                 Catch ex As Exception
                     If _showMessage Then MsgBox("QUERY ERROR:" & vbCrLf & query & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+                Finally
+                    cmd.Parameters.Clear()
                 End Try 'END TRY
                 If conn.State <> ConnectionState.Closed Then conn.Close()
             End Using
