@@ -83,6 +83,7 @@ Partial Public Class PictureBoxOptimized
                     ' Every other SizeMode stretches the image to the full control size.
                     pe.Graphics.DrawImage(MyBase.Image, New Rectangle(0, 0, MyBase.Width, MyBase.Height), 0, 0, MyBase.Image.Width, MyBase.Image.Height, GraphicsUnit.Pixel, imageAtt)
                 End If
+                imageAtt.Dispose()
             End If
         End With
     End Sub
