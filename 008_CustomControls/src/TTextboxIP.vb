@@ -28,7 +28,11 @@ Public Class TTextboxIP
 
     Private Function isValidNumber(ByVal value As String) As Boolean
         If IsNumeric(value) Then
-            Return isValidNumber(CInt(value))
+            Try
+                Return isValidNumber(CInt(value))
+            Catch ex As OverflowException
+                Return False
+            End Try
         Else
             Return False
         End If
@@ -54,7 +58,7 @@ Public Class TTextboxIP
 
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            If Not Environment.OSVersion.Version.Major >= 6 OrElse Environment.OSVersion.Version.Minor < 1 Then
+            If Not (Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1)) Then
                 Return MyBase.CreateParams
             End If
             Dim lBaseParams As CreateParams = MyBase.CreateParams
