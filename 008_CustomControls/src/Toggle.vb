@@ -84,19 +84,18 @@ Partial Public Class Toggle
     End Property
 
     ''' <summary>
-    ''' Each half is CInt(Width / 2) wide, and CInt rounds halves to even. Width 101 gives 50,
-    ''' leaving the last pixel column in neither half. Width 103 gives 52, so the right half extends
-    ''' one pixel past the edge.
+    ''' The left half is Width \ 2 wide and the right half takes the remaining columns, so width
+    ''' 101 gives halves of 50 and 51 and every pixel column belongs to exactly one half.
     ''' </summary>
     Private ReadOnly Property ToggleLeft() As Rectangle
         Get
-            Return New Rectangle(0, 0, CInt(Width / 2), Height)
+            Return New Rectangle(0, 0, Width \ 2, Height)
         End Get
     End Property
 
     Private ReadOnly Property ToggleRight() As Rectangle
         Get
-            Return New Rectangle(CInt(Width / 2), 0, CInt(Width / 2), Height)
+            Return New Rectangle(Width \ 2, 0, Width - (Width \ 2), Height)
         End Get
     End Property
 
@@ -164,12 +163,11 @@ Partial Public Class Toggle
     End Sub
 
     ''' <summary>
-    ''' The extra style is added only when the OS major version is at least 6 and the minor version
-    ''' at least 1.
+    ''' The extra style is added only when the OS version is at least 6.1.
     ''' </summary>
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            If (System.Environment.OSVersion.Version.Major >= 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1) Then
+            If (System.Environment.OSVersion.Version.Major > 6) OrElse ((System.Environment.OSVersion.Version.Major = 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1)) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
@@ -189,21 +187,31 @@ Partial Public Class Toggle
             .InterpolationMode = InterpolationMode.HighQualityBicubic
             ' Only the selected half gets the selection background: the right half when checked,
             ' the left half when not.
-            If _checked Then
-                .FillRectangle(New SolidBrush(_backColorSelected), ToggleRight)
-            Else
-                .FillRectangle(New SolidBrush(_backColorSelected), ToggleLeft)
-            End If
+            Using b As New SolidBrush(_backColorSelected)
+                If _checked Then
+                    .FillRectangle(b, ToggleRight)
+                Else
+                    .FillRectangle(b, ToggleLeft)
+                End If
+            End Using
             ' TextOFF and TextON must not be Nothing, since they are trimmed here. Blank or
             ' whitespace-only text is not drawn. Text is centred in its half: with a half 50 wide
             ' and text 20 wide, it starts 15 pixels in.
-            If _textOFF.Trim().Length > 0 Then .DrawString(_textOFF.Trim, MyBase.Font, New SolidBrush(If(Not _checked, _foreColorSelected, MyBase.ForeColor)), ToggleLeft.Left + CInt((ToggleLeft.Width / 2) - (.MeasureString(_textOFF.Trim, MyBase.Font).Width / 2)), CInt((ToggleLeft.Height / 2) - (.MeasureString(_textOFF.Trim, MyBase.Font).Height / 2)))
-            If _textON.Trim().Length > 0 Then .DrawString(_textON.Trim, MyBase.Font, New SolidBrush(If(_checked, _foreColorSelected, MyBase.ForeColor)), ToggleRight.Left + CInt((ToggleRight.Width / 2) - (.MeasureString(_textON.Trim, MyBase.Font).Width / 2)), CInt((ToggleRight.Height / 2) - (.MeasureString(_textON.Trim, MyBase.Font).Height / 2)))
+            If _textOFF.Trim().Length > 0 Then
+                Using b As New SolidBrush(If(Not _checked, _foreColorSelected, MyBase.ForeColor))
+                    .DrawString(_textOFF.Trim, MyBase.Font, b, ToggleLeft.Left + CInt((ToggleLeft.Width / 2) - (.MeasureString(_textOFF.Trim, MyBase.Font).Width / 2)), CInt((ToggleLeft.Height / 2) - (.MeasureString(_textOFF.Trim, MyBase.Font).Height / 2)))
+                End Using
+            End If
+            If _textON.Trim().Length > 0 Then
+                Using b As New SolidBrush(If(_checked, _foreColorSelected, MyBase.ForeColor))
+                    .DrawString(_textON.Trim, MyBase.Font, b, ToggleRight.Left + CInt((ToggleRight.Width / 2) - (.MeasureString(_textON.Trim, MyBase.Font).Width / 2)), CInt((ToggleRight.Height / 2) - (.MeasureString(_textON.Trim, MyBase.Font).Height / 2)))
+                End Using
+            End If
             If _borderWidth > 0 Then
                 ' A pen's stroke is centred on the path. Insetting by half the width keeps it
                 ' inside the control: width 4 starts at 2 and spans Width - 4. A zero or negative
                 ' width draws no border.
-                Using p As New Pen(New SolidBrush(_borderColor), _borderWidth)
+                Using b As New SolidBrush(_borderColor), p As New Pen(b, _borderWidth)
                     .DrawRectangle(p, CInt(_borderWidth / 2), CInt(_borderWidth / 2), MyBase.Width - _borderWidth, MyBase.Height - _borderWidth)
                 End Using
             End If
