@@ -12,9 +12,8 @@ Public Class TreeViewOptimized
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            ' The extra style is used only when the OS major version is at least 6 and the minor
-            ' version at least 1.
-            If (System.Environment.OSVersion.Version.Major >= 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1) Then
+            ' The extra style is used only when the OS version is at least 6.1.
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
