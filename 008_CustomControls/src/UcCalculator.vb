@@ -31,6 +31,7 @@ Public Class UcCalculator
     ''' </summary>
     Private _history As New List(Of Object)
     Private _showHistory As Boolean = False
+    Private _displayFont As Font = Nothing
 
 #End Region
 
@@ -208,9 +209,8 @@ Public Class UcCalculator
         Get
             ' Adds the WS_EX_COMPOSITED extended style (0x02000000) so Windows paints this control
             ' and all its children off-screen in one pass, which cuts flicker while the button
-            ' grid resizes. It is only added when the major version is at least 6 and the minor
-            ' version is at least 1.
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Environment.OSVersion.Version.Minor >= 1 Then
+            ' grid resizes. It is only added when the version is at least 6.1.
+            If Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
@@ -233,7 +233,10 @@ Public Class UcCalculator
                         If g.MeasureString(strToMeasure, testFont).Height < lblDisplay.Height Then
                             ' The font is cloned because the Using block disposes testFont, and
                             ' the label must not keep a disposed font.
-                            lblDisplay.Font = testFont.Clone
+                            Dim oldFont As Font = _displayFont
+                            _displayFont = CType(testFont.Clone, Font)
+                            lblDisplay.Font = _displayFont
+                            If oldFont IsNot Nothing Then oldFont.Dispose()
                             Exit For
                         End If
                     End If
@@ -262,8 +265,8 @@ Public Class UcCalculator
 
     Private Sub btnDecimalSeparator_Click(sender As Object, e As EventArgs) Handles btnDecimalSeparator.Click, btnDecimalSeparator.DoubleClick
         ' This only arms the separator. It is appended together with the next digit, and it is
-        ' ignored if the display already contains one.
-        If lblDisplay.Text.Contains(Common.DecimalSeparator) = False Then
+        ' ignored if the operand being typed already contains one.
+        If lblDisplay.Text.Contains(Common.DecimalSeparator) = False OrElse _mustClear Then
             _mustAddSeparator = True
             _lockedOperation = False
             _mustRestart = False
@@ -357,7 +360,9 @@ Public Class UcCalculator
                 Case eOperationType.Division : btnDivision_Click(Me, Nothing)
             End Select
         End If
-        If _history.Count > 0 Then
+        If _operation = eOperationType.None Then
+            _history = New List(Of Object) From {_tempNumber, eOperationType.Total}
+        ElseIf _history.Count > 0 Then
             ' Turns the operator just pushed into Total, so the history reads "a + b =".
             _history(_history.Count - 1) = eOperationType.Total
         End If

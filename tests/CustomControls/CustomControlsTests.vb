@@ -23,6 +23,8 @@ Public Class CustomControlsTests
             Assert.Equal(30D, Decimal.Parse(display.Text))
             Press(calc, "btnCancel", "btn5", "btnDivision", "btn0", "btnResult")
             Assert.True(Find(Of Label)(calc, "lblErrorLed").Visible)
+            Press(calc, "btnCancel", "btn5", "btnResult", "btnPlus", "btn2", "btnResult")
+            Assert.Equal(7D, Decimal.Parse(display.Text))
         End Using
     End Sub
 
