@@ -58,9 +58,9 @@ Public Class UcPassword
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            ' Major and Minor are tested separately: 6.1 qualifies, 6.0 does not, and neither does
-            ' any version whose Minor is 0.
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Environment.OSVersion.Version.Minor >= 1 Then
+            ' Compared as a whole version: 6.1 and anything later qualifies, 6.0 and earlier do
+            ' not.
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
