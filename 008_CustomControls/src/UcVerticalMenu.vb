@@ -22,7 +22,10 @@ Public Class UcVerticalMenu
         Set(ByVal value As VerticalMenuitem())
             _items = value
             ' The first item is selected only when nothing was selected; an existing index is kept
-            ' whatever the new array's length.
+            ' while it still fits the new array.
+            If _selectedIndex >= _items.Length Then
+                _selectedIndex = -1
+            End If
             If _selectedIndex = -1 AndAlso _items.Length > 0 Then
                 _selectedIndex = 0
             End If
@@ -112,11 +115,11 @@ Public Class UcVerticalMenu
     Private Sub GenerateItems()
         Dim y As Integer = 0
         For Each item As VerticalMenuitem In _items
+            ' Removing before adding leaves one subscription per item, however often this
+            ' runs.
+            RemoveHandler item.ItemChanged, AddressOf Item_Changed
+            AddHandler item.ItemChanged, AddressOf Item_Changed
             If item.Visible Then
-                ' Removing before adding leaves one subscription per item, however often this
-                ' runs.
-                RemoveHandler item.ItemChanged, AddressOf Item_Changed
-                AddHandler item.ItemChanged, AddressOf Item_Changed
                 ' Width comes from the control, so bounds must be rebuilt whenever the control is
                 ' resized.
                 item.Bounds = New Rectangle(0, y, Me.Width, _itemHeight)
@@ -131,7 +134,7 @@ Public Class UcVerticalMenu
     Private Function getItemIndexFromPoint(point As Point) As Integer
         Dim index As Integer = -1
         For i As Integer = 0 To _items.Length - 1
-            If _items(i).Bounds.Contains(point) Then
+            If _items(i).Visible AndAlso _items(i).Bounds.Contains(point) Then
                 index = i
                 Exit For
             End If
@@ -151,8 +154,8 @@ Public Class UcVerticalMenu
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            ' Same version test as the password box: Minor must also be at least 1.
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Environment.OSVersion.Version.Minor >= 1 Then
+            ' Applies from version 6.1 onwards.
+            If Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
@@ -179,9 +182,13 @@ Public Class UcVerticalMenu
                 Dim iconY As Integer = 0
                 'Background
                 If sel Then
-                    e.Graphics.FillRectangle(New SolidBrush(_backItemSelection), item.Bounds)
+                    Using b As New SolidBrush(_backItemSelection)
+                        e.Graphics.FillRectangle(b, item.Bounds)
+                    End Using
                 Else
-                    e.Graphics.FillRectangle(New SolidBrush(_backItem), item.Bounds)
+                    Using b As New SolidBrush(_backItem)
+                        e.Graphics.FillRectangle(b, item.Bounds)
+                    End Using
                 End If
                 'Icon
                 x = PADDING
@@ -203,12 +210,18 @@ Public Class UcVerticalMenu
                 ' to even, giving 14.
                 Dim y1 As Integer = CInt(_itemHeight / 2 - e.Graphics.MeasureString(item.Text, Font).Height / 2)
                 If sel Then
-                    e.Graphics.DrawString(item.Text, Font, New SolidBrush(_forecolorSelection), item.Bounds.X + x, item.Bounds.Y + y1)
+                    Using b As New SolidBrush(_forecolorSelection)
+                        e.Graphics.DrawString(item.Text, Font, b, item.Bounds.X + x, item.Bounds.Y + y1)
+                    End Using
                 Else
-                    e.Graphics.DrawString(item.Text, Font, New SolidBrush(ForeColor), item.Bounds.X + x, item.Bounds.Y + y1)
+                    Using b As New SolidBrush(ForeColor)
+                        e.Graphics.DrawString(item.Text, Font, b, item.Bounds.X + x, item.Bounds.Y + y1)
+                    End Using
                 End If
                 'Separador
-                e.Graphics.DrawLine(New Pen(Color.FromArgb(70, Color.Black)), item.Bounds.X, item.Bounds.Bottom - 1, item.Bounds.Width, item.Bounds.Bottom - 1)
+                Using p As New Pen(Color.FromArgb(70, Color.Black))
+                    e.Graphics.DrawLine(p, item.Bounds.X, item.Bounds.Bottom - 1, item.Bounds.Width, item.Bounds.Bottom - 1)
+                End Using
 
 
             End If
