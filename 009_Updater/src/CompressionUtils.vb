@@ -16,7 +16,8 @@ Public Module CompressionUtils
                                         ByVal rootPath As String) As Boolean
         Dim result As Boolean = False
 
-        Dim tempCreationDestination As String = Path.GetTempFileName + ".zip"
+        Dim tempBaseFile As String = Path.GetTempFileName
+        Dim tempCreationDestination As String = tempBaseFile + ".zip"
 
         Try
             Using archive As New ZipFile
@@ -26,7 +27,7 @@ Public Module CompressionUtils
                     Dim relativePath As String = currentFile.Replace(rootPath, "")
                     ' Root "C:\App" and file "C:\App\bin\a.dll" give folder "\bin\" inside the
                     ' archive.
-                    Dim folderPath As String = relativePath.Replace(Path.GetFileName(currentFile), "")
+                    Dim folderPath As String = relativePath.Substring(0, relativePath.Length - Path.GetFileName(currentFile).Length)
                     archive.AddFile(currentFile, folderPath)
                 Next
 
@@ -44,6 +45,7 @@ Public Module CompressionUtils
 
         ' Runs after success or failure, so the temporary archive is removed either way.
         If File.Exists(tempCreationDestination) Then File.Delete(tempCreationDestination)
+        If File.Exists(tempBaseFile) Then File.Delete(tempBaseFile)
 
         Return result
     End Function

@@ -39,11 +39,12 @@ Public Class UpdaterTests
         Directory.CreateDirectory(Path.Combine(root, "bin"))
         File.WriteAllText(Path.Combine(root, "a.txt"), "A")
         File.WriteAllText(Path.Combine(root, "bin", "b.dll"), "B")
+        File.WriteAllText(Path.Combine(root, "bin", "bin"), "C")
         Dim zip As String = Path.Combine(NewFolder(), "backup.zip")
-        Assert.True(CompressionUtils.GenerateArchive_ZIP({Path.Combine(root, "a.txt"), Path.Combine(root, "bin", "b.dll")}, zip, root))
+        Assert.True(CompressionUtils.GenerateArchive_ZIP({Path.Combine(root, "a.txt"), Path.Combine(root, "bin", "b.dll"), Path.Combine(root, "bin", "bin")}, zip, root))
         Using archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zip)
             Dim names As String() = archive.EntryFileNames.Select(Function(n) n.TrimStart("/"c)).OrderBy(Function(n) n).ToArray()
-            Assert.Equal({"a.txt", "bin/b.dll"}, names)
+            Assert.Equal({"a.txt", "bin/b.dll", "bin/bin"}, names)
         End Using
     End Sub
 
