@@ -92,10 +92,9 @@ Public Module UpdateManager
         End Set
     End Property
 
-    Private ReadOnly _FILE_UPDATING As String = Path.Combine(BackupsFolder, "UPDATING.tmp")
     Public ReadOnly Property FILE_UPDATING() As String
         Get
-            Return _FILE_UPDATING
+            Return Path.Combine(BackupsFolder, "UPDATING.tmp")
         End Get
     End Property
 
@@ -233,6 +232,8 @@ Public Module UpdateManager
             Catch ex As Exception
             End Try
         End If
+
+        KeyReg.Close()
 
         Return proxy
 
