@@ -132,7 +132,7 @@ Public Class Version
     Public Function isEmpty() As Boolean
 
         'Compara o estado vazio
-        Return (Me._major = 0 AndAlso Me._minor = 0 AndAlso Me._build = 0)
+        Return (Me._major = 0 AndAlso Me._minor = 0 AndAlso Me._build = 0 AndAlso Me._revision = 0)
 
     End Function
 
@@ -162,7 +162,7 @@ Public Class Version
     Private Overloads Shared Function ToLong(ByVal v As Version) As String
 
         'Local variables.
-        Dim l_version As String = String.Format("{0}{1}{2}{3}", v.Major.ToString("00000"), v.Minor.ToString("00000"), v.Build.ToString("00000"), v.Revision.ToString("00000"))
+        Dim l_version As String = String.Format("{0}{1}{2}{3}", (CLng(v.Major) + 2147483648L).ToString("0000000000"), (CLng(v.Minor) + 2147483648L).ToString("0000000000"), (CLng(v.Build) + 2147483648L).ToString("0000000000"), (CLng(v.Revision) + 2147483648L).ToString("0000000000"))
 
         'Returns the long version.
         Return (l_version)
