@@ -150,8 +150,10 @@ Public Class Banner
       Case eBannerType.Text
         ' The background fills exactly the measured text box. With the default Transparent,
         ' nothing shows behind the text.
-        g.FillRectangle(New SolidBrush(Background), xo, yo, bw, bh)
-        g.DrawString(Text, Font, New SolidBrush(Forecolor), xo, yo)
+        Using bgBrush As New SolidBrush(Background), fgBrush As New SolidBrush(Forecolor)
+          g.FillRectangle(bgBrush, xo, yo, bw, bh)
+          g.DrawString(Text, Font, fgBrush, xo, yo)
+        End Using
     End Select
   End Sub
 #End Region
