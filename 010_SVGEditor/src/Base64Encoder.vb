@@ -49,10 +49,15 @@ Public Class Base64Encoder
     Try
       'save image to file
       Dim imageBt As Byte() = New Byte(-1) {}
-      Dim tempFile As String = Path.GetTempFileName() & "." & format
-      source.Save(tempFile)
-      imageBt = File.ReadAllBytes(tempFile)
-      File.Delete(tempFile)
+      Dim tempBase As String = Path.GetTempFileName()
+      Dim tempFile As String = tempBase & "." & format
+      Try
+        source.Save(tempFile, If(GetImageFormat(format), source.RawFormat))
+        imageBt = File.ReadAllBytes(tempFile)
+      Finally
+        File.Delete(tempFile)
+        File.Delete(tempBase)
+      End Try
 
       If format = "jpg" Then format = "jpeg"
       b64 = $"data:image/{format};base64,{Convert.ToBase64String(imageBt)}"
@@ -60,6 +65,20 @@ Public Class Base64Encoder
       Debug.WriteLine("ConvertImageToBASE64 EXCEPTION ---> " & ex.Message)
     End Try
     Return b64
+  End Function
+
+  Private Shared Function GetImageFormat(format As String) As ImageFormat
+    Select Case format.ToLower()
+      Case "gif" : Return ImageFormat.Gif
+      Case "jpg", "jpeg" : Return ImageFormat.Jpeg
+      Case "bmp" : Return ImageFormat.Bmp
+      Case "png" : Return ImageFormat.Png
+      Case "tiff" : Return ImageFormat.Tiff
+      Case "emf" : Return ImageFormat.Emf
+      Case "exif" : Return ImageFormat.Exif
+      Case "icon" : Return ImageFormat.Icon
+      Case Else : Return Nothing
+    End Select
   End Function
 
   ''' <summary>
@@ -73,11 +92,11 @@ Public Class Base64Encoder
     Dim file As String = Path.GetTempPath() & "tmp_base64.png"
     Try
       Dim bytes As Byte() = ConvertBASE64toBytes(base64)
-      Using ms As MemoryStream = New MemoryStream()
-        ms.Write(bytes, 0, bytes.Length)
-        bmp = Image.FromStream(ms)
-        ms.Close()
-      End Using
+      ' The stream stays open for the lifetime of the image.
+      Dim ms As MemoryStream = New MemoryStream()
+      ms.Write(bytes, 0, bytes.Length)
+      ms.Position = 0
+      bmp = Image.FromStream(ms)
     Catch ex As Exception
       Debug.WriteLine("ConvertBASE64toImage EXCEPTION ---> (" & base64 & ") " & ex.Message)
     End Try
