@@ -203,14 +203,14 @@ Public Module Common
 
     Public Function ResizeProportional(sourceW As Integer, sourceH As Integer, maxW As Integer, maxH As Integer) As Size
         ' Modificato per problema divisione intera:
-        Dim w As Single = sourceW / maxW
-        Dim h As Single = sourceH / maxH
+        Dim w As Single = maxW / sourceW
+        Dim h As Single = maxH / sourceH
 
         ' The smaller ratio is used. For a 200x100 source with a 400x400 maximum, the ratios are
-        ' 0.5 and 0.25, and the result is 100x100.
+        ' 2 and 4, and the result is 400x200.
         Dim factor As Single = If(h < w, h, w)
 
-        Return New Size(maxW * factor, maxH * factor)
+        Return New Size(sourceW * factor, sourceH * factor)
     End Function
 
     Public Function SplitString(value As String, pattern As String) As String()
@@ -218,10 +218,10 @@ Public Module Common
         Dim tmp As String = String.Empty
 
         If pattern.Trim.Length > 0 AndAlso value.Contains(pattern) Then
-            ' The pattern is applied as a regular expression, while the Contains test is literal.
+            ' The pattern is matched literally, as in the Contains test.
             ' Each non-blank piece gets the pattern put back in front, so "A;B" with ";" gives
             ' ";A" and ";B".
-            For Each s As String In System.Text.RegularExpressions.Regex.Split(value, pattern)
+            For Each s As String In System.Text.RegularExpressions.Regex.Split(value, System.Text.RegularExpressions.Regex.Escape(pattern))
                 If s.Trim.Length > 0 Then output.Add(pattern & s)
             Next
         Else
