@@ -34,6 +34,6 @@ Public Class DescriptionElement
         Me._value = value
     End Sub
     Public Overrides Function getCodeSVG() As String
-        Return String.Format("<desc>{0}</desc>", Me._value)
+        Return String.Format("<desc>{0}</desc>", System.Security.SecurityElement.Escape(Me._value))
     End Function
 End Class
