@@ -112,8 +112,11 @@ Public Class DialogAI
     Private Sub RemoveUsedAI(ByVal index As Integer)
 
         ' Rimuove anche dalla collezione
+        Dim removed As UcAI = CType(flpUsedAI.Controls.Item(index), UcAI)
         flpUsedAI.Controls.RemoveAt(index)
         _usedAI.RemoveAt(index)
+        RemoveHandler removed.ExampleChanged, AddressOf UcAI_ExampleChanged
+        removed.Dispose()
 
     End Sub
 
@@ -123,9 +126,9 @@ Public Class DialogAI
 
         Select Case direction
             Case MOVE_UP
-                If Index > 0 Then newIndex = Index - 1
+                If Index > 0 AndAlso Not CType(flpUsedAI.Controls.Item(Index - 1), UcAI).Checked Then newIndex = Index - 1
             Case MOVE_DOWN
-                If Index < _usedAI.Count Then newIndex = Index + 1
+                If Index < _usedAI.Count - 1 AndAlso Not CType(flpUsedAI.Controls.Item(Index + 1), UcAI).Checked Then newIndex = Index + 1
         End Select
         If newIndex = -1 Then Exit Sub
 
@@ -162,6 +165,7 @@ Public Class DialogAI
             b.Alignment = BarcodeLib.AlignmentPositions.CENTER
 
             b.IncludeLabel = True
+            Dim oldImage As Image = imgPreview.Image
             Try
                 b.ForeColor = Color.Black
                 ' The barcode encodes only the values, upper-cased. The image is 10 pixels smaller
@@ -177,6 +181,7 @@ Public Class DialogAI
                 b.ForeColor = Color.Red
                 imgPreview.Image = b.Encode(TYPE.CODE128, data.ToUpper, imgPreview.Width - 10, imgPreview.Height - 10)
             End Try
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End Using
 
     End Sub
@@ -307,7 +312,10 @@ Public Class DialogAI
                 AddUsedAI(ai)
             Next
 
-            If (selectedItems.Length > 0) Then LoadAI()
+            If (selectedItems.Length > 0) Then
+                LoadAI()
+                RefreshPreview()
+            End If
 
         End If
 
