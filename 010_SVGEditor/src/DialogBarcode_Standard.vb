@@ -39,7 +39,7 @@ Public Class DialogBarcode_Standard
         _loading = False
         ' Set after _loading is cleared so the change handler writes the selection into
         ' _barcode.Barcode.
-        ddlEncodings.SelectedIndex = 1
+        ddlEncodings.Text = _barcode.Barcode.ToString()
     End Sub
 
     Sub New(ByVal element As TextElement)
