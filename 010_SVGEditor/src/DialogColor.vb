@@ -100,7 +100,7 @@ Public Class DialogColor
         ' mouse coordinates index the pixel actually shown.
         Using bmp As Bitmap = New Bitmap(imgColors.Image, imgColors.Size)
             Try
-                Return bmp.GetPixel(mousePosition.X, mousePosition.Y)
+                Return bmp.GetPixel(Math.Min(Math.Max(mousePosition.X, 0), bmp.Width - 1), Math.Min(Math.Max(mousePosition.Y, 0), bmp.Height - 1))
             Catch ex As Exception
                 Return Color.Black
             End Try
