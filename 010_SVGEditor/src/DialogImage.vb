@@ -97,7 +97,8 @@ Public Class DialogImage
     Public Shared Function getImage(ByVal file As String) As String
         Dim res As String = String.Empty
 
-        Dim tmpFile As String = Path.GetTempFileName() & "_SVGeditor_.png"
+        Dim tmpBase As String = Path.GetTempFileName()
+        Dim tmpFile As String = tmpBase & "_SVGeditor_.png"
         Using img As Bitmap = ImageUtils.LoadImage(file)
             If img IsNot Nothing Then
                 ' ridimensiona e salva come PNG
@@ -127,6 +128,7 @@ Public Class DialogImage
             res = Base64Encoder.ConvertImageToBASE64(tmpFile)
             IO.File.Delete(tmpFile)
         End If
+        IO.File.Delete(tmpBase)
 
         Return res
     End Function
@@ -231,7 +233,11 @@ Public Class DialogImage
 
             If dlg.ShowDialog() = DialogResult.OK Then
                 lblFilePath.Text = dlg.FileName
+                Dim oldImage As Image = imgFilePreview.Image
                 imgFilePreview.Image = ImageUtils.LoadImage(dlg.FileName)
+                If oldImage IsNot Nothing Then
+                    oldImage.Dispose()
+                End If
             End If
         End Using
 
