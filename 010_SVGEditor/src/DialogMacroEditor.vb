@@ -55,6 +55,7 @@ Public Class DialogMacroEditor
 
     Private Sub UpdatPreview()
         RefreshTextAlign()
+        Dim oldPreview As Bitmap = preview
 
         Using img As New SVGDocument("temp", Me.imgPreview.Size)
             ' The preview always draws the text unrotated and left-aligned. For 90/270 the sizes
@@ -94,6 +95,7 @@ Public Class DialogMacroEditor
         End Using
 
         Me.imgPreview.Image = preview
+        If oldPreview IsNot Nothing Then oldPreview.Dispose()
     End Sub
     Private Sub RefreshTextAlign()
         If _tmpElement IsNot Nothing Then
