@@ -115,7 +115,9 @@ Public Class DialogQRcode
         txtPreview.Text = qrCode
         txtPreview.ScrollToCaret()
 
+        Dim oldImage = imgPreview.Image
         imgPreview.Image = QRCodeUtils.Generate(qrCode, Personalization.PixelSize_QRCode)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub MoveUsedMacro(ByVal Index As Integer, ByVal direction As Byte)
