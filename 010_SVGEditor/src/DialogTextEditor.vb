@@ -68,10 +68,12 @@ Public Class DialogTextEditor
     Private Sub RefreshExample()
         Me.RefreshTextAlign()
 
+        Dim oldPreview As Bitmap = _preview
         _preview = New Bitmap(imgPreview.Width, imgPreview.Height)
         _tmpElement.DrawBitmap(_preview, _colors)
 
         imgPreview.Image = _preview
+        If oldPreview IsNot Nothing Then oldPreview.Dispose()
     End Sub
 
     ''' <summary>
@@ -109,6 +111,7 @@ Public Class DialogTextEditor
         For Each iFontFamily In iFontList
             If CheckFont(iFontFamily.Name) Then ddlFont.Items.Add(iFontFamily.Name)
         Next
+        iFont.Dispose()
 
         ' If Selected is empty or not listed, nothing is selected and the element keeps its
         ' current FontFamily.
