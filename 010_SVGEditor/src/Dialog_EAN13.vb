@@ -120,6 +120,7 @@ Public Class Dialog_EAN13
         ' is handled by the Catch below.
         codeValue = codeValue.PadRight(12, "0")
 
+        Dim oldImage As Image = imgPreview.Image
         Using myBarcode = New BarcodeLib.Barcode
             myBarcode.Alignment = BarcodeLib.AlignmentPositions.CENTER
             myBarcode.IncludeLabel = True
@@ -134,6 +135,9 @@ Public Class Dialog_EAN13
                 imgPreview.Image = myBarcode.Encode(BarcodeLib.TYPE.EAN13, "000000000000", imgPreview.Width - 10, imgPreview.Height - 10)
             End Try
         End Using
+        If oldImage IsNot Nothing AndAlso oldImage IsNot imgPreview.Image Then
+            oldImage.Dispose()
+        End If
     End Sub
 
     Public Function getValue() As String
@@ -169,10 +173,16 @@ Public Class Dialog_EAN13
             refItemList.Reverse()
         End If
 
+        ' A selected row at the edge stays, and the edge then moves one row inward for the next one.
+        Dim edgeIndex As Integer = If(direction = MOVE_DOWN, lstStructure.Items.Count - 1, 0)
         For Each SelectedItem As ListViewItem In refItemList
             ' The index is looked up again each time because earlier moves shift positions.
             Dim SelectedIndex As Integer = Me.lstStructure.Items.IndexOf(SelectedItem)
-            MoveUsedMacro(SelectedIndex, direction)
+            If SelectedIndex = edgeIndex Then
+                edgeIndex += If(direction = MOVE_DOWN, -1, 1)
+            Else
+                MoveUsedMacro(SelectedIndex, direction)
+            End If
 
         Next
 
