@@ -36,10 +36,11 @@ Public Module FontManager
                                        "objFolder.CopyHere """ & filepath.Replace("""", """""") & """")
             Dim tempVBS As String = (FolderFonts & "\tmp.vbs")
             IO.File.WriteAllText(tempVBS, vbsScript)
-            Dim myproc As System.Diagnostics.Process = System.Diagnostics.Process.Start(tempVBS)
-            ' The script must finish before it is deleted. Every call reuses the same tmp.vbs
-            ' name.
-            myproc.WaitForExit()
+            Using myproc As System.Diagnostics.Process = System.Diagnostics.Process.Start(tempVBS)
+                ' The script must finish before it is deleted. Every call reuses the same tmp.vbs
+                ' name.
+                myproc.WaitForExit()
+            End Using
             If IO.File.Exists(tempVBS) Then IO.File.Delete(tempVBS)
 
         Else
