@@ -423,7 +423,7 @@ Partial Public Class FormEditor
                 End If
 
                 If selectable Then
-                    _selectedElements.Add(element)
+                    If Not _selectedElements.Contains(element) Then _selectedElements.Add(element)
                     ' A plain click stops at the first hit, so only the topmost element is
                     ' selected. A drag or a CTRL click keeps every element the rectangle touches.
                     If _selectedElements.Count > 0 AndAlso click Then Exit For
