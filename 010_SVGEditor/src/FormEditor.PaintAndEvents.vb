@@ -71,7 +71,7 @@ Partial Public Class FormEditor
                                             End If
                                     End Select
                                 Case eBarcodeType.QRCODE
-                                    If Me.Cursor <> Cursors.SizeAll Then
+                                    If newCursor <> Cursors.SizeAll Then
                                         newCursor = Cursors.Default
                                     End If
                                 Case eBarcodeType.None
@@ -378,7 +378,7 @@ Partial Public Class FormEditor
                          _resizeMode = eResizeMode.Up_Left Or _
                          _resizeMode = eResizeMode.Up_Right) Then
 
-                        g.DrawLine(PEN_ALIGN, If(rect1.Left <= rect2.Left, rect1.Left, rect2.Left), rect1.Top, If(rect1.Right >= rect2.Right, rect1.Right, rect2.Right), rect2.Top)
+                        g.DrawLine(PEN_ALIGN, If(rect1.Left <= rect2.Left, rect1.Left, rect2.Left), rect1.Top, If(rect1.Right >= rect2.Right, rect1.Right, rect2.Right), rect1.Top)
                         drawed = True
                     End If
                 End If
@@ -389,7 +389,7 @@ Partial Public Class FormEditor
                          _resizeMode = eResizeMode.Down_Left Or _
                          _resizeMode = eResizeMode.Down_Right) Then
 
-                        g.DrawLine(PEN_ALIGN, If(rect1.Left <= rect2.Left, rect1.Left, rect2.Left), rect1.Bottom, If(rect1.Right >= rect2.Right, rect1.Right, rect2.Right), rect2.Bottom)
+                        g.DrawLine(PEN_ALIGN, If(rect1.Left <= rect2.Left, rect1.Left, rect2.Left), rect1.Bottom, If(rect1.Right >= rect2.Right, rect1.Right, rect2.Right), rect1.Bottom)
                         drawed = True
                     End If
                 End If
