@@ -86,6 +86,10 @@ Public Class ImageElement
 #End Region
 #Region "Properties"
     Private _preview As Bitmap = Nothing
+    Private Sub DropPreview()
+        If Me._preview IsNot Nothing Then Me._preview.Dispose()
+        Me._preview = Nothing
+    End Sub
     ''' <summary>
     ''' Colour mode of the cached preview; a different mode on the next Draw forces a reload.
     ''' </summary>
@@ -98,7 +102,7 @@ Public Class ImageElement
         Set(ByVal value As Boolean)
             Me._preprint = value
             ' Preprint forces an RGB preview, so the cached one no longer matches.
-            Me._preview = Nothing
+            Me.DropPreview()
         End Set
     End Property
 
@@ -112,7 +116,7 @@ Public Class ImageElement
             Dim bupdate As Boolean = Not Me._url.Equals(value)
             Me._url = value
             ' Only a changed path drops the cache; setting the same URL keeps it.
-            If bupdate Then Me._preview = Nothing
+            If bupdate Then Me.DropPreview()
         End Set
     End Property
     Private _stretch As Boolean = False
@@ -141,7 +145,7 @@ Public Class ImageElement
         Set(ByVal value As Common.eRotation)
             MyBase.Rotation = value
             ' update preview
-            Me._preview = Nothing
+            Me.DropPreview()
         End Set
     End Property
     <Browsable(False)> _
@@ -235,6 +239,7 @@ Public Class ImageElement
             Using pic As Bitmap = ImageUtils.LoadImage(Me._url)
                 ' If loading returns Nothing, _preview is left as it was.
                 If pic IsNot Nothing Then
+                    Dim oldPreview As Bitmap = Me._preview
                     If Me.Preprint Then
                         ' Preprint images always preview in colour, and _lastColor then records
                         ' RGB, the mode actually used.
@@ -249,6 +254,7 @@ Public Class ImageElement
                         Case Common.eColorType.Black_White
                             Me._preview = BitmapEncoder.ConvertBitmapTo1bpp(pic)
                     End Select
+                    If oldPreview IsNot Nothing AndAlso oldPreview IsNot Me._preview Then oldPreview.Dispose()
                     If Me._preview IsNot Nothing Then
                         ' Rotating the bitmap itself makes its size match the swapped box from
                         ' getRectangle.
@@ -343,7 +349,7 @@ Public Class ImageElement
     Public Sub ForceRefresh()
         ' Reloads in the last used mode, for when the file behind URL changed while the path
         ' stayed the same.
-        Me._preview = Nothing
+        Me.DropPreview()
         Me.LoadImage_RAM(Me._lastColor)
     End Sub
 
