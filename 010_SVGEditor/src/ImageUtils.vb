@@ -65,8 +65,13 @@ Public Module ImageUtils
             If IO.File.Exists(url) Then
                 Dim myfile As FileStream = Nothing
                 Try
-                    myfile = New FileStream(url, FileMode.Open)
-                    myImage = Bitmap.FromStream(myfile)
+                    myfile = New FileStream(url, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                    ' The image keeps reading from its stream, so it gets an in-memory copy
+                    ' that stays open for the image's lifetime.
+                    Dim memStream As New MemoryStream()
+                    myfile.CopyTo(memStream)
+                    memStream.Position = 0
+                    myImage = Bitmap.FromStream(memStream)
                 Catch ex As Exception
 
                 End Try
