@@ -143,7 +143,7 @@ Public Class LineElement
         sCodeSVG.AppendFormat("y1='{0}' ", Me.Y)
         sCodeSVG.AppendFormat("x2='{0}' ", Me.X2)
         sCodeSVG.AppendFormat("y2='{0}' ", Me.Y2)
-        sCodeSVG.AppendFormat("stroke-width='{0}' ", Me.StrokeWidth)
+        sCodeSVG.AppendFormat("stroke-width='{0}' ", SvgEncoder.EncodeDecimal(Me.StrokeWidth))
         sCodeSVG.AppendFormat("stroke='{0}' ", System.Drawing.ColorTranslator.ToHtml(Me.Stroke))
         ' Lines are always written unfilled, and Fill is hidden for them.
         sCodeSVG.AppendFormat("fill='none' ")
@@ -177,7 +177,7 @@ Public Class LineElement
 
         ' A zero width would still draw a one-pixel GDI+ line, so nothing is drawn then.
         If Me.StrokeWidth > 0 Then
-            Using pen As New Pen(New SolidBrush(Drawing.Color.FromArgb(transparency, Me.Stroke)), CSng(Me.StrokeWidth))
+            Using pen As New Pen(Drawing.Color.FromArgb(transparency, Me.Stroke), CSng(Me.StrokeWidth))
                 ' Draws at the stored endpoints, so the line lands where X, Y, X2 and Y2 say,
                 ' whatever rect is passed.
                 g.DrawLine(pen, Me.X, Me.Y, Me.X2, Me.Y2)
