@@ -46,7 +46,9 @@ Public Module QRCodeUtils
     End Function
 
     Public Function Generate(ByVal value As String, ByVal pixel As Integer, ByRef element As TextElement) As Bitmap
-        Return Generate(value, pixel, New SolidBrush(element.Fill), New SolidBrush(element.ForeColor), New SolidBrush(element.Stroke), CType(element.StrokeWidth, Integer))
+        Using bg As New SolidBrush(element.Fill), fg As New SolidBrush(element.ForeColor), st As New SolidBrush(element.Stroke)
+            Return Generate(value, pixel, bg, fg, st, CType(element.StrokeWidth, Integer))
+        End Using
     End Function
 
     ''' <summary>
