@@ -48,9 +48,8 @@ Partial Public Class PictureBoxOptimized
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            ' Major and minor are tested separately: the extra style is added only when major is
-            ' at least 6 and minor at least 1.
-            If (System.Environment.OSVersion.Version.Major >= 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1) Then
+            ' The extra style is added only from version 6.1 onward.
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp

@@ -136,7 +136,7 @@ Public Class RadioOptimized
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Not Environment.OSVersion.Version.Minor < 1 Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 ' &H2000000 is WS_EX_COMPOSITED, which paints the window and its children
                 ' bottom-up with double buffering to reduce flicker.

@@ -116,8 +116,7 @@ Public Class UcAI
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            If Environment.OSVersion.Version.Major >= 6 _
-                 AndAlso Environment.OSVersion.Version.Minor >= 1 Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 ' Turn on WS_EX_COMPOSITED
                 Dim parameters As CreateParams = MyBase.CreateParams
                 ' Child controls are painted together off-screen, which reduces flicker when rows

@@ -113,9 +113,8 @@ Public Class UcElementItem
 
         Get
 
-            ' The extra extended style bit is added only when both the major and minor version
-            ' tests pass.
-            If System.Environment.OSVersion.Version.Major >= 6 AndAlso System.Environment.OSVersion.Version.Minor >= 1 Then
+            ' The extra extended style bit is added only from version 6.1 onward.
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 ' WIN7+
                 Dim CP = MyBase.CreateParams
                 CP.ExStyle = CP.ExStyle Or &H2000000

@@ -273,7 +273,7 @@ Public Class UcElements
 
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Not Environment.OSVersion.Version.Minor < 1 Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim Params As CreateParams = MyBase.CreateParams
                 ' Keeps the base extended styles and only ORs in one more bit.
                 Params.ExStyle = Params.ExStyle Or 33554432

@@ -172,7 +172,7 @@ Public Class UcMacros
 
         Get
 
-            If System.Environment.OSVersion.Version.Major >= 6 AndAlso System.Environment.OSVersion.Version.Minor >= 1 Then
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 ' WIN7+
                 Dim CP = MyBase.CreateParams
                 CP.ExStyle = CP.ExStyle Or &H2000000
