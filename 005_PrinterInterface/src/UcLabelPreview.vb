@@ -120,23 +120,7 @@ Public Class UcLabelPreview : Inherits UserControl
         Set(ByVal value As ClassEtichetta)
             ' Every assignment redraws the whole preview, including clearing the serial selection
             ' and rebuilding the printer interface.
-            If Not _Label Is Nothing Then
-                For Each ElemLine As LabelLine In _Label.LabelLineList
-                    RemoveHandler ElemLine.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemText As LabelText In _Label.LabelTextList
-                    RemoveHandler ElemText.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemBarcode As LabelBarcode In _Label.LabelBarcodeList
-                    RemoveHandler ElemBarcode.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemImage As LabelImage In _Label.LabelImageList
-                    RemoveHandler ElemImage.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemQr As LabelQrcode In _Label.LabelQrList
-                    RemoveHandler ElemQr.Changed, AddressOf ElementChanged
-                Next
-            End If
+            If Not _Label Is Nothing Then RemoveElementHandlers()
             _Label = value
             ' Ridisegno l'etichetta
             SetLabel()
@@ -211,26 +195,33 @@ Public Class UcLabelPreview : Inherits UserControl
         Return Me.Label.Serialize
     End Function
 
+    ''' <summary>
+    ''' Takes the preview's handler off every element of the label it holds.
+    ''' </summary>
+    Private Sub RemoveElementHandlers()
+        For Each ElemLine As LabelLine In Label.LabelLineList
+            RemoveHandler ElemLine.Changed, AddressOf ElementChanged
+        Next
+        For Each ElemText As LabelText In Label.LabelTextList
+            RemoveHandler ElemText.Changed, AddressOf ElementChanged
+        Next
+        For Each ElemBarcode As LabelBarcode In Label.LabelBarcodeList
+            RemoveHandler ElemBarcode.Changed, AddressOf ElementChanged
+        Next
+        For Each ElemImage As LabelImage In Label.LabelImageList
+            RemoveHandler ElemImage.Changed, AddressOf ElementChanged
+        Next
+        For Each ElemQr As LabelQrcode In Label.LabelQrList
+            RemoveHandler ElemQr.Changed, AddressOf ElementChanged
+        Next
+    End Sub
+
     Public Overloads Function SetLabel(ByVal bContent() As Byte) As String
         Try
             ' Handlers come off the outgoing label's elements first, so changes to a label that is
             ' no longer shown do not redraw this preview.
             If Not Me.Label Is Nothing Then
-                For Each ElemLine As LabelLine In Label.LabelLineList
-                    RemoveHandler ElemLine.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemText As LabelText In Label.LabelTextList
-                    RemoveHandler ElemText.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemBarcode As LabelBarcode In Label.LabelBarcodeList
-                    RemoveHandler ElemBarcode.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemImage As LabelImage In Label.LabelImageList
-                    RemoveHandler ElemImage.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemQr As LabelQrcode In Label.LabelQrList
-                    RemoveHandler ElemQr.Changed, AddressOf ElementChanged
-                Next
+                RemoveElementHandlers()
             Else
                 ' On any failure the function returns the message box result as a non-empty
                 ' string. It returns String.Empty only on success.
@@ -327,21 +318,7 @@ Public Class UcLabelPreview : Inherits UserControl
     Public Overloads Function SetLabel() As String
         Try
             If Not Me.Label Is Nothing Then
-                For Each ElemLine As LabelLine In Label.LabelLineList
-                    RemoveHandler ElemLine.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemText As LabelText In Label.LabelTextList
-                    RemoveHandler ElemText.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemBarcode As LabelBarcode In Label.LabelBarcodeList
-                    RemoveHandler ElemBarcode.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemImage As LabelImage In Label.LabelImageList
-                    RemoveHandler ElemImage.Changed, AddressOf ElementChanged
-                Next
-                For Each ElemQr As LabelQrcode In Label.LabelQrList
-                    RemoveHandler ElemQr.Changed, AddressOf ElementChanged
-                Next
+                RemoveElementHandlers()
             Else
                 Return MsgBox("Label Not set !", MsgBoxStyle.OkOnly)
             End If
