@@ -435,7 +435,6 @@ Public Sub GetParameters()
 	_UseKeepAliveCommand = chkKeepAliveCommand.Checked
 	_EnableLog = CheckBoxEnableLog.Checked
 
-	If NumericUpDownConnectionTimeout.Value > 0 Then _ConnectionTimeout = Convert.ToInt32(NumericUpDownConnectionTimeout.Value)
 	If ComboBoxCodePage.SelectedValue IsNot Nothing Then
 		_CodePage = ComboBoxCodePage.SelectedValue
 	End If
