@@ -146,8 +146,7 @@ Partial Public Class CheckboxOptimized
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
             ' Use double buffering
-            If (Environment.OSVersion.Version.Major > 6) OrElse _
-                ((Environment.OSVersion.Version.Major = 6) AndAlso (Environment.OSVersion.Version.Minor >= 1)) Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 ' Reached for version 6.1 or later, for example 6.1 or 10.0.
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = (cp.ExStyle Or &H2000000)   ' WS_EX_COMPOSITED

@@ -366,7 +366,7 @@ Public Class CircularProgressbar
         Get
             ' The composited style is added only when the reported version is at least 6.1.
             If Environment.OSVersion.Version.Major >= 6 Then
-                If Environment.OSVersion.Version.Major > 6 OrElse Environment.OSVersion.Version.Minor >= 1 Then
+                If Environment.OSVersion.Version >= New Version(6, 1) Then
                     Dim parameters As System.Windows.Forms.CreateParams = MyBase.CreateParams
                     ' The composited extended style makes Windows paint the window and its
                     ' children double-buffered, which cuts flicker during frequent repaints.

@@ -51,7 +51,7 @@ Public Class CornerPanel
     End Sub
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            If (System.Environment.OSVersion.Version.Major > 6) OrElse ((System.Environment.OSVersion.Version.Major = 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1)) Then
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim parameters As System.Windows.Forms.CreateParams = MyBase.CreateParams
                 parameters.ExStyle = (parameters.ExStyle Or 33554432)
                 Return parameters

@@ -12,7 +12,7 @@ Public Class DatagridViewOptimized
     Protected Overrides ReadOnly Property CreateParams As System.Windows.Forms.CreateParams
         Get
             If Environment.OSVersion.Version.Major >= 6 Then
-                If Environment.OSVersion.Version.Major > 6 OrElse Environment.OSVersion.Version.Minor >= 1 Then
+                If Environment.OSVersion.Version >= New Version(6, 1) Then
                     Dim parameters As System.Windows.Forms.CreateParams = MyBase.CreateParams
                     ' The composited extended style double-buffers the whole grid window, further
                     ' reducing flicker while scrolling and redrawing.

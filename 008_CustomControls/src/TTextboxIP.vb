@@ -58,7 +58,7 @@ Public Class TTextboxIP
 
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            If Not (Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1)) Then
+            If Environment.OSVersion.Version < New Version(6, 1) Then
                 Return MyBase.CreateParams
             End If
             Dim lBaseParams As CreateParams = MyBase.CreateParams

@@ -167,7 +167,7 @@ Partial Public Class Toggle
     ''' </summary>
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            If (System.Environment.OSVersion.Version.Major > 6) OrElse ((System.Environment.OSVersion.Version.Major = 6) AndAlso (System.Environment.OSVersion.Version.Minor >= 1)) Then
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp

@@ -210,7 +210,7 @@ Public Class UcCalculator
             ' Adds the WS_EX_COMPOSITED extended style (0x02000000) so Windows paints this control
             ' and all its children off-screen in one pass, which cuts flicker while the button
             ' grid resizes. It is only added when the version is at least 6.1.
-            If Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or &H2000000
                 Return cp
