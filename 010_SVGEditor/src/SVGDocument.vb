@@ -136,7 +136,7 @@ Public Class SVGDocument
             End Select
         Next
         Dim _sb As New StringBuilder()
-        _sb.AppendFormat("<svg width='{0}' height='{1}' id='{2}' viewbox='{3}' xmlns='http://www.w3.org/2000/svg' xmlns:xlink='http://www.w3.org/1999/xlink'>", Width, Height, ID, Me._viewbox)
+        _sb.AppendFormat("<svg width='{0}' height='{1}' id='{2}' viewBox='{3}' xmlns='http://www.w3.org/2000/svg' xmlns:xlink='http://www.w3.org/1999/xlink'>", Width, Height, ID, Me._viewbox)
         _sb.AppendLine()
         _sb.AppendLine("<filter id='grayscale'> <feColorMatrix type='saturate' values='0'/> </filter>")
         _sb.AppendLine("<filter id='black_white'> <feColorMatrix type='saturate' values='0'/> </filter>")
@@ -148,7 +148,7 @@ Public Class SVGDocument
         ' Notes go into an XML comment that the "#NOTES" branch of LoadFromString reads back.
         ' Blank notes write no comment.
         If Me.Notes.Trim.Length > 0 Then
-            _sb.AppendFormat("<!-- #Notes:'{0}' -->", Me.Notes)
+            _sb.AppendFormat("<!-- #Notes:'{0}' -->", Regex.Replace(Me.Notes, "-(?=-)", "- "))
             _sb.AppendLine()
         End If
 
@@ -212,7 +212,7 @@ Public Class SVGDocument
                                 If token.ToUpper.Trim.StartsWith("#COLORS") Then
                                     _doc.Colors = getValueFromComment(node.InnerText, "#Colors", 0)
                                 ElseIf token.ToUpper.Trim.StartsWith("#NOTES") Then
-                                    token = node.InnerText.Substring(node.InnerText.IndexOf("'")).Trim
+                                    token = node.InnerText.Substring(node.InnerText.IndexOf("'") + 1).Trim
                                     token = token.Substring(0, token.Length - 1)
                                     _doc.Notes = token.Trim
                                 End If
@@ -481,6 +481,7 @@ Public Class SVGDocument
         ' Stays empty when Colors holds none of the three listed values.
         Dim res As Byte() = {}
         Using _bmp As Bitmap = ExportBMP()
+            If _bmp Is Nothing Then Return res
             Dim _bmp16bit As Bitmap = Nothing
             Select Case Me.Colors
 
@@ -499,6 +500,7 @@ Public Class SVGDocument
                     res = _ms.ToArray()
                     _ms.Close()
                 End Using
+                _bmp16bit.Dispose()
             End If
         End Using
         Return res
@@ -545,7 +547,9 @@ Public Class SVGDocument
                 ' and keeps the bitmap's transparent background, while FastPreview and
                 ' ExportBMP_File fill with white first.
                 If background <> Nothing AndAlso background <> Color.Transparent Then
-                    g.FillRectangle(New SolidBrush(background), 0, 0, Source.Width, Source.Height)
+                    Using _brush As New SolidBrush(background)
+                        g.FillRectangle(_brush, 0, 0, Source.Width, Source.Height)
+                    End Using
                 End If
                 ' Elements are drawn before banners, so banners always end up on top.
                 DrawElements(Me, g)
@@ -553,6 +557,8 @@ Public Class SVGDocument
             End Using
 
             res = Source.Clone
+            Source.Dispose()
+            Target.Dispose()
         End If
         Return res
     End Function
@@ -570,7 +576,9 @@ Public Class SVGDocument
                     Case Common.eColorType.Grayscale
                         bmp.Save(destinationFile, Imaging.ImageFormat.Bmp)
                     Case Common.eColorType.Black_White
-                        Apply_MonochromeFilter(bmp, destinationFile)
+                        Dim _mono As Bitmap = bmp
+                        Apply_MonochromeFilter(_mono, destinationFile)
+                        If _mono IsNot bmp Then _mono.Dispose()
                 End Select
 
             End If
@@ -621,6 +629,8 @@ Public Class SVGDocument
         ' With no destination, the output goes to a temporary name that is deleted at the end.
         ' Only the bitmap passed by reference then carries the result.
         Dim FilePath As String = If(destinationFile.Trim.Length > 0, destinationFile, System.IO.Path.GetTempFileName)
+        File.Delete(sourceFile)
+        If destinationFile.Trim.Length = 0 Then File.Delete(FilePath)
         sourceFile = IO.Path.ChangeExtension(sourceFile, "bmp")
         FilePath = IO.Path.ChangeExtension(FilePath, "bmp")
         Try
@@ -664,26 +674,24 @@ Public Class SVGDocument
                 bytesSource(49) = BitConverter.GetBytes(_BPP)(3)
                 File.WriteAllBytes(FilePath, bytesSource.ToArray)
 
-                Using bmpStream As New System.IO.FileStream(FilePath, System.IO.FileMode.Open)
-                    'update image byte format
-                    bmp = New Bitmap(bmpStream)
-                    bmpStream.Flush()
-                    bmpStream.Close()
-                End Using
+                'update image byte format
+                bmp = New Bitmap(New System.IO.MemoryStream(bytesSource.ToArray))
             End If
 
         Catch ex As Exception
             Debug.WriteLine("Apply_MonochromeFilter Exception: " & ex.Message)
-        End Try
-        'delete source tmp file (not needed)
-        If File.Exists(sourceFile) Then File.Delete(sourceFile)
+            Throw
+        Finally
+            'delete source tmp file (not needed)
+            If File.Exists(sourceFile) Then File.Delete(sourceFile)
 
-        'delete destination in case was not specified an external file
-        If File.Exists(FilePath) AndAlso destinationFile.Trim.Length = 0 Then
-            ' FilePath is removed only when it was a temporary name. A file the caller supplied is
-            ' kept.
-            File.Delete(FilePath)
-        End If
+            'delete destination in case was not specified an external file
+            If File.Exists(FilePath) AndAlso destinationFile.Trim.Length = 0 Then
+                ' FilePath is removed only when it was a temporary name. A file the caller supplied is
+                ' kept.
+                File.Delete(FilePath)
+            End If
+        End Try
     End Sub
 
     ''' <summary>
