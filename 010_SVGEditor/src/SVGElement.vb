@@ -172,8 +172,7 @@ Public MustInherit Class SvgElement
             If disposing Then
             End If
 
-            ' Only empties the child list; the children themselves are not disposed. Because
-            ' clones share this list, disposing one also empties the other's children.
+            ' Only empties the child list; the children themselves are not disposed.
             Me._subElements.Clear()
         End If
         ' A second Dispose skips the clear, but ReleaseMemory still runs on every call.
@@ -203,9 +202,11 @@ Public MustInherit Class SvgElement
     End Function
 
     Public Overridable Function Clone() As SvgElement
-        ' Shallow copy: the clone shares the same SubElements list with the original, so adding,
-        ' removing or clearing children affects both.
-        Return DirectCast(Me.MemberwiseClone, SvgElement)
+        ' Shallow copy: the clone gets its own SubElements list holding the same child elements,
+        ' so adding, removing or clearing children of one does not affect the other's list.
+        Dim copy As SvgElement = DirectCast(Me.MemberwiseClone, SvgElement)
+        copy._subElements = New List(Of SvgElement)(Me._subElements)
+        Return copy
     End Function
 
     Public Overridable Sub Draw(ByRef g As Graphics, ByVal rect As Rectangle, ByVal pattern As Common.eColorType)
@@ -258,7 +259,10 @@ Public MustInherit Class SvgElement
             ' field, keep their current visibility.
             Dim AttributeInfo As ComponentModel.BrowsableAttribute = DirectCast(oProps(i).Attributes(GetType(ComponentModel.BrowsableAttribute)), ComponentModel.BrowsableAttribute)
 
-            If AttributeInfo IsNot Nothing Then
+            If AttributeInfo IsNot Nothing AndAlso _
+               Not Object.ReferenceEquals(AttributeInfo, ComponentModel.BrowsableAttribute.Default) AndAlso _
+               Not Object.ReferenceEquals(AttributeInfo, ComponentModel.BrowsableAttribute.Yes) AndAlso _
+               Not Object.ReferenceEquals(AttributeInfo, ComponentModel.BrowsableAttribute.No) Then
                 Dim f As System.Reflection.FieldInfo = AttributeInfo.GetType.GetField("Browsable", Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
                 If f IsNot Nothing Then
                     Dim v As Boolean = properties.Contains(oProps(i).Name)
