@@ -249,7 +249,7 @@ Public Class TextElement
     Dim pstrDescrizione As String = Me.getDescription_SVG
 
     '1) apertura tag grafico
-    pgbCode.Append("<text xml:Space ='preserve' ")
+    pgbCode.Append("<text xml:space ='preserve' ")
 
     '2) id
     pgbCode.AppendFormat("id='{0}' ", Me.ID)
@@ -265,7 +265,7 @@ Public Class TextElement
     pgbCode.AppendFormat("height='{0}' ", Me.Height)
 
     '7) Stroke
-    pgbCode.AppendFormat("stroke-width='{0}' ", Me.StrokeWidth)
+    pgbCode.AppendFormat("stroke-width='{0}' ", SvgEncoder.EncodeDecimal(Me.StrokeWidth))
     pgbCode.AppendFormat("stroke='{0}' ", ColorTranslator.ToHtml(Me.Stroke))
 
     '8) Background
@@ -301,7 +301,7 @@ Public Class TextElement
     pgbCode.AppendFormat("style='{0}' ", Me.Style)
 
     'correzione VISUALIZZAZIONE-
-    pgbCode.AppendFormat("dy='{0}' ", _FontSize)
+    pgbCode.AppendFormat("dy='{0}' ", SvgEncoder.EncodeDecimal(_FontSize))
     'VARIABILI AGGIUNTIVE
     pgbCode.AppendFormat("bold='{0}' ", Bold)
 
@@ -711,9 +711,11 @@ Public Class TextElement
       Dim plistStrings() As String = Me.getStrings(g)
       Dim pheight As Integer = 0
 
-      For Each pstrCurrent As String In plistStrings
-        pheight += g.MeasureString(pstrCurrent, New Font(Me.FontFamily, Me.FontSize, GraphicsUnit.Pixel)).Height
-      Next
+      Using pfont As New Font(Me.FontFamily, Me.FontSize, GraphicsUnit.Pixel)
+        For Each pstrCurrent As String In plistStrings
+          pheight += g.MeasureString(pstrCurrent, pfont).Height
+        Next
+      End Using
 
       If Me.Height < pheight Then
         Me.Height = pheight
@@ -779,9 +781,11 @@ Public Class TextElement
         Dim plistStrings() As String = Me.getStrings(pgraph)
         Dim pheight As Integer = 0
 
-        For Each pstrCurrent As String In plistStrings
-          pheight += pgraph.MeasureString(pstrCurrent, New Font(Me.FontFamily, Me.FontSize, GraphicsUnit.Pixel)).Height
-        Next
+        Using pfont As New Font(Me.FontFamily, Me.FontSize, GraphicsUnit.Pixel)
+          For Each pstrCurrent As String In plistStrings
+            pheight += pgraph.MeasureString(pstrCurrent, pfont).Height
+          Next
+        End Using
 
         If Me.Height < pheight Then
           Me.Height = pheight
@@ -822,6 +826,13 @@ Public Class TextElement
           Select Case Me.Barcode
             Case eBarcodeType.CODE39, eBarcodeType.CODE128, eBarcodeType.EAN13, eBarcodeType.EAN8, eBarcodeType.EAN13_Advanced
               Me.DrawBarcode(gObj, prectDraw)
+
+            Case eBarcodeType.QRCODE
+              If Personalization.DynamicContent_QRCode Then
+                Me.DrawQrCode_Dynamic(gObj, New Rectangle(0, 0, Me.Width, Me.Height))
+              Else
+                Me.DrawQrCode_Fixed(gObj, prectDraw)
+              End If
 
             Case Else
               If Me.Macro.Trim.Length > 0 Then
@@ -998,19 +1009,23 @@ Public Class TextElement
           End If
 
           ' At 90° and 270° the background swaps width and height to match the rotated path.
-          Select Case Me.Rotation
-            Case eRotation.Rotate_0, eRotation.Rotate_180
-              g.FillRectangle(New SolidBrush(pcolBack), rect.X, rect.Y, rect.Width, rect.Height)
-            Case eRotation.Rotate_90, eRotation.Rotate_270
-              g.FillRectangle(New SolidBrush(pcolBack), rect.X, rect.Y, rect.Height, rect.Width)
-          End Select
+          Using pbrBack As New SolidBrush(pcolBack)
+            Select Case Me.Rotation
+              Case eRotation.Rotate_0, eRotation.Rotate_180
+                g.FillRectangle(pbrBack, rect.X, rect.Y, rect.Width, rect.Height)
+              Case eRotation.Rotate_90, eRotation.Rotate_270
+                g.FillRectangle(pbrBack, rect.X, rect.Y, rect.Height, rect.Width)
+            End Select
+          End Using
 
           '-----
-          g.FillPath(New SolidBrush(Color.FromArgb(CInt(opacity), Me.ForeColor)), path)
+          Using pbrFore As New SolidBrush(Color.FromArgb(CInt(opacity), Me.ForeColor))
+            g.FillPath(pbrFore, path)
+          End Using
           If Me.StrokeWidth > 0 Then
             ' The pen is centred on the glyph outline, so doubling StrokeWidth leaves
             ' StrokeWidth visible outside the glyph edge.
-            Using pen As New Pen(New SolidBrush(Color.FromArgb(CInt(opacity), Me.Stroke)), CSng(Me.StrokeWidth * 2))
+            Using pen As New Pen(Color.FromArgb(CInt(opacity), Me.Stroke), CSng(Me.StrokeWidth * 2))
               g.DrawPath(pen, path)
             End Using
           End If
@@ -1151,6 +1166,9 @@ Public Class TextElement
         End Using
 
         '--- avanza altezza immagine (1 riga sola di disegno)
+        For Each pbmpImage As Bitmap In plistImages
+          pbmpImage.Dispose()
+        Next
         plistImages.Clear()
         ' Lines advance by the custom font height, not the measured text height.
         rypDraw += fontCustom.Height
@@ -1203,6 +1221,7 @@ Public Class TextElement
     Me._FontFamily = pstrFamily
     Me._FontSize = myFont.Size
     Me.Bold = myFont.Bold
+    myFont.Dispose()
 
     ' Goes through the Value setter so the text is trimmed again.
     Me.Value = Me._value
@@ -1315,8 +1334,9 @@ Public Class TextElement
   ''' For example, 200x100 into 100x100 draws at 100x50 with top 25.
   ''' </summary>
   Public Shared Function ResizeImage(SourceImage As Image, TargetWidth As Integer, TargetHeight As Integer) As Bitmap
-    Dim mBmp As New Bitmap(SourceImage)
-    Return ResizeImage(mBmp, TargetWidth, TargetHeight)
+    Using mBmp As New Bitmap(SourceImage)
+      Return ResizeImage(mBmp, TargetWidth, TargetHeight)
+    End Using
   End Function
 
   Public Shared Function ResizeImage(bmSource As Bitmap, TargetWidth As Integer, TargetHeight As Integer) As Bitmap
@@ -1497,6 +1517,7 @@ Public Class TextElement
             End Using
 
           Catch ex As Exception
+            If pbmpReturn IsNot Nothing Then pbmpReturn.Dispose()
             pbmpReturn = Nothing
           End Try
 
@@ -1538,12 +1559,12 @@ Public Class TextElement
 
     Using mapFinal As New Bitmap(Me.Width, Me.Height)
       '----- DISEGNO SU BITMAP
-      Using mGraphics As Graphics = Graphics.FromImage(mapFinal)
+      Using mGraphics As Graphics = Graphics.FromImage(mapFinal), pbrFore As New SolidBrush(Me._ForeColor)
         For i As Integer = 0 To pqrCode.Matrix.Width - 1
           For y As Integer = 0 To pqrCode.Matrix.Width - 1
             ' Matrix(i, y) is read with i as the column, so i sets the x position.
             If pqrCode.Matrix(i, y) Then
-              mGraphics.FillRectangle(New SolidBrush(Me._ForeColor), i * pintBoxSize, y * pintBoxSize, pintBoxSize, pintBoxSize)
+              mGraphics.FillRectangle(pbrFore, i * pintBoxSize, y * pintBoxSize, pintBoxSize, pintBoxSize)
             End If
           Next
         Next
@@ -1597,6 +1618,8 @@ Public Class TextElement
             bmpQRCode.RotateFlip(RotateFlipType.Rotate270FlipNone)
         End Select
       End If
+
+      If bmpQRCode Is Nothing Then Exit Sub
 
       ' A stroke paints the whole image area in the Stroke colour. The code image is then drawn
       ' inset by StrokeWidth on every side, which leaves a border.
