@@ -10,6 +10,7 @@ Public Module WindowsPrinter
     Private WithEvents _document As PrintDocument = Nothing
     Private _svg As SVGDocument = Nothing
     Private _mirrorVertical As Boolean = False
+    Private _landscape As Boolean? = Nothing
 
     ''' <summary>
     ''' Replaces _document, and returns the dialog's settings for it.
@@ -30,15 +31,16 @@ Public Module WindowsPrinter
 		Dim settings As PrinterSettings = getDefaultPrinterSettings()
 		' Switches to landscape when the document is wider than the first paper size the printer
 		' lists.
-		settings.DefaultPageSettings.Landscape = (svg.Width > settings.PaperSizes(0).Width)
+		Dim landscape As Boolean = (svg.Width > settings.PaperSizes(0).Width)
 		' CShort throws OverflowException for more than 32767 copies.
 		settings.Copies = CShort(copies)
-		_mirrorVertical = mirrorVertical
 
 		If (defaultPrinter.Trim.Length > 0) Then
 			settings.PrinterName = defaultPrinter
 		End If
 
+		_mirrorVertical = mirrorVertical
+		_landscape = landscape
 		Print(svg, settings.PrinterName, settings)
 	End Sub
 
@@ -66,12 +68,17 @@ Public Module WindowsPrinter
 
         settings.PrinterName = printerName
         _document.PrinterSettings = settings
+        If (_landscape.HasValue) Then
+            _document.DefaultPageSettings.Landscape = _landscape.Value
+        End If
         ' Print raises PrintPage and then EndPrint, and EndPrint releases _svg.
         _document.Print()
     End Sub
 
     Private Sub _document_EndPrint(sender As Object, e As PrintEventArgs) Handles _document.EndPrint
         _svg = Nothing
+        _mirrorVertical = False
+        _landscape = Nothing
     End Sub
 
     Private Sub _document_PrintPage(sender As Object, e As PrintPageEventArgs) Handles _document.PrintPage
