@@ -93,7 +93,9 @@ Public Class UcElementItem
 
         ' A new Font is built on every refresh. Selected items show 9.75 italic and others 9
         ' regular.
-        lblName.Font = New Font(lblName.Font.FontFamily, CSng(If(_selected, NAME_TEXT_STYLE_SELECTED, NAME_TEXT_STYLE_DEFAULT)), If(_selected, FontStyle.Italic, FontStyle.Regular))
+        Dim oldFont As Font = lblName.Font
+        lblName.Font = New Font(oldFont.FontFamily, CSng(If(_selected, NAME_TEXT_STYLE_SELECTED, NAME_TEXT_STYLE_DEFAULT)), If(_selected, FontStyle.Italic, FontStyle.Regular))
+        If oldFont IsNot lblName.Font AndAlso oldFont IsNot Me.Font Then oldFont.Dispose()
         BackColor = IIf(_selected, Personalization.EditorSelectionColor, Color.Transparent)
 
     End Sub
