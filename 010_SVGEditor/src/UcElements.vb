@@ -64,8 +64,8 @@ Public Class UcElements
             ' Matching ignores case and leading or trailing spaces.
             If element.ID.ToUpper.Trim = id.ToUpper.Trim Then
                 ' solo se nn è già selezionata
-                If Not _selectedElements.Contains(id) Then
-                    _selectedElements.Add(id)
+                If Not _selectedElements.Contains(element.ID) Then
+                    _selectedElements.Add(element.ID)
                     RaiseEvent ElementSelectedChanged(Me)
                 End If
                 RefreshLayout()
@@ -77,10 +77,10 @@ Public Class UcElements
     Public Sub DeselectElement(ByVal id As String)
         For Each element As SvgElement In Me.ElementsList
             If element.ID.ToUpper.Trim = id.ToUpper.Trim Then
-                If Not _selectedElements.Contains(id) Then
-                    _selectedElements.Add(id)
+                If Not _selectedElements.Contains(element.ID) Then
+                    _selectedElements.Add(element.ID)
                 End If
-                _selectedElements.Remove(id)
+                _selectedElements.Remove(element.ID)
                 RefreshLayout()
                 Exit For
             End If
@@ -109,6 +109,9 @@ Public Class UcElements
 #Region "Layout"
 
     Public Sub ClearLayout()
+        For i As Integer = Me.flpElements.Controls.Count - 1 To 0 Step -1
+            Me.flpElements.Controls(i).Dispose()
+        Next
         Me.flpElements.Controls.Clear()
     End Sub
 
@@ -143,6 +146,7 @@ Public Class UcElements
                 If item.Element.Equals(element) Then
                     Me.flpElements.Controls.Remove(item)
                     RaiseEvent ElementRemoved(Me, element)
+                    item.Dispose()
                 End If
             Next
 
@@ -196,8 +200,10 @@ Public Class UcElements
         If index >= 0 Then
             ' renew item
             Dim item As UcElementItem = flpElements.Controls(index)
+            Dim wasSelected As Boolean = isSelected(item.Element.ID)
             RemoveElement(item.Element.ID)
             AddElement(element)
+            If wasSelected Then SelectElement(element.ID)
 
             ' move
             MoveElement(flpElements.Controls(0), index)
@@ -205,8 +211,9 @@ Public Class UcElements
     End Sub
 
     Public Sub MoveElement(ByVal item As UcElementItem, ByVal newIndex As Integer)
+        Dim oldIndex As Integer = Me.flpElements.Controls.GetChildIndex(item)
         Me.flpElements.Controls.SetChildIndex(item, newIndex)
-        RaiseEvent ElementMoved(Me, item.Element, False)
+        RaiseEvent ElementMoved(Me, item.Element, newIndex < oldIndex)
     End Sub
 
     Public Sub MoveUp(ByVal element As SvgElement)
@@ -332,17 +339,17 @@ Public Class UcElements
     End Sub
 
     Private Sub imgDown_Click(sender As Object, e As EventArgs) Handles imgDown.Click, imgDown.DoubleClick
-        ' Each selected element moves one step, one after another, in reverse selection order.
-        For i As Integer = _selectedElements.Count - 1 To 0 Step -1
-            Dim element As SvgElement = getElement(_selectedElements(i))
-            MoveDown(element)
+        ' Each selected element moves one step, one after another, starting from the bottom.
+        For i As Integer = flpElements.Controls.Count - 1 To 0 Step -1
+            Dim element As SvgElement = CType(flpElements.Controls(i), UcElementItem).Element
+            If isSelected(element.ID) Then MoveDown(element)
         Next
     End Sub
 
     Private Sub imgUp_Click(sender As Object, e As EventArgs) Handles imgUp.Click, imgUp.DoubleClick
-        For i As Integer = _selectedElements.Count - 1 To 0 Step -1
-            Dim element As SvgElement = getElement(_selectedElements(i))
-            MoveUp(element)
+        For i As Integer = 0 To flpElements.Controls.Count - 1
+            Dim element As SvgElement = CType(flpElements.Controls(i), UcElementItem).Element
+            If isSelected(element.ID) Then MoveUp(element)
         Next
     End Sub
 
