@@ -23,7 +23,10 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub Document_WritesTheSameMarkupItReads()
-        Dim code As String = Label().getCodeSVG()
+        Dim written As SVGDocument = Label()
+        written.ViewBox = "0 0 400 300"
+        written.Notes = "made -- by hand"
+        Dim code As String = written.getCodeSVG()
         Dim file As String = Path.GetTempFileName()
         IO.File.WriteAllText(file, code)
         Dim loaded As SVGDocument = SVGDocument.LoadFromFile(file)

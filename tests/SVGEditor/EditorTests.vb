@@ -132,6 +132,14 @@ Public Class EditorTests
             Item(editor, "RedoToolStripMenuItem").PerformClick()
             Assert.Equal(2, Doc(editor).SubElements.Count)
         End Using
+        Using editor As FormEditor = OpenEditor()
+            For Each x As Integer In {10, 60, 110, 160}
+                Draw(editor, "btnRectangle", x, 10, x + 30, 40)
+            Next
+            Drag(editor, 55, 5, 145, 45)
+            Find(Of PictureBox)(Find(Of UcElements)(editor, "UcElements1"), "imgUp").Raise("OnClick")
+            Assert.Equal({10, 160, 60, 110}, Doc(editor).SubElements.Select(Function(e) e.X).ToArray())
+        End Using
     End Sub
 
     <Fact>
