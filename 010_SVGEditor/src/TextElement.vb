@@ -1089,16 +1089,16 @@ Public Class TextElement
             pblnCentered = True
           Else
             Using bmpTemp As New Bitmap(myFont.Height, myFont.Height)
-              Using gTemp As Graphics = Graphics.FromImage(bmpTemp)
+              Using gTemp As Graphics = Graphics.FromImage(bmpTemp), pbrFill As New SolidBrush(Color.FromArgb(CInt(opacity), Me.Fill)), pbrFore As New SolidBrush(Color.FromArgb(CInt(opacity), Me.ForeColor))
                 gTemp.SmoothingMode = SmoothingMode.HighQuality
                 gTemp.CompositingQuality = CompositingQuality.HighQuality
                 gTemp.InterpolationMode = InterpolationMode.HighQualityBicubic
                 gTemp.PixelOffsetMode = PixelOffsetMode.HighQuality
 
-                gTemp.FillRectangle(New SolidBrush(Color.FromArgb(CInt(opacity), Me.Fill)), 0, 0, bmpTemp.Width, bmpTemp.Height)
-                gTemp.DrawString(pChar, myFont, New SolidBrush(Color.FromArgb(CInt(opacity), Me.ForeColor)), 0, 0)
+                gTemp.FillRectangle(pbrFill, 0, 0, bmpTemp.Width, bmpTemp.Height)
+                gTemp.DrawString(pChar, myFont, pbrFore, 0, 0)
                 If pblnCentered Then
-                  gTemp.DrawString(pChar, myFont, New SolidBrush(Color.FromArgb(CInt(opacity), Me.ForeColor)), 2, 0)
+                  gTemp.DrawString(pChar, myFont, pbrFore, 2, 0)
                 End If
                 gTemp.Flush()
 
@@ -1450,7 +1450,7 @@ Public Class TextElement
               End If
 
               pbmpReturn = New Bitmap(mBarcode.Width + pintOffset, mBarcode.Height)
-              Using gobj As Graphics = Graphics.FromImage(pbmpReturn)
+              Using gobj As Graphics = Graphics.FromImage(pbmpReturn), pbrBack As New SolidBrush(.BackColor), pbrFore As New SolidBrush(.ForeColor)
                 gobj.DrawImage(mBarcode, pintOffset, 0)
 
                 '----- STRING BARCODE
@@ -1488,16 +1488,16 @@ Public Class TextElement
                   Dim pintTextY As Integer = pintOffsetDx + pintMargin + pintBarWidth + pintMargin
 
                   '----- BACKGROUND
-                  gobj.FillRectangle(New SolidBrush(.BackColor), pintTextX, pbmpReturn.Height - .LabelFont.Height, pintBarWidth, .LabelFont.Height)
-                  gobj.FillRectangle(New SolidBrush(.BackColor), pintTextY, pbmpReturn.Height - .LabelFont.Height, pintBarWidth, .LabelFont.Height)
+                  gobj.FillRectangle(pbrBack, pintTextX, pbmpReturn.Height - .LabelFont.Height, pintBarWidth, .LabelFont.Height)
+                  gobj.FillRectangle(pbrBack, pintTextY, pbmpReturn.Height - .LabelFont.Height, pintBarWidth, .LabelFont.Height)
 
                   '----- TEXT
-                  gobj.DrawString(pstrValue.Substring(0, 1), .LabelFont, New SolidBrush(.ForeColor), 0, pbmpReturn.Height - .LabelFont.Height)
-                  gobj.DrawString(pstrValue.Substring(1, 6), .LabelFont, New SolidBrush(.ForeColor), pintTextX, pbmpReturn.Height - .LabelFont.Height)
-                  gobj.DrawString(pstrValue.Substring(7), .LabelFont, New SolidBrush(.ForeColor), pintTextY, pbmpReturn.Height - .LabelFont.Height)
+                  gobj.DrawString(pstrValue.Substring(0, 1), .LabelFont, pbrFore, 0, pbmpReturn.Height - .LabelFont.Height)
+                  gobj.DrawString(pstrValue.Substring(1, 6), .LabelFont, pbrFore, pintTextX, pbmpReturn.Height - .LabelFont.Height)
+                  gobj.DrawString(pstrValue.Substring(7), .LabelFont, pbrFore, pintTextY, pbmpReturn.Height - .LabelFont.Height)
                 Else
-                  gobj.FillRectangle(New SolidBrush(.BackColor), 0, pbmpReturn.Height - .LabelFont.Height, pintWidth, .LabelFont.Height)
-                  gobj.DrawString(pstrValue, .LabelFont, New SolidBrush(.ForeColor), 0, pbmpReturn.Height - .LabelFont.Height)
+                  gobj.FillRectangle(pbrBack, 0, pbmpReturn.Height - .LabelFont.Height, pintWidth, .LabelFont.Height)
+                  gobj.DrawString(pstrValue, .LabelFont, pbrFore, 0, pbmpReturn.Height - .LabelFont.Height)
                 End If
 
               End Using
@@ -1585,7 +1585,9 @@ Public Class TextElement
       End If
 
       '----- DISEGNO MAPPA
-      g.FillRectangle(New SolidBrush(Me.Fill), rect.X, rect.Y, Me.Width, Me.Height)
+      Using pbrFill As New SolidBrush(Me.Fill)
+        g.FillRectangle(pbrFill, rect.X, rect.Y, Me.Width, Me.Height)
+      End Using
       g.DrawImage(mapFinal, rect.X, rect.Y)
 
     End Using
@@ -1623,7 +1625,11 @@ Public Class TextElement
 
       ' A stroke paints the whole image area in the Stroke colour. The code image is then drawn
       ' inset by StrokeWidth on every side, which leaves a border.
-      If Me.StrokeWidth > 0 Then g.FillRectangle(New SolidBrush(Me.Stroke), rect.X, rect.Y, bmpQRCode.Width, bmpQRCode.Height)
+      If Me.StrokeWidth > 0 Then
+        Using pbrStroke As New SolidBrush(Me.Stroke)
+          g.FillRectangle(pbrStroke, rect.X, rect.Y, bmpQRCode.Width, bmpQRCode.Height)
+        End Using
+      End If
 
       g.DrawImage(bmpQRCode, rect.X + Me.StrokeWidth, rect.Y + Me.StrokeWidth, bmpQRCode.Width - (2 * Me.StrokeWidth), bmpQRCode.Height - (2 * Me.StrokeWidth))
       Me.Width = bmpQRCode.Width
