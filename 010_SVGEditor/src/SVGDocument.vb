@@ -531,7 +531,6 @@ Public Class SVGDocument
         Dim res As Bitmap = Nothing
         ' A zero width or height returns Nothing, so callers must handle a missing bitmap.
         If Width > 0 AndAlso Height > 0 Then
-            Dim Target As New Bitmap(Width, Height)
             Dim Source As New Bitmap(Width, Height)
             Using g As Graphics = Graphics.FromImage(Source)
                 If highQuality Then
@@ -556,9 +555,7 @@ Public Class SVGDocument
                 DrawBanner(g)
             End Using
 
-            res = Source.Clone
-            Source.Dispose()
-            Target.Dispose()
+            res = Source
         End If
         Return res
     End Function
