@@ -794,8 +794,6 @@ Public Class TextElement
 
     End If
 
-    Dim prectDraw As New Rectangle(CInt(Me.StrokeWidth / 2), CInt(Me.StrokeWidth / 2), Me.Width - Me.StrokeWidth, Me.Height - Me.StrokeWidth)
-    Dim pintAlfa As Integer = CInt(Me.Opacity * 255)
     If Me.Width = 0 OrElse Me.Height = 0 Then Exit Sub
 
     Using pmapFinal As New Bitmap(Me.Width, Me.Height)
@@ -808,39 +806,8 @@ Public Class TextElement
           .PixelOffsetMode = PixelOffsetMode.HighQuality
           .SmoothingMode = SmoothingMode.HighQuality
 
-          '----- COLOR SETTING
-          Select Case pattern
-            Case eColorType.RGB
-              'niente
-            Case eColorType.Grayscale
-              Me.Fill = ColorUtils.ColorTo_Grayscale(Me.Fill)
-              Me.ForeColor = ColorUtils.ColorTo_Grayscale(Me.ForeColor)
-              Me.Stroke = ColorUtils.ColorTo_Grayscale(Me.Stroke)
-            Case eColorType.Black_White
-              Me.Fill = ColorUtils.ColorTo_BlackAndWhite(Me.Fill)
-              Me.ForeColor = ColorUtils.ColorTo_BlackAndWhite(Me.ForeColor)
-              Me.Stroke = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
-          End Select
-
-
-          Select Case Me.Barcode
-            Case eBarcodeType.CODE39, eBarcodeType.CODE128, eBarcodeType.EAN13, eBarcodeType.EAN8, eBarcodeType.EAN13_Advanced
-              Me.DrawBarcode(gObj, prectDraw)
-
-            Case eBarcodeType.QRCODE
-              If Personalization.DynamicContent_QRCode Then
-                Me.DrawQrCode_Dynamic(gObj, New Rectangle(0, 0, Me.Width, Me.Height))
-              Else
-                Me.DrawQrCode_Fixed(gObj, prectDraw)
-              End If
-
-            Case Else
-              If Me.Macro.Trim.Length > 0 Then
-                Me.DrawMacro(gObj, prectDraw, pintAlfa)
-              Else
-                Me.DrawText(gObj, prectDraw, pintAlfa)
-              End If
-          End Select
+          ' The element is drawn at the bitmap's origin, as Draw draws it on a label.
+          Me.Draw(gObj, New Rectangle(0, 0, Me.Width, Me.Height), pattern)
         End With
       End Using
 
