@@ -46,7 +46,7 @@ Public Class ClassConfigurableDisplay
             ' If loading failed, _Document is Nothing and this throws, so no commands are loaded.
             For Each VNode In _Document.ChildNodes
                 Try
-                    VSubnode = CType(VNode, System.Xml.XmlNode)
+                    VSubnode = VNode
                     ' Nodes without a Model attribute throw here and are skipped. The first
                     ' matching model wins.
                     If VSubnode.Attributes("Model").Value = Model Then
@@ -59,7 +59,7 @@ Public Class ClassConfigurableDisplay
             If Not (VModel Is Nothing) Then
                 For Each VNode In VModel.ChildNodes
                     Try
-                        VSubnode = CType(VNode, System.Xml.XmlNode)
+                        VSubnode = VNode
                         If VSubnode.Name.ToUpper = "SHOWDATA" Then
                             Dim VAuxDisplayCommand As New DisplayCommand
                             Try

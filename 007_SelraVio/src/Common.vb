@@ -340,7 +340,7 @@ Public Module Common
             ' After the keyboard closes, sender is added back to parent and brought to front. The
             ' late-bound call needs parent to have a Controls collection.
             If parent IsNot Nothing Then
-                CType(parent, Object).Controls.Add(sender)
+                parent.Controls.Add(sender)
                 CType(sender, Control).BringToFront()
             End If
         End If

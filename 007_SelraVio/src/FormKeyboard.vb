@@ -213,15 +213,15 @@ Public Class FormKeyboard
         Me.m_TargetObject = _target
         Me.m_TargetObject_Parent = m_TargetObject.Parent
         If Control.IsKeyLocked(Keys.CapsLock) Then
-            m_KeybMode = CType(eKeybMode.LETTERS_UPPERCASE, eKeybMode)
+            m_KeybMode = eKeybMode.LETTERS_UPPERCASE
         End If
         If TypeOf _target Is SYTextBox Then
             If Not CType(_target, SYTextBox).ContentType = SYTextBox.enContentType.Text Then
-                m_KeybMode = CType(eKeybMode.DIGITS, eKeybMode)
+                m_KeybMode = eKeybMode.DIGITS
             End If
         ElseIf TypeOf _target Is SYMaskedTextBox Then
             If Not CType(_target, SYMaskedTextBox).ContentType = SYMaskedTextBox.enContentType.Text Then
-                m_KeybMode = CType(eKeybMode.DIGITS, eKeybMode)
+                m_KeybMode = eKeybMode.DIGITS
             End If
 
         End If
