@@ -260,7 +260,6 @@ Imports System.IO
     ''' </summary>
     Public Sub SerializeParser(ByVal _StrFilePath As String)
         Dim xSerialiser As XmlSerializer = Nothing
-        Dim _Director As DirectoryInfo = Nothing
         Dim fs As FileStream = Nothing
         Dim fInfo As FileInfo = Nothing
 
@@ -280,7 +279,6 @@ Imports System.IO
             MsgBox(ex.Message)
         Finally
             xSerialiser = Nothing
-            _Director = Nothing
 
             ' Close is called again here so the stream is released when Serialize throws.
             ' Closing an already closed stream has no effect.

@@ -167,11 +167,9 @@ Public Class ClassScales
         Dim _BaseConfigDirectoryInfo As DirectoryInfo = Nothing
         Dim _FilesInfo() As FileInfo = Nothing
         Dim _FileInfo As FileInfo = Nothing
-        Dim _Form As Form = Nothing
         Dim RetValue As Boolean = Nothing
-        Dim ConfigurationLoaded As Boolean = False
 
-        ConfigurationLoaded = LoadWait() ' visualizza il messaggio di caricamento
+        LoadWait() ' visualizza il messaggio di caricamento
 
         Try
 
@@ -239,11 +237,10 @@ Public Class ClassScales
             _BaseConfigDirectoryInfo = Nothing
             _FilesInfo = Nothing
             _FileInfo = Nothing
-            _Form = Nothing
         End Try
         ' This runs after the outer Try, so the wait form is closed on every path that returns
         ' normally.
-        ConfigurationLoaded = UnLoadWait() ' nasconde il form di caricamento
+        UnLoadWait() ' nasconde il form di caricamento
     End Sub
     ''' <summary>
     ''' Loads one named file under the wait form and returns the scale it added, or Nothing.
@@ -252,13 +249,11 @@ Public Class ClassScales
                              Optional ByVal Connect As Boolean = False) As ClassScale
         Dim ScalesConfigurationPath As String = String.Empty
         Dim _FileInfo As FileInfo = Nothing
-        Dim _Form As Form = Nothing
         Dim RetValue As Boolean = Nothing
-        Dim ConfigurationLoaded As Boolean = False
         Dim _Scale As ClassScale
         _Scale = Nothing
 
-        ConfigurationLoaded = LoadWait() ' visualizza il messaggio di caricamento
+        LoadWait() ' visualizza il messaggio di caricamento
 
         Try
 
@@ -295,9 +290,8 @@ Public Class ClassScales
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             _FileInfo = Nothing
-            _Form = Nothing
         End Try
-        ConfigurationLoaded = UnLoadWait() ' nasconde il form di caricamento
+        UnLoadWait() ' nasconde il form di caricamento
         Return _Scale
     End Function
     '********************************************************************

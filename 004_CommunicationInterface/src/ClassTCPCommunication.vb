@@ -322,7 +322,7 @@ Public Class ClassTCPCommunication
 
                 Dim Msg As Byte() = Enc.GetBytes(_Command)
 
-                Dim BytesSent As Integer = _Socket.Send(Msg)
+                _Socket.Send(Msg)
                 Return True
             Catch ex As Exception
                 Write = False
@@ -392,7 +392,7 @@ Public Class ClassTCPCommunication
                     RaiseEvent GotConnection(Me)
                     RaiseEvent GotReaderConnection(Me)
                 End If
-                Dim BytesSent As Integer = _Socket.Send(data)
+                _Socket.Send(data)
                 Return True
             Catch ex As Exception
                 WriteBytes = False

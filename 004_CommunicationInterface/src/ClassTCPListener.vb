@@ -105,7 +105,6 @@ Public Class ClassTCPListener
         Public Received As String = String.Empty
     End Class
     Private Sub ReceiveCallBack(ByVal InterfaceAsyncResult As IAsyncResult)
-        Dim Disconnect As Boolean = False
         Try
             Dim State = CType(InterfaceAsyncResult.AsyncState, ClientState)
             Dim InterfaceSocket = State.Client
@@ -113,12 +112,10 @@ Public Class ClassTCPListener
             Dim ByteIP As Byte() = CType(InterfaceSocket.RemoteEndPoint, IPEndPoint).Address.GetAddressBytes
             Dim Cnt As Integer = 0
             Dim RemoteAddress As String = ""
-            Dim RemotePort As String = ""
             For Cnt = 0 To ByteIP.Length - 1
                 RemoteAddress &= ByteIP(Cnt).ToString & "."
             Next
             If RemoteAddress.EndsWith(".") Then RemoteAddress = RemoteAddress.Substring(0, RemoteAddress.LastIndexOf("."))
-            RemotePort = CType(InterfaceSocket.RemoteEndPoint, IPEndPoint).Port.ToString
             ' Once over 255 characters, only text from the last suffix onward is kept, or none if there is no suffix.
             If State.Received.Length > 255 Then State.Received = If(State.Received.LastIndexOf(_ReceivingSuffix) < 0, String.Empty, State.Received.Substring(State.Received.LastIndexOf(_ReceivingSuffix)))
             ' Zero bytes means the peer closed. No new receive is posted, so that client gets no
@@ -150,11 +147,9 @@ Public Class ClassTCPListener
         End Try
     End Sub
     Public Sub SendAnswer(ByVal Client As Socket, ByVal Answer As String)
-        Dim dtnow As Date, ActualSendLen As Integer = 0
         ' Empty answers and missing clients send nothing.
         If Answer.Length > 0 And Client IsNot Nothing Then
             Try
-                dtnow = Now
                 ' ASCII encoding turns non-ASCII characters into "?".
                 If Client.Connected Then Client.Send(System.Text.Encoding.ASCII.GetBytes(Answer & _CommandTerminator))
             Catch Ex As Exception

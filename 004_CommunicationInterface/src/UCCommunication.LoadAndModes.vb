@@ -262,8 +262,6 @@ Partial Public Class UCCommunication
 
     Private Sub LoadData()
         Dim ipas As IPAddress = Nothing
-        Dim Ita_Flags As ListViewItem = Nothing
-        Dim flagsAndOffset As Keys
         TableLayoutPanel3.Enabled = False
         RadioButtonCOM.Checked = True
         ComboBoxPorts.Items.Clear()

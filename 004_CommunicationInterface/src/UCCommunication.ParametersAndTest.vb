@@ -563,9 +563,7 @@ End Function
 	''' un risultato positivo/negativo nella sequenza di check dell'endpoint di comunicazione
 	''' </remarks>
 	Private Sub TestCommunication(ByVal Advanced As Boolean)
-		Dim emulaBoxCommand As String = String.Empty
 		Dim emulaBoxResult As String = String.Empty
-		Dim emulaBoxSuffix As String = String.Empty
 
 		Dim add As Integer = -1
 		' Any integer of 0 or more blocks the test; "-1", blank or non-numeric text lets it run.

@@ -45,7 +45,6 @@ Public Class UCIPAddress
 
     Private Sub MaskEdBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MaskEdBox1.KeyUp
 
-        Dim nKeyCode As Integer = e.KeyValue
         Dim vArr() As String
         Dim ii As Integer
         Dim ss As String

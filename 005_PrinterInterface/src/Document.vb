@@ -125,7 +125,6 @@ Public Class Document
         Dim Serializer As XmlSerializer = Nothing
 
         Try
-            Dim XMLValue As String = String.Empty
             Dim sw As New StringWriter()
             Serializer = New XmlSerializer(GetType(Document))
 

@@ -49,17 +49,13 @@ Friend Class SpoolerPrinter
         End Try
     End Sub
     Protected Friend Overridable Sub OnPrintingPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
-        Dim BorderX As Single = ev.MarginBounds.Left
-        Dim BorderY As Single = ev.MarginBounds.Top
         Try
             If Me.Elements IsNot Nothing Then
-                Dim ObjectToPrint As Object = Nothing
                 Try
                     ' Each element is drawn inside its own Try, so one bad element is logged and
                     ' the rest still print. Objects of any type not listed below are skipped
                     ' without a message.
                     For Each obj As Object In Me.Elements
-                        ObjectToPrint = obj
                         Try
                             Select Case True
                                 Case TypeOf obj Is TextElement

@@ -515,7 +515,6 @@ Public Class UcLabelPreview : Inherits UserControl
         ' Carico le Unità di misura
         SetUnitMeasure()
 
-        Dim Macros As List(Of stMacro) = Common.Macros
         _GetStartFileValue = _document.GetXMLValue
     End Sub
     Private Sub ResizePictureBox()

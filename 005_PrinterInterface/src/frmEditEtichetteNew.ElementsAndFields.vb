@@ -391,7 +391,6 @@ Partial Public Class frmEditEtichetteNew
                 ' A Windows barcode is a text element in a 3 of 9 font. If no such font is listed
                 ' in the family combo, the new text keeps its default font.
                 tsbAddText.PerformClick()
-                Dim dt As DataTable = UText1.cmbFamily.DataSource
 
                 For i As Integer = 0 To UText1.cmbFamily.Items.Count - 1
                     If (UText1.cmbFamily.Items(i).ToString.ToUpper = "3 OR 9 BARCODE") Or
@@ -532,12 +531,10 @@ Partial Public Class frmEditEtichetteNew
             End If
             gbSerial.Controls.Clear()
         End If
-        Dim found As Boolean = False
         ' TypeName returns the class name without its namespace, so these strings must match the
         ' class names exactly.
         Select Case TypeName(elemento)
             Case "LabelText"
-                found = True
                 If _ElementUC IsNot Nothing And TypeOf _ElementUC Is ULabelText Then
                     CType(_ElementUC, ULabelText).CaricaDati()
                 Else
@@ -558,7 +555,6 @@ Partial Public Class frmEditEtichetteNew
                     ucText.lblName.Caption = (elemento.GetType().ToString() & "-" & CType(elemento, LabelText).Content).Replace("PrinterInterface.", "")
                 End If
             Case "LabelLine"
-                found = True
                 If _ElementUC IsNot Nothing And TypeOf _ElementUC Is ULabelLine Then
                     CType(_ElementUC, ULabelLine).CaricaDati()
                 Else
@@ -577,7 +573,6 @@ Partial Public Class frmEditEtichetteNew
                     ucLine.lblName.Caption = elemento.GetType().ToString().Replace("PrinterInterface.", "")
                 End If
             Case "LabelBarcode"
-                found = True
                 If _ElementUC IsNot Nothing And TypeOf _ElementUC Is ULabelBarcode Then
                     CType(_ElementUC, ULabelBarcode).CaricaDati()
                 Else
@@ -596,7 +591,6 @@ Partial Public Class frmEditEtichetteNew
                     ucBarcode.lblName.Caption = (elemento.GetType().ToString() & "-" & CType(elemento, LabelBarcode).Content).Replace("PrinterInterface.", "")
                 End If
             Case "LabelImage"
-                found = True
                 If _ElementUC IsNot Nothing And TypeOf _ElementUC Is ULabelImage Then
                     CType(_ElementUC, ULabelImage).CaricaDati()
                 Else
@@ -616,7 +610,6 @@ Partial Public Class frmEditEtichetteNew
                     ucImage.lblName.Caption = (elemento.GetType().ToString() & IIf(CType(elemento, LabelImage).FileName.Trim().Length > 0, "-" & CType(elemento, LabelImage).FileName, "")).Replace("PrinterInterface.", "")
                 End If
             Case "LabelQrcode"
-                found = True
                 If _ElementUC IsNot Nothing And TypeOf _ElementUC Is ULabelQr Then
                     Dim currentQr As ULabelQr = CType(_ElementUC, ULabelQr)
                     currentQr.CaricaDati()

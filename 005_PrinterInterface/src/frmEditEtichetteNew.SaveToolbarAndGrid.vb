@@ -533,7 +533,6 @@ Partial Public Class frmEditEtichetteNew
 
                         ElseIf TypeOf ParentNode Is BoxElement Then
                             Dim ttt As BoxElement = DirectCast(ParentNode, BoxElement)
-                            Dim rrr As New Rectangle(ttt.X, ttt.Y, ttt.Width, ttt.Height)
 
                             If ttt Is Nothing Then Throw New Exception("BoxElement is nothing")
 

@@ -319,13 +319,8 @@ Public Class FormAnagBase
     End Sub
 
     Private Sub ApplyTxtFilter()
-        ' Legge il nome della prima colonna
         If dvDati Is Nothing OrElse dvDati.Table.Columns.Count = 0 Then Exit Sub
         ' applica il filtro sulle colonne selezionate
-        Dim FieldName As String
-        If dvDati.Table.Columns.Count > 0 Then
-            FieldName = dvDati.Table.Columns(0).ColumnName
-        End If
 
         If txtSearch.Text = "" Then
             _RowFilter = ""

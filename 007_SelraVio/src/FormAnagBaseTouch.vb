@@ -236,7 +236,6 @@ Public Class FormAnagBaseTouch
     Private Sub ApplyTxtFilter()
         If dvDati Is Nothing Then Exit Sub
         If dvDati.Table.Columns.Count = 0 Then Exit Sub
-        Dim ColonnaTxt As String = dvDati.Table.Columns.Item(0).ColumnName
 
         If txtSearch.Text = "" Then
             _RowFilter = ""

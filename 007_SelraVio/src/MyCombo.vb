@@ -84,7 +84,6 @@ Public Class MyCombo
         ' And binds tighter than Or, so this reads Fill Or (Top And Bottom anchored). The
         ' height changes by the parent's change, e.g. parent 100 to 130 adds 30.
         If Me.Parent IsNot Nothing AndAlso (Me.Dock = DockStyle.Fill Or (Me.Anchor And AnchorStyles.Top) <> 0 And (Me.Anchor And AnchorStyles.Bottom) <> 0) Then
-            Dim Delta As Integer = Me.Parent.Height - PrevParentHeight
             Me.Height += (Me.Parent.Height - PrevParentHeight)
             ' Move the baseline so the next resize applies only its own delta.
             PrevParentHeight = Me.Parent.Height

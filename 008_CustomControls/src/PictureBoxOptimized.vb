@@ -32,7 +32,6 @@ Partial Public Class PictureBoxOptimized
                 value = 0
             End If
 
-            Dim changed As Boolean = (_opacity <> value)
             _opacity = value
 
             MyBase.Invalidate()

@@ -215,7 +215,6 @@ Public Module Common
 
     Public Function SplitString(value As String, pattern As String) As String()
         Dim output As New List(Of String)
-        Dim tmp As String = String.Empty
 
         If pattern.Trim.Length > 0 AndAlso value.Contains(pattern) Then
             ' The pattern is matched literally, as in the Contains test.

@@ -116,10 +116,8 @@ Public Class DialogTextEditor
         ' If Selected is empty or not listed, nothing is selected and the element keeps its
         ' current FontFamily.
         If ddlFont.Items.Count > 0 Then
-            Dim bFound As Boolean = False
             For Each oItem As String In ddlFont.Items
                 If oItem = Selected Then
-                    bFound = True
                     ddlFont.SelectedIndex = ddlFont.Items.IndexOf(oItem)
                     Exit For
                 End If

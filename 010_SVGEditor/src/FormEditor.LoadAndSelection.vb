@@ -411,7 +411,6 @@ Partial Public Class FormEditor
 
                 If isIntoRectangle(rect, getRectangleZoom(element)) Then
                     If TypeOf element Is ImageElement Then
-                        Dim intersect As Rectangle = Rectangle.Intersect(rect, getRectangleZoom(element))
                         ' An image is skipped when isAlphaRegion returns True for the selection
                         ' rectangle, so the scan goes on to the elements below it.
                         If Not TryCast(element, ImageElement).isAlphaRegion(rect) Then

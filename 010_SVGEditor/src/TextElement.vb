@@ -358,7 +358,6 @@ Public Class TextElement
 
   Private Function getTransform_SVG() As String
     Dim pstrTransform As String = String.Empty
-    Dim rotate As Integer = 0
     Dim TranslateX As Integer = 0
     Dim TranslateY As Integer = 0
 
@@ -389,7 +388,6 @@ Public Class TextElement
         TranslateX += SvgEncoder.EncodeDecimal(Me._FontSize)
     End Select
 
-    rotate = Me.Rotation.ToString.Replace("Rotate_", "")
 
 
     Return pstrTransform
