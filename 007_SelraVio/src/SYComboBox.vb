@@ -266,17 +266,17 @@ Public Class SYComboBox
     Private Sub UCombo_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' Clamps the height to 20..300 and the width to at least 22. Setting a size here raises
         ' Resize again, but clamped values pass every check, so it settles after one extra pass.
-        If Height >= 300 Then
-            Height = 300
+        If Height >= MAX_COMBOHEIGHT Then
+            Height = MAX_COMBOHEIGHT
         End If
-        If Height <= 20 Then
-            Height = 20
+        If Height <= MIN_COMBOHEIGHT Then
+            Height = MIN_COMBOHEIGHT
         End If
         If Width >= Int32.MaxValue Then
             Width = Int32.MaxValue
         End If
-        If Width <= 22 Then
-            Width = 22
+        If Width <= MIN_COMBOWIDTH Then
+            Width = MIN_COMBOWIDTH
         End If
         Invalidate()
     End Sub
