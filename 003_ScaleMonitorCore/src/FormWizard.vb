@@ -141,28 +141,28 @@ Partial Public Class FormWizard
 
         Try
         p.Connect("")
-        Dim chhh As String = String.Empty
+        Dim reply As String = String.Empty
         ' The RS-485 address is passed to TestaPorta only when the box is checked and the address
         ' is non-empty; otherwise an empty prefix is used.
         If chk485.Checked And Not String.IsNullOrEmpty(txt485.Text) Then
-            chhh = TestaPorta(p, txt485.Text)
+            reply = TestaPorta(p, txt485.Text)
         Else
-            chhh = TestaPorta(p, "")
+            reply = TestaPorta(p, "")
         End If
         ' The identification reply must split into exactly three comma-separated fields. Anything
         ' else goes to ___NONTROVATA, including an empty reply, since Split then gives one field.
-        Dim str() As String = chhh.Split(",")
+        Dim str() As String = reply.Split(",")
         If str.Length = 3 Then
             If str.Length >= 3 Then
                 ' The first field must end with "VER", and the other two must be non-empty. The
                 ' trimmed third field becomes the scale type, which also names the driver file. If
                 ' any of these checks fails, the code jumps to ___FINE with no message.
-                If Not String.IsNullOrEmpty(chhh) And str(0).EndsWith("VER") Then
+                If Not String.IsNullOrEmpty(reply) And str(0).EndsWith("VER") Then
                     If str(1) <> "" And str(2) <> "" Then
                         Me.Cursor = Cursors.Default
 
                         _tipoBilancia = str(2).Trim
-                        chhh = String.Empty
+                        reply = String.Empty
                         ' RALL is sent only on a connected port. When RS-485 is checked, the
                         ' address is put in front of the command.
                         If p.CommunicationStatus = ClassScale.CommunicationStatus.Connected Then
@@ -175,21 +175,21 @@ Partial Public Class FormWizard
                             ' reads are concatenated.
                             For i = 1 To 4
                                 System.Threading.Thread.Sleep(100)
-                                chhh = chhh & p.Read()
-                                If chhh.EndsWith(vbCrLf) Then
+                                reply = reply & p.Read()
+                                If reply.EndsWith(vbCrLf) Then
                                     Exit For
                                 End If
                             Next
-                            If Not String.IsNullOrEmpty(chhh) Then
-                                If chhh.EndsWith(vbCrLf) Then
+                            If Not String.IsNullOrEmpty(reply) Then
+                                If reply.EndsWith(vbCrLf) Then
                                     ' The trailing CRLF is dropped so the length compared below
                                     ' counts only the payload.
-                                    chhh = chhh.Substring(0, chhh.Length - 2)
+                                    reply = reply.Substring(0, reply.Length - 2)
                                 End If
-                                If chk485.Checked AndAlso chhh.Length >= 2 Then
+                                If chk485.Checked AndAlso reply.Length >= 2 Then
                                     ' With RS-485 the first two characters are also removed before
                                     ' the length check.
-                                    chhh = chhh.Substring(2)
+                                    reply = reply.Substring(2)
                                 End If
                                 Dim ok As Boolean = False
                                 If ControllaParser() = True Then
@@ -197,7 +197,7 @@ Partial Public Class FormWizard
                                     ' The driver fits only when the RALL reply length equals the
                                     ' first command's CommandLenght in "<type>.xml". For example,
                                     ' type "ABC" loads "ABC.xml".
-                                    If chhh.Length = Parser.CommandsList(0).CommandLenght Then
+                                    If reply.Length = Parser.CommandsList(0).CommandLenght Then
                                         ok = True
                                         Label14.Image = My.Resources.finish
                                         Label14.Text = MultiLanguage("0320", "Bilancia Trovata") & " : " & _tipoBilancia

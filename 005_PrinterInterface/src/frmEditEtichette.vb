@@ -90,12 +90,12 @@ Public Class frmEditEtichette
         If SelectedItem Is Nothing Then
             If _Label IsNot Nothing Then lblNomeEtichetta.Text = _Label.Name
         Else
-            Dim Pippo As Byte() = New Byte() {}
+            Dim labelContent As Byte() = New Byte() {}
             ' A DBNull content becomes an empty array before it reaches the preview.
             If Not IsDBNull(SelectedItem.DataBoundItem("ETI_CONTENUTO")) Then
-                Pippo = CType(SelectedItem.DataBoundItem("ETI_CONTENUTO"), Byte())
+                labelContent = CType(SelectedItem.DataBoundItem("ETI_CONTENUTO"), Byte())
             End If
-            UcLabelPreview1.SetLabel(Pippo)
+            UcLabelPreview1.SetLabel(labelContent)
 
             If _Label IsNot Nothing Then lblNomeEtichetta.Text = _Label.Name
 

@@ -516,44 +516,44 @@ Partial Public Class frmEditEtichetteNew
 
                         If TypeOf ParentNode Is TextElement Then
 
-                            Dim ttt As TextElement = DirectCast(ParentNode, TextElement)
+                            Dim element As TextElement = DirectCast(ParentNode, TextElement)
 
-                            If ttt Is Nothing Then Throw New Exception("TextElement is nothing")
+                            If element Is Nothing Then Throw New Exception("TextElement is nothing")
 
                             node = New Windows.Forms.TreeNode(String.Concat("TextElement [ ", DirectCast(ParentNode, TextElement).Text, " ]"))
-                            node.Tag = ttt
+                            node.Tag = element
 
                         ElseIf TypeOf ParentNode Is LineElement Then
-                            Dim ttt As LineElement = DirectCast(ParentNode, LineElement)
+                            Dim element As LineElement = DirectCast(ParentNode, LineElement)
 
-                            If ttt Is Nothing Then Throw New Exception("LineElement is nothing")
+                            If element Is Nothing Then Throw New Exception("LineElement is nothing")
 
                             node = New Windows.Forms.TreeNode("LineElement")
-                            node.Tag = ttt
+                            node.Tag = element
 
                         ElseIf TypeOf ParentNode Is BoxElement Then
-                            Dim ttt As BoxElement = DirectCast(ParentNode, BoxElement)
+                            Dim element As BoxElement = DirectCast(ParentNode, BoxElement)
 
-                            If ttt Is Nothing Then Throw New Exception("BoxElement is nothing")
+                            If element Is Nothing Then Throw New Exception("BoxElement is nothing")
 
                             node = New Windows.Forms.TreeNode("BoxElement")
-                            node.Tag = ttt
+                            node.Tag = element
 
                         ElseIf TypeOf ParentNode Is ImageElement Then
-                            Dim ttt As ImageElement = DirectCast(ParentNode, ImageElement)
+                            Dim element As ImageElement = DirectCast(ParentNode, ImageElement)
 
-                            If ttt Is Nothing Then Throw New Exception("ImageElement is nothing")
+                            If element Is Nothing Then Throw New Exception("ImageElement is nothing")
 
                             node = New Windows.Forms.TreeNode("ImageElement")
-                            node.Tag = ttt
+                            node.Tag = element
 
                         ElseIf TypeOf ParentNode Is QRCodeElement Then
-                            Dim ttt As QRCodeElement = DirectCast(ParentNode, QRCodeElement)
+                            Dim element As QRCodeElement = DirectCast(ParentNode, QRCodeElement)
 
-                            If ttt Is Nothing Then Throw New Exception("QrCodeElement is nothing")
+                            If element Is Nothing Then Throw New Exception("QrCodeElement is nothing")
 
                             node = New Windows.Forms.TreeNode("QrCodeElement")
-                            node.Tag = ttt
+                            node.Tag = element
                         End If
                     Catch ex As Exception
                         node = Nothing
