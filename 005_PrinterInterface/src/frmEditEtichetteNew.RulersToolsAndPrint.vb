@@ -3,8 +3,6 @@ Imports System.Xml.Serialization
 Imports BenchmarkLibrary.Entities
 Imports DataManager
 
-Imports Modular.Print.printing
-
 
 Partial Public Class frmEditEtichetteNew
     Inherits System.Windows.Forms.Form
