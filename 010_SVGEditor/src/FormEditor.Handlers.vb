@@ -366,7 +366,7 @@ Partial Public Class FormEditor
     Private Sub imgPreview_Paint(sender As Object, e As PaintEventArgs) Handles imgPreview.Paint
         If _svg Is Nothing OrElse _preview Is Nothing Then Return
         Dim g As Graphics = e.Graphics
-        Dim zoom As Single = CSng(ZoomFactory)
+        Dim zoom As Single = CSng(ZoomFactor)
         g.DrawImage(_preview, 0, 0, imgPreview.Width, imgPreview.Height)
         If _showGrid Then
             Dim stepMm As Integer = 5
@@ -421,7 +421,7 @@ Partial Public Class FormEditor
             ' A line's end points are its resize handles.
             If _actionType = eActionType.Resize AndAlso _selectedElements.Count = 1 AndAlso TypeOf _selectedElements(0) Is LineElement Then
                 Dim line As LineElement = DirectCast(_selectedElements(0), LineElement)
-                Dim zoom As Decimal = ZoomFactory
+                Dim zoom As Decimal = ZoomFactor
                 Dim p1 As New Point(CInt(line.X * zoom), CInt(line.Y * zoom))
                 Dim p2 As New Point(CInt(line.X2 * zoom), CInt(line.Y2 * zoom))
                 _resizeMode = If(Distance(e.Location, p1) <= Distance(e.Location, p2), eResizeMode.Line_Point_1, eResizeMode.Line_Point_2)
@@ -435,19 +435,19 @@ Partial Public Class FormEditor
 
     Private Sub imgPreview_MouseMove(sender As Object, e As MouseEventArgs) Handles imgPreview.MouseMove
         If _svg Is Nothing Then Return
-        lblMouse.Text = String.Format("{0:0.0} x {1:0.0} mm", Common.Convert_PixelMillimeter(e.X / ZoomFactory), Common.Convert_PixelMillimeter(e.Y / ZoomFactory))
+        lblMouse.Text = String.Format("{0:0.0} x {1:0.0} mm", Common.Convert_PixelMillimeter(e.X / ZoomFactor), Common.Convert_PixelMillimeter(e.Y / ZoomFactor))
         If Not _mouseDown Then
             ManageCursor(e.Location)
             Return
         End If
         Select Case _actionType
             Case eActionType.Move
-                Dim dx As Integer = CInt((e.X - _mouseMovePosition.X) / ZoomFactory)
-                Dim dy As Integer = CInt((e.Y - _mouseMovePosition.Y) / ZoomFactory)
+                Dim dx As Integer = CInt((e.X - _mouseMovePosition.X) / ZoomFactor)
+                Dim dy As Integer = CInt((e.Y - _mouseMovePosition.Y) / ZoomFactor)
                 If dx <> 0 OrElse dy <> 0 Then
                     MoveElements(_selectedElements, eMoveDirection.Right, dx)
                     MoveElements(_selectedElements, eMoveDirection.Down, dy)
-                    _mouseMovePosition = New Point(_mouseMovePosition.X + CInt(dx * ZoomFactory), _mouseMovePosition.Y + CInt(dy * ZoomFactory))
+                    _mouseMovePosition = New Point(_mouseMovePosition.X + CInt(dx * ZoomFactor), _mouseMovePosition.Y + CInt(dy * ZoomFactor))
                     RefreshSVG()
                 End If
             Case eActionType.Resize
@@ -477,7 +477,7 @@ Partial Public Class FormEditor
         _mouseDown = False
         Select Case _actionType
             Case eActionType.Creation
-                Dim zoom As Decimal = ZoomFactory
+                Dim zoom As Decimal = ZoomFactor
                 Dim x As Integer = CInt(Math.Min(e.X, _mouseDownPosition.X) / zoom)
                 Dim y As Integer = CInt(Math.Min(e.Y, _mouseDownPosition.Y) / zoom)
                 Dim w As Integer = Math.Max(CInt(Math.Abs(e.X - _mouseDownPosition.X) / zoom), 10)
@@ -625,7 +625,7 @@ Partial Public Class FormEditor
         Dim macro As Macros.Macro = Macros.MacroManager.SearchMacro(CStr(e.Data.GetData(GetType(String))))
         If macro Is Nothing Then Return
         Dim pt As Point = imgPreview.PointToClient(New Point(e.X, e.Y))
-        Insert_MACRO(macro, CInt(pt.X / ZoomFactory), CInt(pt.Y / ZoomFactory))
+        Insert_MACRO(macro, CInt(pt.X / ZoomFactor), CInt(pt.Y / ZoomFactor))
         RefreshSVG()
     End Sub
 

@@ -262,8 +262,8 @@ Partial Public Class FormEditor
                 _svg.DrawBanner(g)
             End Using
 
-            Me.imgPreview.Width = _svg.Width * ZoomFactory
-            Me.imgPreview.Height = _svg.Height * ZoomFactory
+            Me.imgPreview.Width = _svg.Width * ZoomFactor
+            Me.imgPreview.Height = _svg.Height * ZoomFactor
             Me.lblSize.Text = String.Format("{0}x{1} px", _svg.Width, _svg.Height)
 
             Select Case _svg.Colors
@@ -301,7 +301,7 @@ Partial Public Class FormEditor
                 ' lines can still be clicked. For example, X=10 at zoom 2 gives a box starting at
                 ' 18 that is 4 pixels wider. The loop keeps the last match, which is the topmost
                 ' element, and background elements are never returned.
-                Dim rect As Rectangle = New Rectangle((element.getRectangle.X * ZoomFactory) - 2, (element.getRectangle.Y * ZoomFactory) - 2, (element.getRectangle.Width * ZoomFactory) + 4, (element.getRectangle.Height * ZoomFactory) + 4)
+                Dim rect As Rectangle = New Rectangle((element.getRectangle.X * ZoomFactor) - 2, (element.getRectangle.Y * ZoomFactor) - 2, (element.getRectangle.Width * ZoomFactor) + 4, (element.getRectangle.Height * ZoomFactor) + 4)
                 If Not isBackgroundElement(element) AndAlso rect.Contains(mousePosition) Then
                     r = element
                 End If

@@ -269,10 +269,10 @@ Partial Public Class FormEditor
 
                 If element Is Nothing Then Continue For
 
-                ' Element bounds are in document units; multiplying by ZoomFactory brings them
+                ' Element bounds are in document units; multiplying by ZoomFactor brings them
                 ' to the mouse's screen pixels, e.g. X 10 at zoom 1.5 becomes 15.
-                Dim el As Rectangle = New Rectangle(Convert.ToInt32(element.getRectangle.X * ZoomFactory), Convert.ToInt32(element.getRectangle.Y * ZoomFactory),
-                                                      Convert.ToInt32(element.getRectangle.Width * ZoomFactory), Convert.ToInt32(element.getRectangle.Height * ZoomFactory))
+                Dim el As Rectangle = New Rectangle(Convert.ToInt32(element.getRectangle.X * ZoomFactor), Convert.ToInt32(element.getRectangle.Y * ZoomFactor),
+                                                      Convert.ToInt32(element.getRectangle.Width * ZoomFactor), Convert.ToInt32(element.getRectangle.Height * ZoomFactor))
 
                 ' Edges get a 2-pixel tolerance on each side, measured in screen pixels after
                 ' zoom, so the grab band is 5 pixels wide at any zoom.
@@ -397,8 +397,8 @@ Partial Public Class FormEditor
 
                     Dim line As LineElement = CType(element, LineElement)
 
-                    Dim check1 As New Rectangle(Convert.ToInt32(line.X * ZoomFactory - 2), Convert.ToInt32(line.Y * ZoomFactory - 2), 4, 4)
-                    Dim check2 As New Rectangle(Convert.ToInt32(line.X2 * ZoomFactory - 2), Convert.ToInt32(line.Y2 * ZoomFactory - 2), 4, 4)
+                    Dim check1 As New Rectangle(Convert.ToInt32(line.X * ZoomFactor - 2), Convert.ToInt32(line.Y * ZoomFactor - 2), 4, 4)
+                    Dim check2 As New Rectangle(Convert.ToInt32(line.X2 * ZoomFactor - 2), Convert.ToInt32(line.Y2 * ZoomFactor - 2), 4, 4)
 
                     If check1.Contains(mouse) Then
 
@@ -447,7 +447,7 @@ Partial Public Class FormEditor
 
         ' The mouse position arrives in screen pixels and is converted to document units,
         ' rounding to even: at zoom 2, pixel 5 maps to 2.
-        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactory), Convert.ToInt32(mouse.Y / ZoomFactory))
+        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactor), Convert.ToInt32(mouse.Y / ZoomFactor))
 
 
         If element IsNot Nothing Then
@@ -537,7 +537,7 @@ Partial Public Class FormEditor
     ''' <remarks></remarks>
     Private Sub ResizeRIGHT(ByRef element As SvgElement, ByVal mouse As Point)
 
-        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactory), Convert.ToInt32(mouse.Y / ZoomFactory))
+        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactor), Convert.ToInt32(mouse.Y / ZoomFactor))
 
 
         If element IsNot Nothing Then
@@ -619,7 +619,7 @@ Partial Public Class FormEditor
     ''' <remarks></remarks>
     Private Sub ResizeUP(ByRef element As SvgElement, ByVal mouse As Point)
 
-        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactory), Convert.ToInt32(mouse.Y / ZoomFactory))
+        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactor), Convert.ToInt32(mouse.Y / ZoomFactor))
 
         If element IsNot Nothing Then
 
@@ -706,7 +706,7 @@ Partial Public Class FormEditor
     ''' <remarks></remarks>
     Private Sub ResizeDOWN(ByRef element As SvgElement, ByVal mouse As Point)
 
-        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactory), Convert.ToInt32(mouse.Y / ZoomFactory))
+        mouse = New Point(Convert.ToInt32(mouse.X / ZoomFactor), Convert.ToInt32(mouse.Y / ZoomFactor))
 
 
         If element IsNot Nothing Then
@@ -790,13 +790,13 @@ Partial Public Class FormEditor
 
                 Case eResizeMode.Line_Point_1
 
-                    element.X = Convert.ToInt32(mouse.X / ZoomFactory)
-                    element.Y = Convert.ToInt32(mouse.Y / ZoomFactory)
+                    element.X = Convert.ToInt32(mouse.X / ZoomFactor)
+                    element.Y = Convert.ToInt32(mouse.Y / ZoomFactor)
 
                 Case eResizeMode.Line_Point_2
 
-                    element.X2 = Convert.ToInt32(mouse.X / ZoomFactory)
-                    element.Y2 = Convert.ToInt32(mouse.Y / ZoomFactory)
+                    element.X2 = Convert.ToInt32(mouse.X / ZoomFactor)
+                    element.Y2 = Convert.ToInt32(mouse.Y / ZoomFactor)
 
             End Select
 

@@ -16,7 +16,7 @@ Partial Public Class FormEditor
                 If _el IsNot Nothing Then
                     ' Element rectangles are stored unzoomed. Scaling here puts them in the same
                     ' pixel space as the mouse.
-                    Dim rect As Rectangle = New Rectangle(_el.getRectangle.X * ZoomFactory, _el.getRectangle.Y * ZoomFactory, _el.getRectangle.Width * ZoomFactory, _el.getRectangle.Height * ZoomFactory)
+                    Dim rect As Rectangle = New Rectangle(_el.getRectangle.X * ZoomFactor, _el.getRectangle.Y * ZoomFactor, _el.getRectangle.Width * ZoomFactor, _el.getRectangle.Height * ZoomFactor)
 
                     ' The band two pixels either side of each edge is the grab zone for the
                     ' handles. Top-left and bottom-right corners get SizeNWSE, top-right and
@@ -90,8 +90,8 @@ Partial Public Class FormEditor
                             ' Hand marks an endpoint drag. Anywhere else inside the bounds, any
                             ' resize cursor becomes SizeAll, because a line is moved rather than
                             ' resized by its box edges.
-                            Dim rect1 As Rectangle = New Rectangle(el.X * ZoomFactory - 2, el.Y * ZoomFactory - 2, 4, 4)
-                            Dim rect2 As Rectangle = New Rectangle(el.X2 * ZoomFactory - 2, el.Y2 * ZoomFactory - 2, 4, 4)
+                            Dim rect1 As Rectangle = New Rectangle(el.X * ZoomFactor - 2, el.Y * ZoomFactor - 2, 4, 4)
+                            Dim rect2 As Rectangle = New Rectangle(el.X2 * ZoomFactor - 2, el.Y2 * ZoomFactor - 2, 4, 4)
 
                             If rect1.Contains(mouse) OrElse rect2.Contains(mouse) Then
                                 newCursor = Cursors.Hand
@@ -408,7 +408,7 @@ Partial Public Class FormEditor
     ''' <summary>
     ''' Width and Height are reduced by one before scaling, so Right and Bottom land on the
     ''' element's last pixel rather than one past it. The alignment guides compare these edges. With
-    ''' ZoomFactory 2, X 5 and Width 10 give X 10, Width 18 and Right 28. The Rectangle overload
+    ''' ZoomFactor 2, X 5 and Width 10 give X 10, Width 18 and Right 28. The Rectangle overload
     ''' below does not subtract one, so the two overloads are not interchangeable.
     ''' </summary>
     Private Function getRectangleZoom(ByRef element As SvgElement) As Rectangle
@@ -416,7 +416,7 @@ Partial Public Class FormEditor
 
         ' If scaling throws, the unscaled rectangle is returned unchanged.
         Try
-            value = New Rectangle(value.X * ZoomFactory, value.Y * ZoomFactory, (value.Width - 1) * ZoomFactory, (value.Height - 1) * ZoomFactory)
+            value = New Rectangle(value.X * ZoomFactor, value.Y * ZoomFactor, (value.Width - 1) * ZoomFactor, (value.Height - 1) * ZoomFactor)
         Catch ex As Exception
         End Try
 
@@ -427,7 +427,7 @@ Partial Public Class FormEditor
         Dim value As Rectangle = rect
 
         Try
-            value = New Rectangle(rect.X * ZoomFactory, rect.Y * ZoomFactory, rect.Width * ZoomFactory, rect.Height * ZoomFactory)
+            value = New Rectangle(rect.X * ZoomFactor, rect.Y * ZoomFactor, rect.Width * ZoomFactor, rect.Height * ZoomFactor)
         Catch ex As Exception
         End Try
 
@@ -576,7 +576,7 @@ Partial Public Class FormEditor
         ' One tick is drawn every 5 mm, scaled by zoom. Ticks alternate long and short, starting
         ' long at 0, so labelled long ticks fall on 10, 20, 30 mm and short ticks on 5, 15, 25. y
         ' is an integer, so the step must round to at least one pixel or the loop never ends.
-        Dim stepHeight As Decimal = Convert_MillimeterPixel(5) * ZoomFactory
+        Dim stepHeight As Decimal = Convert_MillimeterPixel(5) * ZoomFactor
         Dim y As Int32
         Dim u As Int32
         Dim o As Boolean
@@ -618,7 +618,7 @@ Partial Public Class FormEditor
     Private Sub imgRulesHorizontal_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles imgRulesHorizontal.Paint
         Dim g As Graphics = e.Graphics
 
-        Dim stepWidth As Decimal = Convert_MillimeterPixel(5) * ZoomFactory
+        Dim stepWidth As Decimal = Convert_MillimeterPixel(5) * ZoomFactor
         Dim x As Int32
         Dim u As Int32
         Dim o As Boolean

@@ -37,7 +37,7 @@ Partial Public Class FormEditor
   ''' Turns the zoom combo text into a multiplier: "150" gives 1.5, "75" gives 0.75, and blank text
   ''' gives 1.
   ''' </summary>
-  Private ReadOnly Property ZoomFactory As Decimal
+  Private ReadOnly Property ZoomFactor As Decimal
     Get
       Dim factor As Decimal
       If ddlZoom.Text.Trim.Length > 0 Then
