@@ -508,15 +508,15 @@ Public Class ULabelPreview
 
 
         If BarCodeDaDisegnare.Count > 0 Then
-            Dim mod1 As Boolean = True
-            While mod1
-                mod1 = False
-                For i11 As Integer = 0 To BarCodeDaDisegnare.Count - 2
-                    If BarCodeDaDisegnare(i11 + 1).Scala < BarCodeDaDisegnare(i11).Scala Then
-                        Dim exp As DrawingBarcode = BarCodeDaDisegnare(i11)
-                        BarCodeDaDisegnare(i11) = BarCodeDaDisegnare(i11 + 1)
-                        BarCodeDaDisegnare(i11 + 1) = exp
-                        mod1 = True
+            Dim swapped As Boolean = True
+            While swapped
+                swapped = False
+                For i As Integer = 0 To BarCodeDaDisegnare.Count - 2
+                    If BarCodeDaDisegnare(i + 1).Scala < BarCodeDaDisegnare(i).Scala Then
+                        Dim first As DrawingBarcode = BarCodeDaDisegnare(i)
+                        BarCodeDaDisegnare(i) = BarCodeDaDisegnare(i + 1)
+                        BarCodeDaDisegnare(i + 1) = first
+                        swapped = True
                     End If
                 Next
             End While
