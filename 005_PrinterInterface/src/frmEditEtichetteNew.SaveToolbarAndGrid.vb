@@ -520,7 +520,7 @@ Partial Public Class frmEditEtichetteNew
 
                             If element Is Nothing Then Throw New Exception("TextElement is nothing")
 
-                            node = New Windows.Forms.TreeNode(String.Concat("TextElement [ ", DirectCast(ParentNode, TextElement).Text, " ]"))
+                            node = New Windows.Forms.TreeNode(String.Concat("TextElement [ ", element.Text, " ]"))
                             node.Tag = element
 
                         ElseIf TypeOf ParentNode Is LineElement Then
