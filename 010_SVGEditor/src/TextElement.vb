@@ -388,8 +388,6 @@ Public Class TextElement
         TranslateX += SvgEncoder.EncodeDecimal(Me._FontSize)
     End Select
 
-
-
     Return pstrTransform
   End Function
 
