@@ -576,7 +576,7 @@ Imports System.IO
                                 Index += 1
                             Next
                             '----------------------- Chiamata annidata con if inline
-                            If Not _IsTouchScreen Then ParserStructureError = Not DisplayWeight()
+                            If Not _IsTouchScreen Then ParserStructureError = ParserStructureError Or Not DisplayWeight()
                             If (_IsTouchScreen) Then ParserStructureError = False
                         Else
                             ' With an empty parameter list the display is not updated and the

@@ -449,6 +449,8 @@ Public Class ClassTCPCommunication
             _DontDisconnect = True
             reason = String.Empty
             Connect(reason)
+            ' A reconnect that succeeds leaves the flag set, so it is cleared here as well.
+            _DontDisconnect = False
         Catch ex As Exception
             RaiseEvent GotDisconnection(Me)
             RaiseEvent GotReaderDisconnection(Me)

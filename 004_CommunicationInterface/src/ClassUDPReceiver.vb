@@ -137,6 +137,12 @@ Public Class ClassUDPReceiver
             End If
             If _StopReceiveFlag Then
                 _DisconnectionEx = ex
+            Else
+                ' Without a stop the clients are closed, which tells them and detaches this
+                ' receiver, so a new Connect listens again.
+                For Each c As ClassUDPCommunication In Clients.ToArray()
+                    c.Close(ex.Message)
+                Next
             End If
         End Try
     End Sub

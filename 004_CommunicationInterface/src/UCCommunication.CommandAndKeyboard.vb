@@ -160,8 +160,8 @@ Partial Public Class UCCommunication
         If Data.Split(Terminator).Length >= 2 Then
             Data = Data.Split(Terminator)(Data.Split(Terminator).Length - 2)
         End If
-        ' With no 485 address (-1) the command settings are not changed.
-        If TextBox485.Text = -1 Then
+        ' With no 485 address (blank or -1) the command settings are not changed.
+        If Not is485() Then
             Exit Sub
         End If
         Try

@@ -106,6 +106,45 @@ Public Class ScaleTests
     End Sub
 
     <Fact>
+    Public Sub TcpLink_AfterAReconnect_StillReportsAFailedConnect()
+        Dim device As New TcpListener(Net.IPAddress.Loopback, 0)
+        device.Start()
+        Dim link As New ClassTCPCommunication("127.0.0.1", CType(device.LocalEndpoint, Net.IPEndPoint).Port.ToString(), False, "", "")
+        Dim errors As New List(Of String)
+        AddHandler link.GotConnectionError, Sub(s, message) errors.Add(message)
+        Dim reason As String = ""
+        Assert.True(link.Connect(reason))
+        link.TryReconnect()
+        Assert.Empty(errors)
+        device.Stop()
+        Assert.False(link.Connect(reason))
+        Assert.Single(errors)
+    End Sub
+
+    <Fact>
+    Public Sub CommandProbe_WithTheAddressBoxBlank_LeavesTheCommandAsNoAddressDoes()
+        Dim port As Integer = StandIn.FreePort()
+        Using device As New StandIn("ScaleStandIn", "--tcp " & port & " --udp 0 --weight 12.5"), form As New Form(), panel As New UCCommunication(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"), "Bench.xml"))
+            form.Controls.Add(panel)
+            form.Show()
+            Dim scale As ClassScale = TcpScale(port)
+            scale.CommandTerminator = vbCrLf
+            scale.ReceivingSuffix = vbCrLf
+            panel.Scale = scale
+            Dim command As TextBox = Find(Of TextBox)(panel, "TextBoxCommunicationCommand")
+            command.Text = "W"
+            Find(Of TextBox)(panel, "TextBox485").Text = ""
+            panel.ForceDefaultCommand()
+            Assert.Equal("W", command.Text)
+            ' An address gets the reply's command and length.
+            Find(Of TextBox)(panel, "TextBox485").Text = "01"
+            panel.ForceDefaultCommand()
+            Assert.Equal("RALL", command.Text)
+            Assert.Equal(17D, Find(Of NumericUpDown)(panel, "NumericUpDownCommandLenght").Value)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SocketApiServer_AnswersClientsWithTheLastReading()
         Dim port As Integer = StandIn.FreePort()
         Using device As New StandIn("ScaleStandIn", "--tcp " & port & " --udp 0 --weight 3")
@@ -178,6 +217,20 @@ Public Class ScaleTests
         Assert.Equal("Unstable", command.GetParameter("STATUS").GetDefaultValueByValue("US").Name)
         Assert.Null(command.GetParameter("NOSUCH"))
         Assert.Null(parser.GetCommand("RALL", 18))
+        ' A parameter the model leaves out (start -1) stays a structure error when the display
+        ' text is built from the others.
+        Dim file As String = Path.GetTempFileName()
+        IO.File.WriteAllText(file, "<Display><Scale Model=""DEMO""><SHOWDATA Command=""RALL"" Lenght=""17""><VALUE>WEIGHT</VALUE></SHOWDATA></Scale></Display>")
+        Dim display As New ClassConfigurableDisplay(file)
+        display.Initialize("DEMO")
+        Dim lacking As New ClassParser.ClassCommand("RALL", 17)
+        lacking.ParametersList.Add(New ClassParser.ClassParameter("WEIGHT", 6, 9))
+        lacking.ParametersList.Add(New ClassParser.ClassParameter("TARE", -1, 0))
+        GetType(ClassParser.ClassCommand).GetField("_Display", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(lacking, display)
+        lacking.ParseAnswer("ST,GS,+0012.345kg", structureError, "DEMO")
+        Assert.Equal("+0012.345", lacking.DisplayValue)
+        Assert.True(structureError)
+        IO.File.Delete(file)
     End Sub
 
     <Fact>
