@@ -651,7 +651,7 @@ Public Class ClassEtichetta
         If FullText.Length < 1 Then Return FullText
 
         'matches of the Macroname in the string
-        Dim matches As MatchCollection = Regex.Matches(FullText, "(" & Macro.Name.Replace("]", "").Replace("[", "\[") & "[^\]]*\])")
+        Dim matches As MatchCollection = Regex.Matches(FullText, "(" & Regex.Escape(Macro.Name.Replace("]", "")) & "[^\]]*\])")
 
         ' The pattern is the name without its "]" followed by anything up to the next "]". So
         ' "[Lotto]" matches both "[Lotto]" and "[Lotto;10;dx;0]".
@@ -740,11 +740,11 @@ Public Class ClassEtichetta
                         Dim trans As Decimal = 0
                         ' Text that does not parse becomes 0.
                         Decimal.TryParse(Common.DecimalString(curMacroReplacer.ReplacedValue), trans)
-                        ' With zero decimals the value is not rounded and keeps its text. The "N"
-                        ' format may also add group separators of the current culture.
+                        ' With zero decimals the value is not rounded and keeps its text. The "F"
+                        ' format adds no group separators.
                         If curMacroReplacer.NDecimal > 0 Then
                             trans = Decimal.Round(trans, curMacroReplacer.NDecimal)
-                            curMacroReplacer.ReplacedValue = trans.ToString("N" & curMacroReplacer.NDecimal.ToString())
+                            curMacroReplacer.ReplacedValue = trans.ToString("F" & curMacroReplacer.NDecimal.ToString())
                         End If
 
                         If Not curMacroReplacer.IncludeSeparator Then 'if I don't have to include the separator, I remove it

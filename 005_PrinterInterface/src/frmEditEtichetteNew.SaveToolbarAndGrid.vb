@@ -55,9 +55,10 @@ Partial Public Class frmEditEtichetteNew
         Select Case Common.Source
             Case Common.enSource.File
                 ' The content is written under the old name and then moved to the new one, so a
-                ' save and a rename happen together. File.Move throws when a different file
-                ' already exists under the new name.
+                ' save and a rename happen together. A different file already under the new name,
+                ' whose overwrite was confirmed above, is deleted first, as File.Move would throw.
                 System.IO.File.WriteAllBytes(Common.SourceDir & "\" & oldlabelName & ".XML", GetLabel)
+                If oldlabelName.ToUpper <> _Label.Name.ToUpper Then System.IO.File.Delete(Common.SourceDir & "\" & _Label.Name & ".XML")
                 System.IO.File.Move(Common.SourceDir & "\" & oldlabelName & ".XML", Common.SourceDir & "\" & _Label.Name & ".XML")
 
                 ' Skipped when the names differ only in case, because on a case-insensitive file
@@ -70,10 +71,12 @@ Partial Public Class frmEditEtichetteNew
             Case Common.enSource.DB
                 Dim SQL As String = String.Empty
                 ' A new label first gets a row holding only its name. The UPDATE below, keyed on
-                ' the name the label had when saving began, then writes the name and the content.
+                ' the name the label had when saving began (for a new label, the name just
+                ' inserted), then writes the name and the content.
                 If IsNew Then
                     Dim SQLInsert As String = "INSERT INTO ETICHETTE(ETI_NOME) VALUES(" & txtNome.QueryValue & ")"
                     Common.Dm.ExecuteCommand(SQLInsert)
+                    oldlabelName = _Label.Name
                 End If
 
                 If Common.IsSQLdb(Common.Dm.ConnectionString) Then

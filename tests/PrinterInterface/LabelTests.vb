@@ -58,6 +58,14 @@ Public Class LabelTests
         label.LabelTextList.Add(New LabelText(label.Model) With {.X = 10, .Y = 20, .Font = 1, .Content = "LOT [@[LOTTO;6;dx;0]]"})
         Dim tsc As String = label.PrintToString(New ClassPrinterInterface(label.Model), New List(Of Common.stMacro) From {New Common.stMacro("@[LOTTO]", "42", "")}, 1, ClassEtichetta.enPrintMode.Full)
         Assert.Contains(",""LOT [000042]""", tsc)
+        ' A thousand or more gets no group separator before the decimal one is taken out.
+        label.LabelTextList(0).Content = "KG [@[NETTO;8;dx;0;2;;False]]"
+        tsc = label.PrintToString(New ClassPrinterInterface(label.Model), New List(Of Common.stMacro) From {New Common.stMacro("@[NETTO]", "1234.5", "")}, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains(",""KG [00123450]""", tsc)
+        ' A name with a character that regular expressions read as an operator is matched as written.
+        label.LabelTextList(0).Content = "[@[A+B]]"
+        tsc = label.PrintToString(New ClassPrinterInterface(label.Model), New List(Of Common.stMacro) From {New Common.stMacro("@[A+B]", "7", "")}, 1, ClassEtichetta.enPrintMode.Full)
+        Assert.Contains(",""[7]""", tsc)
     End Sub
 
     <Fact>
@@ -92,6 +100,22 @@ Public Class LabelTests
             Application.DoEvents()
             Assert.Equal({50, 30}, {label.Width, label.Height})
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Label_RenamedOverAnotherOnConfirmation_ReplacesIt()
+        Dim folder As String = NewLabelFolder()
+        File.WriteAllBytes(Path.Combine(folder, "Bench.XML"), SerialLabel(ClassPrinterInterface.ePrinterModel.TSC_LP542Plus).Serialize())
+        File.WriteAllBytes(Path.Combine(folder, "Other.XML"), New ClassEtichetta With {.Name = "Other", .Model = ClassPrinterInterface.ePrinterModel.TSC_LP542Plus, .Width = 10, .Height = 10}.Serialize())
+        Using editor As New frmEditEtichetteNew(False, Common.GetLabelFromName("Bench"))
+            editor.Show()
+            Application.DoEvents()
+            Find(Of TextBox)(editor, "txtNome").Text = "Other"
+            WhenMessageBox("Yes")
+            Find(Of Button)(editor, "btnSave").PerformClick()
+        End Using
+        Assert.Equal({"Other"}, Common.GetLabelNames().ToArray())
+        Assert.Equal("W [@[DATA01]]", Common.GetLabelFromName("Other").LabelTextList(0).Content)
     End Sub
 
     <Fact>
