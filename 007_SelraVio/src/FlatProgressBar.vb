@@ -71,8 +71,8 @@ Public Class FlatProgressBar
     Public Property Value() As Decimal
         Get
             ' The setter clamps into MinimumValue..MaximumValue, so 150 with a maximum of 100
-            ' stores 100. OnMinimum or OnMaximum is raised here only when the input had to be
-            ' clamped. ValueChanged is raised on every set, even when the value is unchanged.
+            ' stores 100. OnMinimum or OnMaximum is raised here whenever the stored value sits at
+            ' that limit. ValueChanged is raised on every set, even when the value is unchanged.
             Return _Value
         End Get
         Set(ValueSet As Decimal)
@@ -87,11 +87,11 @@ Public Class FlatProgressBar
                 If ValueSet < _MinimumValue Then _Value = _MinimumValue
                 'Nel caso in cui il valore passato sia maggiore allora diverra uguale al valore massimo
                 If ValueSet > _MaximumValue Then _Value = _MaximumValue
-                'se il valore coincide con quello minimo allora si scatena l'evento OnMinimum
-                If _Value = _MinimumValue Then RaiseEvent OnMinimum(Me)
-                'se il valore coincide con quello massimo allora si scatena l'evento OnMaximum
-                If _Value = _MaximumValue Then RaiseEvent OnMaximum(Me)
             End If
+            'se il valore coincide con quello minimo allora si scatena l'evento OnMinimum
+            If _Value = _MinimumValue Then RaiseEvent OnMinimum(Me)
+            'se il valore coincide con quello massimo allora si scatena l'evento OnMaximum
+            If _Value = _MaximumValue Then RaiseEvent OnMaximum(Me)
             'se si cambia il valore a runtime/desig-time scatena evento ValueChanged
             RaiseEvent ValueChanged(Me, _Value, _LastValue)
             _LastValue = _Value
@@ -485,8 +485,7 @@ Public Class FlatProgressBar
     Protected Overrides Sub OnPaint(e As System.Windows.Forms.PaintEventArgs)
         ' Paint order matters: bar first, then events, then the border over the bar, then the
         ' text over the border, then the disabled overlay over everything. OnMinimum and
-        ' OnMaximum are raised on every repaint while Value sits at a limit, so a handler that
-        ' invalidates the control triggers repaint after repaint.
+        ' OnMaximum are raised by the Value setter, not on each repaint.
         MyBase.OnPaint(e)
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
@@ -519,16 +518,6 @@ Public Class FlatProgressBar
             ' This runs after the check so the next paint does not raise the event again. Only
             ' integer parts are compared, so 10.2 to 10.4 raises nothing here.
             _LastValue = _Value
-        End If
-        'controlla se il valore corrente è uguale a quello minimo
-        If _Value = _MinimumValue Then
-            'scatena l'evento OnMinimum
-            RaiseEvent OnMinimum(Me)
-        End If
-        'controlla se il valore corrente è uguale a quello massimo
-        If _Value = _MaximumValue Then
-            'scatena l'evento OnMaximum
-            RaiseEvent OnMaximum(Me)
         End If
         'disegna il bordo
         If _BorderWidth > 0 Then DrawBorder(e.Graphics)

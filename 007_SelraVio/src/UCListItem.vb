@@ -44,9 +44,8 @@ Public Class UCListItem
 
     ReadOnly Property Qta As Integer
         Get
-            ' The text comes straight from the box, which starts as "1"; CInt throws when the
-            ' text is not a whole number, for example when it is empty.
-            Return CInt(txtQta.Text)
+            ' The box starts as "1"; its DecimalValue reads an empty or non-numeric text as 0.
+            Return CInt(txtQta.DecimalValue)
         End Get
     End Property
 

@@ -162,7 +162,8 @@ Public Class RadioOptimized
     Protected Overrides Sub OnHandleDestroyed(ByVal e As EventArgs)
         MyBase.OnHandleDestroyed(e)
         ' This disposes whatever images are held, including ones assigned through ImageCheck or
-        ' ImageStandard.
+        ' ImageStandard, once the handle is destroyed for good (a handle recreation keeps them).
+        If RecreatingHandle Then Return
         If _imgStandard IsNot Nothing Then _imgStandard.Dispose()
         If _imgCheck IsNot Nothing Then _imgCheck.Dispose()
         _imgStandard = Nothing

@@ -65,6 +65,13 @@ Public Class CustomControlsTests
             Assert.Equal({False, False, True}, radios.Select(Function(r) r.Checked).ToArray())
             Assert.True(other.Checked)
         End Using
+        ' A new window handle (a style change, a new parent) keeps the images the radio paints.
+        Using form As New Form(), radio As New RadioOptimized With {.Size = New Size(100, 24)}
+            form.Controls.Add(radio)
+            form.Show()
+            GetType(Control).GetMethod("RecreateHandle", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(radio, Nothing)
+            Simulate.Paint(radio)
+        End Using
     End Sub
 
     <Fact>
@@ -96,6 +103,12 @@ Public Class CustomControlsTests
             Threading.Thread.Sleep(300)
             Assert.Equal(stopped, angle.GetValue(ring))
 
+            Dim maximums As Integer = 0
+            AddHandler bar.OnMaximum, Sub(s) maximums += 1
+            bar.Value = 100
+            Simulate.Paint(bar)
+            Simulate.Paint(bar)
+            Assert.Equal(1, maximums)
             bar.Value = 25
             Dim drawn As Bitmap = Simulate.Paint(bar)
             Assert.Equal(Color.Red.ToArgb(), drawn.GetPixel(10, 5).ToArgb())

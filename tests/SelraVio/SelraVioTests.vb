@@ -61,6 +61,12 @@ Public Class SelraVioTests
             Assert.Equal("a-1.b", text.Text)
             Assert.Equal("'it''s'", New SYTextBox With {.Text = "it's"}.QueryValue)
         End Using
+        ' A row whose quantity box was emptied reads 0.
+        Using item As New UCListItem()
+            item.Abilitato = True
+            Find(Of TextBox)(item, "txtQta").Text = ""
+            Assert.Equal(0, item.Qta)
+        End Using
     End Sub
 
     <Fact>
