@@ -105,18 +105,19 @@ Public Class EllipseElement
         ' Opacity 0 to 1 maps to alpha 0 to 255, with 0.5 giving 128; values outside that range
         ' make FromArgb throw.
         Dim transparency As Integer = CInt(Me.Opacity * 255)
+        ' The conversion is drawn only; the stored Fill keeps its colour.
+        Dim fillColor As Color = Me.Fill
         Select Case pattern
             Case Common.eColorType.RGB
             'nothing
             Case Common.eColorType.Grayscale
-                ' Converts the stored Fill itself, so the colour stays converted after this draw.
-                Me.Fill = ColorUtils.ColorTo_Grayscale(Me.Fill)
+                fillColor = ColorUtils.ColorTo_Grayscale(Me.Fill)
             Case Common.eColorType.Black_White
-                Me.Fill = ColorUtils.ColorTo_BlackAndWhite(Me.Fill)
+                fillColor = ColorUtils.ColorTo_BlackAndWhite(Me.Fill)
         End Select
         ' zoneGraph is inset by half the stroke, so the pen, centred on the outline, stays inside
         ' rect: rect at 10,10 with Width 40 and stroke 4 gives 12,12 and width 36.
-        g.FillEllipse(New SolidBrush(System.Drawing.Color.FromArgb(transparency * Me.Fill.A \ 255, Me.Fill)), zoneGraph)
+        g.FillEllipse(New SolidBrush(System.Drawing.Color.FromArgb(transparency * fillColor.A \ 255, fillColor)), zoneGraph)
 
         ' GDI+ draws a zero-width pen as a one-pixel line, so the outline is drawn only for a
         ' positive width.

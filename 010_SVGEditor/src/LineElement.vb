@@ -164,20 +164,20 @@ Public Class LineElement
     Public Overrides Sub Draw(ByRef g As System.Drawing.Graphics, rect As System.Drawing.Rectangle, pattern As Common.eColorType)
         ' Opacity 0 to 1 becomes alpha 0 to 255; values outside that range make FromArgb throw.
         Dim transparency As Integer = CInt(Me.Opacity * 255)
+        ' Only Stroke is converted, and only for this draw; the stored colour is kept.
+        Dim strokeColor As Drawing.Color = Me.Stroke
         Select Case pattern
             Case Common.eColorType.RGB
             'nothing
             Case Common.eColorType.Grayscale
-                ' Only Stroke is converted, and in place, so the stored colour stays converted
-                ' after this draw.
-                Me.Stroke = ColorUtils.ColorTo_Grayscale(Me.Stroke)
+                strokeColor = ColorUtils.ColorTo_Grayscale(Me.Stroke)
             Case Common.eColorType.Black_White
-                Me.Stroke = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
+                strokeColor = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
         End Select
 
         ' A zero width would still draw a one-pixel GDI+ line, so nothing is drawn then.
         If Me.StrokeWidth > 0 Then
-            Using pen As New Pen(Drawing.Color.FromArgb(transparency, Me.Stroke), CSng(Me.StrokeWidth))
+            Using pen As New Pen(Drawing.Color.FromArgb(transparency, strokeColor), CSng(Me.StrokeWidth))
                 ' Draws at the stored endpoints, so the line lands where X, Y, X2 and Y2 say,
                 ' whatever rect is passed.
                 g.DrawLine(pen, Me.X, Me.Y, Me.X2, Me.Y2)

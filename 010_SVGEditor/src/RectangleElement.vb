@@ -66,24 +66,25 @@ Public Class RectangleElement
         ' 10,10 with Width 80 and stroke 4 gives 12,12 and width 76.
         Dim zoneGraph As New Rectangle(rect.X + CInt(Me.StrokeWidth / 2), rect.Y + CInt(Me.StrokeWidth / 2), CInt(Me.Width - Me.StrokeWidth), CInt(Me.Height - Me.StrokeWidth))
         Dim transparency As Integer = CInt(Me.Opacity * 255)
+        ' Fill and Stroke are converted for this draw only; the stored colours are kept.
+        Dim fillColor As Color = Me.Fill
+        Dim strokeColor As Color = Me.Stroke
         Select Case pattern
             Case Common.eColorType.RGB
             'nothing
             Case Common.eColorType.Grayscale
-                ' Fill and Stroke are converted in place, so the stored colours stay converted
-                ' after this draw.
-                Me.Fill = ColorUtils.ColorTo_Grayscale(Me.Fill)
-                Me.Stroke = ColorUtils.ColorTo_Grayscale(Me.Stroke)
+                fillColor = ColorUtils.ColorTo_Grayscale(Me.Fill)
+                strokeColor = ColorUtils.ColorTo_Grayscale(Me.Stroke)
             Case Common.eColorType.Black_White
-                Me.Fill = ColorUtils.ColorTo_BlackAndWhite(Me.Fill)
-                Me.Stroke = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
+                fillColor = ColorUtils.ColorTo_BlackAndWhite(Me.Fill)
+                strokeColor = ColorUtils.ColorTo_BlackAndWhite(Me.Stroke)
         End Select
         Using path As Drawing2D.GraphicsPath = getRoundRectangle(zoneGraph, Me._cornerRadius)
-            g.FillPath(New SolidBrush(Color.FromArgb(transparency * Me.Fill.A \ 255, Me.Fill)), path)
+            g.FillPath(New SolidBrush(Color.FromArgb(transparency * fillColor.A \ 255, fillColor)), path)
 
             ' A zero width skips the outline, because GDI+ would still draw a one-pixel line.
             If Me.StrokeWidth > 0 Then
-                Using pen As New Pen(New SolidBrush(Color.FromArgb(transparency, Me.Stroke)), CSng(Me.StrokeWidth))
+                Using pen As New Pen(New SolidBrush(Color.FromArgb(transparency, strokeColor)), CSng(Me.StrokeWidth))
                     g.DrawPath(pen, path)
                 End Using
             End If

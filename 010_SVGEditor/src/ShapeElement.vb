@@ -49,8 +49,8 @@ Public Class ShapeElement
             ' X going from 10 to 25 shifts the path by 15.
             Dim xoffset As Integer = value - MyBase.X
             MyBase.X = value
-            ' MoveXY adds the offset to lowercase segments as well as uppercase ones. Z segments
-            ' pass through unchanged.
+            ' MoveXY adds the offset to M, m, L, H and V segments. Relative l, h and v deltas and
+            ' Z segments pass through unchanged.
             Drawing = MoveXY(Drawing, xoffset, 0)
         End Set
     End Property
@@ -73,8 +73,9 @@ Public Class ShapeElement
         Set(value As Integer)
             Dim newSize As New System.Drawing.Size(value, Height)
             MyBase.Width = value
-            ' Scales from bk_drawing, not from the current Drawing.
-            Drawing = resizeDrawing(bk_drawing, newSize)
+            ' Scales from bk_drawing, not from the current Drawing. Before the first Draw there is
+            ' no snapshot yet, and the path is kept as it is.
+            If bk_drawing.Length > 0 Then Drawing = resizeDrawing(bk_drawing, newSize)
         End Set
     End Property
 
@@ -85,7 +86,7 @@ Public Class ShapeElement
         Set(value As Integer)
             Dim newSize As New System.Drawing.Size(Width, value)
             MyBase.Height = value
-            Drawing = resizeDrawing(bk_drawing, newSize)
+            If bk_drawing.Length > 0 Then Drawing = resizeDrawing(bk_drawing, newSize)
         End Set
     End Property
 
@@ -214,26 +215,28 @@ Public Class ShapeElement
         End If
 
         'Color Type
+        ' Fill and Stroke are converted for this draw only, so a later RGB draw has the element's
+        ' own colours again.
+        Dim fillColor As Color = Fill
+        Dim strokeColor As Color = Stroke
         Select Case pattern
             Case eColorType.RGB
             Case eColorType.Grayscale
-                ' This overwrites Fill and Stroke on the element itself. A later RGB draw keeps
-                ' the converted colours.
-                Fill = ColorUtils.ColorTo_Grayscale(Fill)
-                Stroke = ColorUtils.ColorTo_Grayscale(Stroke)
+                fillColor = ColorUtils.ColorTo_Grayscale(Fill)
+                strokeColor = ColorUtils.ColorTo_Grayscale(Stroke)
             Case eColorType.Black_White
-                Fill = ColorUtils.ColorTo_BlackAndWhite(Fill)
-                Stroke = ColorUtils.ColorTo_BlackAndWhite(Stroke)
+                fillColor = ColorUtils.ColorTo_BlackAndWhite(Fill)
+                strokeColor = ColorUtils.ColorTo_BlackAndWhite(Stroke)
         End Select
 
         Dim gp As GraphicsPath = getGraphicsPath(Drawing)
 
         If (gp IsNot Nothing) Then
             ' GDI+ closes open figures when filling.
-            g.FillPath(New SolidBrush(Color.FromArgb(alpha, Fill)), gp)
+            g.FillPath(New SolidBrush(Color.FromArgb(alpha, fillColor)), gp)
 
             If (StrokeWidth > 0) Then
-                Using pen As New Pen(New SolidBrush(Color.FromArgb(alpha, Stroke)), StrokeWidth)
+                Using pen As New Pen(New SolidBrush(Color.FromArgb(alpha, strokeColor)), StrokeWidth)
                     g.DrawPath(pen, gp)
                 End Using
             End If
@@ -281,11 +284,11 @@ Public Class ShapeElement
             Select Case cmd
                 Case "M"c, "m"c
                     strSegments(i) = String.Format("{0} {1} {2}", cmd, xVal + offsetX, yVal + offsetY)
-                Case "L"c, "l"c
+                Case "L"c
                     strSegments(i) = String.Format("{0} {1} {2}", cmd, xVal + offsetX, yVal + offsetY)
-                Case "H"c, "h"c
+                Case "H"c
                     strSegments(i) = String.Format("{0} {1}", cmd, xVal + offsetX)
-                Case "V"c, "v"c
+                Case "V"c
                     ' V carries a single number, so it is read from the first match.
                     yVal = xVal
                     strSegments(i) = String.Format("{0} {1}", cmd, yVal + offsetY)
@@ -324,18 +327,25 @@ Public Class ShapeElement
                     xVal = CInt(getNewPuntoInRetta(bk_rect.Width, newSize.Width, xVal, bk_rect.X, X))
                     yVal = CInt(getNewPuntoInRetta(bk_rect.Height, newSize.Height, yVal, bk_rect.Y, Y))
                     strSegments(i) = String.Format("{0} {1} {2}", cmd, xVal, yVal)
-                ' Lowercase l, h and v segments are kept as they are when resizing. Only m is
-                ' rescaled.
+                ' Relative l, h and v deltas are scaled by the size ratio alone, without the
+                ' offsets of the bounds.
                 Case "l"c
+                    xVal = CInt(getNewPuntoInRetta(bk_rect.Width, newSize.Width, xVal))
+                    yVal = CInt(getNewPuntoInRetta(bk_rect.Height, newSize.Height, yVal))
+                    strSegments(i) = String.Format("{0} {1} {2}", cmd, xVal, yVal)
                 Case "H"c
                     xVal = CInt(getNewPuntoInRetta(bk_rect.Width, newSize.Width, xVal, bk_rect.X, X))
                     strSegments(i) = String.Format("{0} {1}", cmd, xVal)
                 Case "h"c
+                    xVal = CInt(getNewPuntoInRetta(bk_rect.Width, newSize.Width, xVal))
+                    strSegments(i) = String.Format("{0} {1}", cmd, xVal)
                 Case "V"c
                     yVal = xVal
                     yVal = CInt(getNewPuntoInRetta(bk_rect.Height, newSize.Height, yVal, bk_rect.Y, Y))
                     strSegments(i) = String.Format("{0} {1}", cmd, yVal)
                 Case "v"c
+                    yVal = CInt(getNewPuntoInRetta(bk_rect.Height, newSize.Height, xVal))
+                    strSegments(i) = String.Format("{0} {1}", cmd, yVal)
             End Select
         Next
 

@@ -698,8 +698,8 @@ Public Class TextElement
 
   ''' <summary>
   ''' Plain text without a macro grows Height to fit all wrapped lines, and never shrinks it. A
-  ''' Grayscale or Black_White pattern overwrites Fill, ForeColor and Stroke on the element
-  ''' itself, so the conversion persists after drawing.
+  ''' Grayscale or Black_White pattern converts Fill, ForeColor and Stroke for this draw only;
+  ''' the element's own colours are put back after it.
   ''' </summary>
   Public Overrides Sub Draw(ByRef g As Graphics, rect As System.Drawing.Rectangle, pattern As eColorType)
     'controllo parametri multipli
@@ -728,6 +728,7 @@ Public Class TextElement
     If Me.Width = 0 OrElse Me.Height = 0 Then Exit Sub
 
     '----- COLOR SETTING
+    Dim storedColors As Color() = {Me.Fill, Me.ForeColor, Me.Stroke}
     Select Case pattern
       Case eColorType.RGB
         'niente
@@ -760,7 +761,9 @@ Public Class TextElement
           Me.DrawText(g, prectDraw, pintAlfa)
         End If
     End Select
-
+    Me.Fill = storedColors(0)
+    Me.ForeColor = storedColors(1)
+    Me.Stroke = storedColors(2)
 
   End Sub
 

@@ -126,9 +126,18 @@ Public Class DocumentTests
         Dim rgb As Color = doc.ExportBMP_FastPreview().GetPixel(30, 75)
         Assert.True(rgb.R > 200 AndAlso rgb.G < 50)
         doc = Label()
+        doc.FindByID("line1").Stroke = Color.Orange
+        DirectCast(doc.FindByID("text1"), TextElement).ForeColor = Color.Green
+        doc.SubElements.Add(New ShapeElement("shape1") With {.Drawing = "M 300 10 l 30 0 v 30 z", .Fill = Color.Yellow, .Stroke = Color.Purple})
+        doc.ExportBMP_FastPreview()
+        Dim markup As String = doc.getCodeSVG()
         doc.Colors = Common.eColorType.Grayscale
         Dim grey As Color = doc.ExportBMP_FastPreview().GetPixel(30, 75)
         Assert.True(grey.R = grey.G AndAlso grey.G = grey.B AndAlso grey.R > 0 AndAlso grey.R < 255)
+        ' The grey is only drawn: back in colour the label is saved and drawn with its own colours.
+        doc.Colors = Common.eColorType.RGB
+        Assert.Equal(markup, doc.getCodeSVG())
+        Assert.Equal(rgb, doc.ExportBMP_FastPreview().GetPixel(30, 75))
         doc = Label()
         doc.Colors = Common.eColorType.Black_White
         Dim bw As Color = doc.ExportBMP_FastPreview().GetPixel(30, 75)
@@ -137,6 +146,22 @@ Public Class DocumentTests
         Using bmp As New Bitmap(New MemoryStream(bytes))
             Assert.Equal(Imaging.PixelFormat.Format1bppIndexed, bmp.PixelFormat)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Shape_KeepsItsFormWhenSizedMovedAndResized()
+        Dim shape As New ShapeElement("shape1") With {.X = 10, .Y = 10}
+        shape.Drawing = "M 10 10 l 20 0 v 10 h -20 z"
+        shape.Width = 20
+        shape.Height = 10
+        Assert.Equal("M 10 10 l 20 0 v 10 h -20 z", shape.Drawing)
+        Using bmp As New Bitmap(100, 100), g As Graphics = Graphics.FromImage(bmp)
+            shape.Draw(g, shape.getRectangle(), Common.eColorType.RGB)
+        End Using
+        shape.X = 15
+        Assert.Equal("M 15 10 l 20 0 v 10 h -20 z", shape.Drawing)
+        shape.Width = 40
+        Assert.Equal("M 15 10 l 40 0 v 10 h -40 z", shape.Drawing)
     End Sub
 
 End Class
