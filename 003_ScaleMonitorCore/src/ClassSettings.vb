@@ -296,8 +296,8 @@ Public Class ClassSettings
 
         Try
             ' The folder is everything before the last backslash. FileName must contain one:
-            ' without it LastIndexOf gives -1, Substring throws, and the catch below leaves the
-            ' file unwritten.
+            ' without it LastIndexOf gives -1, Substring throws, and the catch below shows why
+            ' the file was not written.
             sDir = New DirectoryInfo(FileName.Substring(0, FileName.LastIndexOf("\")))
             If Not sDir.Exists Then sDir.Create()
 
@@ -308,9 +308,8 @@ Public Class ClassSettings
             aSerializer.Serialize(aStream, Me)
 
         Catch ex As Exception
-            ' The failure only goes to debug output, and the caller is not told that the save
-            ' failed.
-            Debug.WriteLine(ex.Message)
+            ' The user is told that the save failed, so the changes are not lost unseen.
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, ModuleCustomization.NomeProgramma)
         Finally
             If Not sDir Is Nothing Then
                 sDir = Nothing

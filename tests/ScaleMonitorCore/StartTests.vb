@@ -24,6 +24,11 @@ Public Class StartTests
         Assert.Equal("s3cret", Common.DecodePassword(loaded.pswd))
         Assert.NotEqual("s3cret", loaded.pswd)
         Assert.Equal(New ClassSettings().Prodotto, ClassSettings.LoadFromFile(Path.Combine(NewFolder(), "none.xml")).Prodotto)
+        ' A save that cannot write (a file stands where the folder should be) is shown.
+        Dim told As Boolean = False
+        WhenMessageBox(seen:=Sub() told = True)
+        settings.Save(Path.GetTempFileName() & "\Settings.xml")
+        Assert.True(told)
     End Sub
 
     <Fact>
