@@ -73,9 +73,8 @@ Public Class ShapeElement
         Set(value As Integer)
             Dim newSize As New System.Drawing.Size(value, Height)
             MyBase.Width = value
-            ' Scales from bk_drawing, not from the current Drawing. Before the first Draw there is
-            ' no snapshot yet, and the path is kept as it is.
-            If bk_drawing.Length > 0 Then Drawing = resizeDrawing(bk_drawing, newSize)
+            ' Scales from bk_drawing, not from the current Drawing.
+            Drawing = resizeDrawing(bk_drawing, newSize)
         End Set
     End Property
 
@@ -86,7 +85,7 @@ Public Class ShapeElement
         Set(value As Integer)
             Dim newSize As New System.Drawing.Size(Width, value)
             MyBase.Height = value
-            If bk_drawing.Length > 0 Then Drawing = resizeDrawing(bk_drawing, newSize)
+            Drawing = resizeDrawing(bk_drawing, newSize)
         End Set
     End Property
 
@@ -307,6 +306,8 @@ Public Class ShapeElement
 
     Private Function resizeDrawing(svg As String, newSize As System.Drawing.Size) As String
         If (Not isShape()) Then Return String.Empty
+        ' Before the first Draw there is no snapshot yet, and the path is kept as it is.
+        If svg.Length = 0 Then Return Drawing
 
         Dim path As String = String.Empty
         Dim strSegments As String() = getSegmentsFromPath(svg)
