@@ -124,8 +124,20 @@ Partial Public Class CheckboxOptimized
     End Sub
 
     Public Overridable Function Clone() As CheckboxOptimized
-        ' This is a shallow copy, so the clone refers to the same Image objects.
-        Return DirectCast(MemberwiseClone(), CheckboxOptimized)
+        ' A new control of the same type with this one's bounds, look and state, but with no handle
+        ' or parent of its own yet; the clone refers to the same Image objects.
+        Dim copy As CheckboxOptimized = DirectCast(Activator.CreateInstance(Me.GetType()), CheckboxOptimized)
+        copy.Bounds = Bounds
+        copy.Padding = Padding
+        copy.Text = Text
+        copy.Font = Font
+        copy.ForeColor = ForeColor
+        copy.Enabled = Enabled
+        copy._checked = _checked
+        copy._imgCheck = _imgCheck
+        copy._imgStandard = _imgStandard
+        copy._changeOnCheck = _changeOnCheck
+        Return copy
     End Function
 
     Protected Overrides Sub OnCreateControl()

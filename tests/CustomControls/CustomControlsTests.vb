@@ -72,6 +72,17 @@ Public Class CustomControlsTests
             GetType(Control).GetMethod("RecreateHandle", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(radio, Nothing)
             Simulate.Paint(radio)
         End Using
+        ' A clone of a shown checkbox is a control of its own, with no shared handle or parent.
+        Using form As New Form(), box As New CheckboxOptimized With {.Size = New Size(100, 24), .Text = "A", .Checked = True}
+            form.Controls.Add(box)
+            form.Show()
+            Using copy As CheckboxOptimized = box.Clone()
+                Assert.Null(copy.Parent)
+                Assert.True(copy.Checked)
+                form.Controls.Add(copy)
+                Assert.NotEqual(box.Handle, copy.Handle)
+            End Using
+        End Using
     End Sub
 
     <Fact>
